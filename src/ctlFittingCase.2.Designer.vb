@@ -1,0 +1,54 @@
+Partial Class ctlFittingCase
+    Inherits ATNodeControl
+
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents pnlSectionEstimatedParam As System.Windows.Forms.Panel
+    Friend WithEvents grdEstimatedParam As BatchSep.ctlARMGridInf
+    Friend WithEvents btnUpdateModelFromEstimates As System.Windows.Forms.Button
+    Friend WithEvents pnlSectionCorrelation As System.Windows.Forms.Panel
+    Friend WithEvents grdCorrelation As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents CMSCorrelation As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CopyWithHeadersTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CMSChart As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TSMICopyChart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabFittingCase As System.Windows.Forms.TabControl
+    Friend WithEvents tpgConfigure As System.Windows.Forms.TabPage
+    Friend WithEvents grpRtbStatus As System.Windows.Forms.GroupBox
+    Friend WithEvents txtWSSError As System.Windows.Forms.TextBox
+    Friend WithEvents rtbStatus As System.Windows.Forms.RichTextBox
+    Friend WithEvents lblWSSError As System.Windows.Forms.Label
+    Friend WithEvents btnInitializeEstimates As System.Windows.Forms.Button
+    Friend WithEvents lblReactionModel As System.Windows.Forms.Label
+    Friend WithEvents grpExperiments As System.Windows.Forms.GroupBox
+    Friend WithEvents grdExperiments As BatchSep.ctlARMGridInf
+    Friend WithEvents cmbReactionModel As System.Windows.Forms.ComboBox
+    Friend WithEvents grpParameterEstimates As System.Windows.Forms.GroupBox
+    Friend WithEvents grdParameterEstimates As BatchSep.ctlARMGridInf
+    Friend WithEvents btnInterrupt As System.Windows.Forms.Button
+    Friend WithEvents btnFit As System.Windows.Forms.Button
+    Friend WithEvents grpSelectParams As System.Windows.Forms.GroupBox
+    Friend WithEvents btnRemoveN As System.Windows.Forms.Button
+    Friend WithEvents btnRemove1 As System.Windows.Forms.Button
+    Friend WithEvents btnAddN As System.Windows.Forms.Button
+    Friend WithEvents btnAdd1 As System.Windows.Forms.Button
+    Friend WithEvents lblSelected As System.Windows.Forms.Label
+    Friend WithEvents lstSelectedParams As System.Windows.Forms.ListBox
+    Friend WithEvents lblAvailable As System.Windows.Forms.Label
+    Friend WithEvents lstAvailableParams As System.Windows.Forms.ListBox
+    Friend WithEvents grpFittingOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents rbOrders As System.Windows.Forms.RadioButton
+    Friend WithEvents rbCustom As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHeatsOfReaction As System.Windows.Forms.RadioButton
+    Friend WithEvents rbArrhenius As System.Windows.Forms.RadioButton
+    Friend WithEvents rbRateConstants As System.Windows.Forms.RadioButton
+    Friend WithEvents tpgResults As System.Windows.Forms.TabPage
+    Friend WithEvents grpCorrelation As System.Windows.Forms.GroupBox
+    Friend WithEvents grpEstimatedPara As System.Windows.Forms.GroupBox
+    Friend WithEvents tpgPredictedVsMeasured As System.Windows.Forms.TabPage
+    Friend WithEvents grpComparison As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlSectionComparison As System.Windows.Forms.Panel
+    Friend WithEvents grdComparison As BatchSep.ctlARMGridInf
+    Private WithEvents chrtComparison As Infragistics.Win.UltraWinChart.UltraChart
+End Class

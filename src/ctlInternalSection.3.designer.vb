@@ -1,0 +1,73 @@
+Partial Class ctlInternalSection
+    Inherits BatchSep.ATNodeControl
+
+    Friend WithEvents cboVTrayValveType As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayValveThickness As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayValveMaterial As System.Windows.Forms.ComboBox
+    Friend WithEvents txtVTrayValveArea As System.Windows.Forms.TextBox
+    Friend WithEvents fraVTrayDown As System.Windows.Forms.GroupBox
+    Friend WithEvents grdVTrayDown As System.Windows.Forms.DataGrid
+    Friend WithEvents lblVTrayDownDist As System.Windows.Forms.Label
+    Friend WithEvents lblVTrayDownEdge As System.Windows.Forms.Label
+    Friend WithEvents txtVTrayDownDist As System.Windows.Forms.TextBox
+    Friend WithEvents fraVTrayDownOpt As System.Windows.Forms.GroupBox
+    Friend WithEvents lblVTrayDownOptRT As System.Windows.Forms.Label
+    Friend WithEvents txtVTrayDownOptRT As System.Windows.Forms.TextBox
+    Friend WithEvents pnlVTraySpec As System.Windows.Forms.Panel
+    Friend WithEvents fraVTraySpecType As System.Windows.Forms.GroupBox
+    Friend WithEvents lblVTraySpecType As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecDia As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecSpace As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecDeck As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecPasses As System.Windows.Forms.Label
+    Friend WithEvents txtVTraySpecDia As System.Windows.Forms.TextBox
+    Friend WithEvents txtVTraySpecSpace As System.Windows.Forms.TextBox
+    Friend WithEvents cboVTraySpecType As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySpecDeck As System.Windows.Forms.ComboBox
+    Friend WithEvents fraVTraySpecWeir As System.Windows.Forms.GroupBox
+    Friend WithEvents lblVTraySpecPanelA As System.Windows.Forms.Label
+    Friend WithEvents txtVTraySpecPanelA As System.Windows.Forms.TextBox
+    Friend WithEvents txtVTraySpecPanelB As System.Windows.Forms.TextBox
+    Friend WithEvents txtVTraySpecPanelC As System.Windows.Forms.TextBox
+    Friend WithEvents txtVTraySpecPanelD As System.Windows.Forms.TextBox
+    Friend WithEvents nudVTraySpecPasses As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cboVTraySpecDiaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySpecSpaceUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVPackSecDiaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVPackFacUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVPackShtThckUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVPackSecHeightUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPackSpecSurfUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPackHETPUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPackDiaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTrayWeirHeightUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTraySpacingUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTrayDiaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVPackCapacityUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayValveAreaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayBubbleSpaceUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayDownOptRTUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayDownDistUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblVTraySpecPanelB As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecPanelC As System.Windows.Forms.Label
+    Friend WithEvents lblVTraySpecPanelD As System.Windows.Forms.Label
+    Friend WithEvents cboVTrayDownEdge As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTrayValveLift As System.Windows.Forms.ComboBox
+    Friend WithEvents txtVPackSecDia As System.Windows.Forms.TextBox
+    Friend WithEvents cboVTraySpecPanelAUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySpecPanelBUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySpecPanelCUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySpecPanelDUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cboVTraySieveDiaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents txtVTraySieveDia As System.Windows.Forms.TextBox
+
+    Friend WithEvents tpgFlooding As System.Windows.Forms.TabPage
+    Friend WithEvents chkFlooding As System.Windows.Forms.CheckBox
+    Friend WithEvents lblFloodCalcMethod As System.Windows.Forms.Label
+    Friend WithEvents lblFloodHoleD As System.Windows.Forms.Label
+    Friend WithEvents lblFloodFoamFactor As System.Windows.Forms.Label
+    Friend WithEvents lblFloodPctEscapeArea As System.Windows.Forms.Label
+    Friend WithEvents lblFloodPackFactor As System.Windows.Forms.Label
+    Friend WithEvents cmbFloodCalcMethod As System.Windows.Forms.ComboBox
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class ctlOverhead
+    Inherits ctlABSForm
+
+    Friend WithEvents tabOverheadTabs As System.Windows.Forms.TabControl
+    Friend WithEvents tpgCondenser As System.Windows.Forms.TabPage
+    Friend WithEvents pnlCondenser As System.Windows.Forms.Panel
+    Friend WithEvents grpConenserSpec As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbCoolantHeatCapacityUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCoolantMassFlowUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCoolantInletTemperatureUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbAreaUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCoolantHeatCapacity As System.Windows.Forms.TextBox
+    Friend WithEvents txtCoolantMassFlow As System.Windows.Forms.TextBox
+    Friend WithEvents txtCoolantInletTemperature As System.Windows.Forms.TextBox
+    Friend WithEvents txtArea As System.Windows.Forms.TextBox
+    Friend WithEvents cmbTemperatureUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPartialCondenserSpec As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCoolantHeatCapacity As System.Windows.Forms.Label
+    Friend WithEvents lblCoolantMassFlow As System.Windows.Forms.Label
+    Friend WithEvents lblCoolantInletTemperature As System.Windows.Forms.Label
+    Friend WithEvents lblArea As System.Windows.Forms.Label
+    Friend WithEvents lblPartialCondenserSpec As System.Windows.Forms.Label
+    Friend WithEvents lblCondenserType As System.Windows.Forms.Label
+    Friend WithEvents cmbCondenserType As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCondensingCoeff As System.Windows.Forms.TextBox
+    Friend WithEvents txtVaporFraction As System.Windows.Forms.TextBox
+    Friend WithEvents txtTemperature As System.Windows.Forms.TextBox
+    Friend WithEvents lblCondensing As System.Windows.Forms.Label
+    Friend WithEvents cmbCondensingCoeffUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblVaporFraction As System.Windows.Forms.Label
+    Friend WithEvents lblTemperature As System.Windows.Forms.Label
+    Friend WithEvents grpSubcooling As System.Windows.Forms.GroupBox
+    Friend WithEvents lblDegreeSubcooling As System.Windows.Forms.Label
+    Friend WithEvents lblTSub As System.Windows.Forms.Label
+    Friend WithEvents cmbTSubUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTSub As System.Windows.Forms.TextBox
+    Friend WithEvents lblSubcooledSpec As System.Windows.Forms.Label
+    Friend WithEvents cmbSubcooledSpec As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDegreeSubcooling As System.Windows.Forms.TextBox
+    Friend WithEvents cmbDegreeSubcoolingUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents tpgCondenser2 As System.Windows.Forms.TabPage
+    Friend WithEvents grpSubcool2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbTSub2UOM As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTSub2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblTSub2 As System.Windows.Forms.Label
+    Friend WithEvents lblDegreeSubcooling2 As System.Windows.Forms.Label
+    Friend WithEvents cmbDegreeSubcoolingUOM2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSubcooledSpec2 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,63 @@
+Partial Class ctlReactionModel
+    Inherits ATNodeControl
+
+    Friend WithEvents pnlDrivingForceTitle As System.Windows.Forms.Panel
+    Friend WithEvents btnDrivingForce As System.Windows.Forms.Button
+    Friend WithEvents pnlDrivingForceLine As System.Windows.Forms.Panel
+    Friend WithEvents lblDrivingForce As System.Windows.Forms.Label
+    Friend WithEvents pnlAdsorptionTitle As System.Windows.Forms.Panel
+    Friend WithEvents btnAdsorption As System.Windows.Forms.Button
+    Friend WithEvents pnlAdsorptionLine As System.Windows.Forms.Panel
+    Friend WithEvents lblFeed As System.Windows.Forms.Label
+    Friend WithEvents pnlEquilibriumTitle As System.Windows.Forms.Panel
+    Friend WithEvents btnEquilibrium As System.Windows.Forms.Button
+    Friend WithEvents pnlEquilLine As System.Windows.Forms.Panel
+    Friend WithEvents lblWithdrawal As System.Windows.Forms.Label
+    Friend WithEvents pnlSectionAdsorption As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents txtAdsExpression As System.Windows.Forms.TextBox
+    Public WithEvents FrmAdsConst As System.Windows.Forms.GroupBox
+    Public WithEvents txtKAds As System.Windows.Forms.TextBox
+    Public WithEvents CmbTerm As System.Windows.Forms.ComboBox
+    Public WithEvents TxtAdsA As System.Windows.Forms.TextBox
+    Public WithEvents TxtAdsB As System.Windows.Forms.TextBox
+    Public WithEvents TxtAdsD As System.Windows.Forms.TextBox
+    Public WithEvents TxtAdsC As System.Windows.Forms.TextBox
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents grpAdsConcExp As System.Windows.Forms.GroupBox
+    Friend WithEvents grdAdsConcExp As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents cmdAdsExpRemove As System.Windows.Forms.Button
+    Public WithEvents TxtAdsPower As System.Windows.Forms.TextBox
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents lblAdsorption As System.Windows.Forms.Label
+    Friend WithEvents pnlSectionKineticParam As System.Windows.Forms.Panel
+    Friend WithEvents ChkTo As System.Windows.Forms.CheckBox
+    Friend WithEvents CmbToUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbEUOM As System.Windows.Forms.ComboBox
+    Friend WithEvents TxtTo As System.Windows.Forms.TextBox
+    Friend WithEvents TxtE As System.Windows.Forms.TextBox
+    Friend WithEvents TxtN As System.Windows.Forms.TextBox
+    Friend WithEvents TxtK As System.Windows.Forms.TextBox
+    Friend WithEvents LabKineticFactor As System.Windows.Forms.Label
+    Friend WithEvents LabTo As System.Windows.Forms.Label
+    Friend WithEvents LabE As System.Windows.Forms.Label
+    Friend WithEvents LabN As System.Windows.Forms.Label
+    Friend WithEvents LabK As System.Windows.Forms.Label
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents grpLHHW As System.Windows.Forms.GroupBox
+    Friend WithEvents RichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents grpPowerlaw As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPowerLaw As System.Windows.Forms.Label
+    Friend WithEvents lblKineticsReaction As System.Windows.Forms.Label
+    Friend WithEvents ChkReversible As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbRxnClass As System.Windows.Forms.ComboBox
+    Friend WithEvents LabCBasis As System.Windows.Forms.Label
+    Friend WithEvents LabRBasis As System.Windows.Forms.Label
+    Friend WithEvents LabCUnit As System.Windows.Forms.Label
+    Friend WithEvents LabRUnit As System.Windows.Forms.Label
+
+End Class
