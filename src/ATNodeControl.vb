@@ -36,7 +36,7 @@ Partial Friend Class ATNodeControl
                 ' no steps are flagged dirty.
                 If Not isInitialising Then
                     ControlContext.resolve(strAddress).Active.value = Value
-                    Call FlagOpStepsDirty()
+                    Call Utils.FlagOpStepsDirty()
                 End If
             End If
             ' NOTE: Temporary code to see effect of (de)activating nodes

@@ -15,36 +15,36 @@ Partial Friend Class ctlController
         HelpProviderController.HelpNamespace = MyBase.ABDHelpProvider.HelpNamespace
 
         'PV type
-        InitialiseCombo(cmbPVType, Route)
+        Utils.InitialiseCombo(cmbPVType, Route)
         ' The PV type is fixed before phase, stage and component are filled, because those fields
         ' depend on it.
         EnsurePVTypeCorrect()
         'PV phase
-        InitialiseCombo(cmbPVPhase, Route)
+        Utils.InitialiseCombo(cmbPVPhase, Route)
         'PV stage
-        InitialiseNud(nudPVStage, Route)
+        Utils.InitialiseNud(nudPVStage, Route)
         nudPVStage.Minimum = 2
         ' Stages run from 2 to NStageAct - 1, so the first and last stages cannot be picked. For
         ' NStageAct = 10 the range is 2 to 9. If the maximum falls below 2, NumericUpDown lowers
         ' the minimum to match.
         nudPVStage.Maximum = ControlContext.NStageAct.value - 1
         'PV component
-        InitialiseCombo(cmbPVComponent, Route)
+        Utils.InitialiseCombo(cmbPVComponent, Route)
         ' Phase options are built after the component list is filled, and only then is the stored
         ' phase checked against them.
         SetPhaseOptions()
         EnsurePVPhase()
 
         'OP location
-        InitialiseCombo(cmbOPLoc, Route)
+        Utils.InitialiseCombo(cmbOPLoc, Route)
         ' The location must be checked first, because InitialiseOPArea branches on
         ' cmbOPLoc.SelectedItem.
         EnsureOPLocCorrect()
         'OP phase
-        InitialiseCombo(cmbOPPhase, Route)
+        Utils.InitialiseCombo(cmbOPPhase, Route)
         InitialiseOPArea()
         'OP type
-        InitialiseCombo(cmbOPType, Route)
+        Utils.InitialiseCombo(cmbOPType, Route)
         ' This runs after InitialiseOPArea, which may already have called it with False for some
         ' locations.
         EnsureOPTypeCorrect(True)
@@ -62,23 +62,23 @@ Partial Friend Class ctlController
                 .UpdateVariables(compSPpath)
             End If
         End With
-        InitialiseText(txtPVSetPoint, contRoute)
+        Utils.InitialiseText(txtPVSetPoint, contRoute)
         ' Stand-alone reads the variable's CurrentUnits under Cont. Otherwise it reads the
         ' PVVarUnit value under ContParam.
         If IsStandAlone Then InitialiseSPUOM(txtPVSetPointUOM, contRoute) Else InitialiseSPUOM(txtPVSetPointUOM, pathSP)
-        InitialiseText(txtPVMin, contRoute)
-        InitialiseText(txtPVMax, contRoute)
-        InitialiseText(txtOPMin, contRoute)
-        InitialiseText(txtOPMax, contRoute)
-        InitialiseRadio(gpbAction, contRoute)
-        InitialiseText(txtGain, contRoute)
-        InitialiseText(txtITime, contRoute)
-        InitialiseUnitsCombo(cmbITimeUOM, contRoute)
-        InitialiseText(txtDTime, contRoute)
-        InitialiseUnitsCombo(cmbDTimeUOM, contRoute)
-        InitialiseText(txtLag, contRoute)
-        InitialiseUnitsCombo(cmbLagUOM, contRoute)
-        InitialiseCheckBoxYesNo(chkPVTrack, contRoute)
+        Utils.InitialiseText(txtPVMin, contRoute)
+        Utils.InitialiseText(txtPVMax, contRoute)
+        Utils.InitialiseText(txtOPMin, contRoute)
+        Utils.InitialiseText(txtOPMax, contRoute)
+        Utils.InitialiseRadio(gpbAction, contRoute)
+        Utils.InitialiseText(txtGain, contRoute)
+        Utils.InitialiseText(txtITime, contRoute)
+        Utils.InitialiseUnitsCombo(cmbITimeUOM, contRoute)
+        Utils.InitialiseText(txtDTime, contRoute)
+        Utils.InitialiseUnitsCombo(cmbDTimeUOM, contRoute)
+        Utils.InitialiseText(txtLag, contRoute)
+        Utils.InitialiseUnitsCombo(cmbLagUOM, contRoute)
+        Utils.InitialiseCheckBoxYesNo(chkPVTrack, contRoute)
 
         ApplyToolTips(txtPVSetPoint, contRoute)
         ApplyToolTips(txtPVSetPointUOM, contRoute)

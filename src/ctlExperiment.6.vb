@@ -9,7 +9,7 @@ Partial Friend Class ctlExperiment
         ' the sender is the units combo box, its associated quantity is txtReactorT and TD is in the Reactor
         If Not isInitialising Then
             Dim TD As String = Route & ".Reactor"
-            UnitsUpdate(CType(sender, ComboBox), txtReactorT, TD, False)
+            Utils.UnitsUpdate(CType(sender, ComboBox), txtReactorT, TD, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -19,7 +19,7 @@ Partial Friend Class ctlExperiment
         ' address the reactor pressure updating code
         If Not isInitialising Then
             Dim TD As String = Route & ".Reactor"
-            NumberUpdate(txtReactorPressure, TD, False)
+            Utils.NumberUpdate(txtReactorPressure, TD, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -28,7 +28,7 @@ Partial Friend Class ctlExperiment
         ' this is just to make sure that the enter key prompts a leave event
         If e.KeyChar = vbCr Then
             Dim TD As String = Route & ".Reactor"
-            NumberUpdate(txtReactorPressure, TD, False)
+            Utils.NumberUpdate(txtReactorPressure, TD, False)
             bExperimentChanged = True
             e.Handled = True
         End If
@@ -38,7 +38,7 @@ Partial Friend Class ctlExperiment
         ' the sender is the units combo box, its associated quantity is txtReactorPressure and TD is in the Reactor
         If Not isInitialising Then
             Dim TD As String = Route & ".Reactor"
-            UnitsUpdate(CType(sender, ComboBox), txtReactorPressure, TD, False)
+            Utils.UnitsUpdate(CType(sender, ComboBox), txtReactorPressure, TD, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -56,9 +56,9 @@ Partial Friend Class ctlExperiment
                 txtReactorMmTotMTot.Tag = ChangedTag.M.ToString
                 cboReactorMmTotMTotUnits.Tag = ChangedTag.M.ToString
             End If
-            InitialiseText(txtReactorMmTotMTot, TD, ttToolTip)
-            InitialiseUnitsCombo(cboReactorMmTotMTotUnits, TD)
-            StringUpdate(cboReactorChargeBasis, TD, False, False)
+            Utils.InitialiseText(txtReactorMmTotMTot, TD, ttToolTip)
+            Utils.InitialiseUnitsCombo(cboReactorMmTotMTotUnits, TD)
+            Utils.StringUpdate(cboReactorChargeBasis, TD, False, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -66,7 +66,7 @@ Partial Friend Class ctlExperiment
     Private Sub txtReactorMmTotMTot_Leave(sender As Object, e As System.EventArgs) Handles txtReactorMmTotMTot.Leave
         If Not isInitialising Then
             Dim TD As String = Route & ".Reactor"
-            NumberUpdate(txtReactorMmTotMTot, TD, False)
+            Utils.NumberUpdate(txtReactorMmTotMTot, TD, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -75,7 +75,7 @@ Partial Friend Class ctlExperiment
         ' this is just to make sure that the enter key prompts a leave event
         If e.KeyChar = vbCr Then
             Dim TD As String = Route & ".Reactor"
-            NumberUpdate(txtReactorMmTotMTot, TD, False)
+            Utils.NumberUpdate(txtReactorMmTotMTot, TD, False)
             bExperimentChanged = True
             e.Handled = True
         End If
@@ -84,7 +84,7 @@ Partial Friend Class ctlExperiment
     Private Sub cbMmInitialMInitial_SelectedValueChanged(sender As Object, e As System.EventArgs) Handles cboReactorMmTotMTotUnits.SelectedValueChanged
         If Not isInitialising Then
             Dim TD As String = Route & ".Reactor"
-            UnitsUpdate(CType(sender, ComboBox), txtReactorMmTotMTot, TD, False)
+            Utils.UnitsUpdate(CType(sender, ComboBox), txtReactorMmTotMTot, TD, False)
             bExperimentChanged = True
         End If
     End Sub
@@ -93,7 +93,7 @@ Partial Friend Class ctlExperiment
         Dim cmbBoxValue As ComboBox = CType(sender, ComboBox)
         Dim TD As String = Route & ".Reactor"
         If isInitialising = False Then
-            StringUpdate(cmbBoxValue, TD, False, False)
+            Utils.StringUpdate(cmbBoxValue, TD, False, False)
         End If
 
         ' Starting at 1 keeps column 0 always visible; only columns whose caption matches the
@@ -244,7 +244,7 @@ Partial Friend Class ctlExperiment
 
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
 
@@ -282,7 +282,7 @@ Partial Friend Class ctlExperiment
             ' or typing can act.
             If ProcessExcludeItem() = False Then
                 e.Handled = True
-                ABMMsgBox("Enabled only when the row has been marked as excluded")
+                Utils.ABMMsgBox("Enabled only when the row has been marked as excluded")
                 Exit Sub
             End If
             If e.KeyCode = Keys.Enter Then
@@ -312,7 +312,7 @@ Partial Friend Class ctlExperiment
 
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
 
     End Sub
@@ -412,7 +412,7 @@ Partial Friend Class ctlExperiment
             End If
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
 
@@ -508,7 +508,7 @@ Partial Friend Class ctlExperiment
             ControlContext.Reinit.value = True
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
 
@@ -553,7 +553,7 @@ Partial Friend Class ctlExperiment
             SetCellStyleOfGrid(grid)
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
     Private Sub UpdatingTheOtherColumn(ByVal strMeasurementcbo As String, ByVal strOldMeasurementcbo As String, ByVal strOldColumnName As String, _
@@ -583,7 +583,7 @@ Partial Friend Class ctlExperiment
             SetCellStyleOfGrid(grdMeasurements)
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
 
@@ -633,7 +633,7 @@ Partial Friend Class ctlExperiment
             CreateNewMeasurementSet()
         Catch ex As Exception
             Dim err As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & err)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & err)
         End Try
     End Sub
 

@@ -115,7 +115,7 @@ Partial Friend Class ctlFittingCase
 
             ' The model combo and the grids are filled before the model is read back, so the
             ' fitting option check below sees the resolved values.
-            InitialiseCombo(cmbReactionModel, Route, ttToolTip)
+            Utils.InitialiseCombo(cmbReactionModel, Route, ttToolTip)
 
             PopulateExperimentsTable()
             PopulateParameterEstimatesTable()
@@ -142,7 +142,7 @@ Partial Friend Class ctlFittingCase
                 EnableNonCustomFittingOptions(True)
             End If
 
-            InitialiseRadio(grpFittingOptions, Route, ttToolTip)
+            Utils.InitialiseRadio(grpFittingOptions, Route, ttToolTip)
             InitialiseFittingResults()
 
             'At a bare minimum the bullets cannot be out of date.
@@ -171,11 +171,11 @@ Partial Friend Class ctlFittingCase
         Catch ex As System.Runtime.InteropServices.COMException
             Dim Message As String = ex.Message & vbNewLine &
                 ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("COM exception: " & vbNewLine & Message)
         Catch ex As System.Exception
             Dim Message As String = ex.Message & vbNewLine &
                 ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
         End Try
         isInitialising = False
     End Sub
@@ -216,10 +216,10 @@ Partial Friend Class ctlFittingCase
 
         Catch ex As System.Runtime.InteropServices.COMException
             Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("COM exception: " & vbNewLine & Message)
         Catch ex As System.Exception
             Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
         End Try
     End Sub
 
@@ -317,10 +317,10 @@ Partial Friend Class ctlFittingCase
             grd.IsInitialising = False
         Catch ex As System.Runtime.InteropServices.COMException
             Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("COM exception: " & vbNewLine & Message)
         Catch ex As System.Exception
             Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
         End Try
     End Sub
 
@@ -384,10 +384,10 @@ Partial Friend Class ctlFittingCase
                 Me.Validate()
             Catch ex As System.Runtime.InteropServices.COMException
                 Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-                ABMMsgBox("COM exception: " & vbNewLine & Message)
+                Utils.ABMMsgBox("COM exception: " & vbNewLine & Message)
             Catch ex As System.Exception
                 Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-                ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
+                Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
             End Try
         End If
     End Sub

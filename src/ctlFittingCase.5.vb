@@ -11,7 +11,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
                 ' Order matters here: the new model is stored first, then PopulateAvailableVars
                 ' runs for this case index, and only then are the parameter lists and estimates
                 ' table rebuilt.
-                StringUpdate(cmbReactionModel, Route, False, False)
+                Utils.StringUpdate(cmbReactionModel, Route, False, False)
 
                 'Changing reaction modesl should change fitting category
                 ControlContext.Application.Simulation.Flowsheet.InvokeLibraryScript(BSTop.LibraryName, "PopulateAvailableVars", MyBase.Index)
@@ -39,12 +39,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
             Catch ex As System.Runtime.InteropServices.COMException
                 Dim s As String
                 s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-                ABMMsgBox("COM exception: " & vbCrLf & s)
+                Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
             Catch ex As Exception
                 Dim s As String
                 s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-                ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+                Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
             End Try
 
         End If
@@ -103,7 +103,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
     Private Sub UpdateFittingOption(ByVal rb As RadioButton)
         If rb.Checked Then
             SwitchFittingOption(rb.Tag)
-            If Not isInitialising Then StringUpdate(grpFittingOptions, Route, False, False)
+            If Not isInitialising Then Utils.StringUpdate(grpFittingOptions, Route, False, False)
         End If
     End Sub
 
@@ -135,7 +135,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 
@@ -148,12 +148,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As System.Runtime.InteropServices.COMException
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 
@@ -180,12 +180,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As System.Runtime.InteropServices.COMException
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 
@@ -215,7 +215,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
                     s = Me.ControlContext.Resolve(Route & ".LegalityMessage").value
                     ' The length is used as a Boolean, so an empty or blank legality message shows
                     ' no box, and the status still becomes Failed.
-                    If s.Trim.Length Then ABMMsgBox(s)
+                    If s.Trim.Length Then Utils.ABMMsgBox(s)
                     SetStatus("Failed")
                 End If
 
@@ -259,7 +259,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
                 'DataTable 
                 GetAllDataTableForAllExperiment()
 
-                InitialiseComboFromSet(cmbExperiment, Route, ttToolTip)
+                Utils.InitialiseComboFromSet(cmbExperiment, Route, ttToolTip)
                 PopulateEstimatedParamTable()
                 InitialisegrdCorrelation()
 
@@ -270,7 +270,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
             Catch ex As Exception
                 Dim s As String
                 s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-                ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+                Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
             End Try
         End If
     End Sub
@@ -299,12 +299,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As System.Runtime.InteropServices.COMException
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
 
     End Sub
@@ -347,12 +347,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As System.Runtime.InteropServices.COMException
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 
@@ -383,12 +383,12 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
         Catch ex As System.Runtime.InteropServices.COMException
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & s)
 
         Catch ex As Exception
             Dim s As String
             s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 

@@ -25,16 +25,16 @@ Partial Class ctlFittingCase
             ' Kept ahead of the combo refill, since refilling cmbMeasurement can change its
             ' selection and so run cmbMeasurement_SelectedValueChanged for this experiment.
             Call SetMeasurementColumnsForExperiment(experimentName)
-            InitialiseComboFromSet(cmbMeasurement, strRoute, ttToolTip)
+            Utils.InitialiseComboFromSet(cmbMeasurement, strRoute, ttToolTip)
 
         Catch excep As COMException
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & strMessage)
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -66,7 +66,7 @@ Partial Class ctlFittingCase
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -133,7 +133,7 @@ Partial Class ctlFittingCase
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -189,11 +189,11 @@ Partial Class ctlFittingCase
         Catch excep As COMException
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & strMessage)
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -287,11 +287,11 @@ Partial Class ctlFittingCase
         Catch excep As COMException
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & strMessage)
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -349,11 +349,11 @@ Partial Class ctlFittingCase
         Catch excep As COMException
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & strMessage)
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 
@@ -381,11 +381,11 @@ Partial Class ctlFittingCase
         Catch excep As COMException
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("COM exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("COM exception: " & vbCrLf & strMessage)
         Catch excep As Exception
             Dim strMessage As String
             strMessage = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & strMessage)
         End Try
     End Sub
 

@@ -46,7 +46,7 @@ Partial Class ctlInternalSection
                 ' below falls back to the upper limit, so a reset always gives the widest range.
                 ' Only values above the upper limit are caught here.
                 If anObject.Value > anObject.Upper Then anObject.Value = anObject.Lower
-                InitialiseNud(nudStartStage, Route, Nothing)
+                Utils.InitialiseNud(nudStartStage, Route, Nothing)
             End With
 
             With nudEndStage
@@ -54,7 +54,7 @@ Partial Class ctlInternalSection
                 .Minimum = anObject.Lower
                 .Maximum = anObject.Upper
                 If anObject.Value > anObject.Upper Then anObject.Value = anObject.Upper
-                InitialiseNud(nudEndStage, Route, Nothing)
+                Utils.InitialiseNud(nudEndStage, Route, Nothing)
             End With
 
             ' The packing and tray objects must exist before LoadTabPages, because
@@ -76,8 +76,8 @@ Partial Class ctlInternalSection
 
             ' The section type has to be loaded before InitialiseFlooding, which switches on
             ' cboSectionType.Text.
-            InitialiseCombo(cboSectionType, Route, Nothing)
-            InitialiseRadio(fraVPackHeight, Route, Nothing)
+            Utils.InitialiseCombo(cboSectionType, Route, Nothing)
+            Utils.InitialiseRadio(fraVPackHeight, Route, Nothing)
 
             LoadTabPages()
             InitialiseFlooding()
@@ -127,24 +127,24 @@ Partial Class ctlInternalSection
     End Sub
 
     Private Sub InitialiseFlooding()
-        InitialiseCheckBoxYesNo(chkFlooding, Route)
-        InitialiseText(txtFloodFoamFactor, Route, Nothing)
+        Utils.InitialiseCheckBoxYesNo(chkFlooding, Route)
+        Utils.InitialiseText(txtFloodFoamFactor, Route, Nothing)
         ' The one flood-method combo is shared by both section types. Its Tag is switched before
         ' InitialiseCombo so it binds to the tray or packing parameter. "Tray" and "Packing" are
         ' matched exactly, and any other text hides the page.
         Select Case cboSectionType.Text
             Case "Tray"
                 Me.cmbFloodCalcMethod.Tag = "Tray_flood_calc_meth"
-                InitialiseCombo(Me.cmbFloodCalcMethod, Route, Nothing)
-                InitialiseText(txtFloodHoleD, Route, Nothing)
-                InitialiseUnitsCombo(Me.cmbFloodHoleDUOM, Route)
-                InitialiseText(txtFloodPctEscapeArea, Route, Nothing)
+                Utils.InitialiseCombo(Me.cmbFloodCalcMethod, Route, Nothing)
+                Utils.InitialiseText(txtFloodHoleD, Route, Nothing)
+                Utils.InitialiseUnitsCombo(Me.cmbFloodHoleDUOM, Route)
+                Utils.InitialiseText(txtFloodPctEscapeArea, Route, Nothing)
                 tpgFlooding.Text = "Tray Flooding"
                 tpgFlooding.Show()
             Case "Packing"
                 Me.cmbFloodCalcMethod.Tag = "Pack_flood_calc_meth"
-                InitialiseCombo(Me.cmbFloodCalcMethod, Route, Nothing)
-                InitialiseText(txtFloodPackFactor, Route, Nothing)
+                Utils.InitialiseCombo(Me.cmbFloodCalcMethod, Route, Nothing)
+                Utils.InitialiseText(txtFloodPackFactor, Route, Nothing)
                 tpgFlooding.Text = "Packing Flooding"
                 tpgFlooding.Show()
             Case Else
@@ -194,7 +194,7 @@ Partial Class ctlInternalSection
         For Each aControl As Control In theFrame.Controls
             If TypeOf aControl Is TextBox Then
                 Try
-                    InitialiseTPSARText(aControl, theRoute)
+                    Utils.InitialiseTPSARText(aControl, theRoute)
                 Catch ex As Exception
                     MessageBox.Show("Error loading in value for: " & aControl.Tag, "TextBox", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -291,9 +291,9 @@ Partial Class ctlInternalSection
                             ' Combos not named above are told apart by name: a name ending in
                             ' "UOM" gets a units list, and any other uses the generic initialiser.
                             If aControl.Name.EndsWith("UOM") Then
-                                InitialiseUnitsCombo(aControl, theRoute)
+                                Utils.InitialiseUnitsCombo(aControl, theRoute)
                             Else
-                                InitialiseCombo(aControl, theRoute)
+                                Utils.InitialiseCombo(aControl, theRoute)
                             End If
                     End Select
                 Catch ex As Exception
@@ -314,7 +314,7 @@ Partial Class ctlInternalSection
                 End Try
             ElseIf TypeOf aControl Is NumericUpDown Then
                 Try
-                    InitialiseNud(aControl, Route)
+                    Utils.InitialiseNud(aControl, Route)
                 Catch ex As Exception
                     MessageBox.Show("Error loading in value for: " & aControl.Tag, "NumericUpDown", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
@@ -324,9 +324,9 @@ Partial Class ctlInternalSection
                     ' the frame has a Tag, the whole frame is bound as one choice, and this
                     ' repeats once per radio button.
                     If theFrame.Tag = "" Then
-                        InitialiseRadioButton(aControl, Route)
+                        Utils.InitialiseRadioButton(aControl, Route)
                     Else
-                        InitialiseRadio(theFrame, Route)
+                        Utils.InitialiseRadio(theFrame, Route)
                     End If
                 Catch ex As Exception
                     MessageBox.Show("Error loading in value for: " & aControl.Tag, "RadioButton", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -473,7 +473,7 @@ Partial Class ctlOperatingSteps
                 If iSub.value <> Value Then
                     iSub = ControlContext.resolve(slT)
                     iSub.value = Value
-                    FlagOpStepsDirty()
+                    Utils.FlagOpStepsDirty()
                 End If
             End If
         End Set
@@ -610,32 +610,32 @@ Partial Class ctlOperatingSteps
 
         ' initialise the controls
         slRoot = ACMAttribute & "(" & DQ & Index & DQ & ")"
-        InitialiseCombo(cmbEndCondition, slRoot, Nothing)
-        InitialiseText(txtDuration, slRoot, Nothing)
-        InitialiseUnitsCombo(cmbDurationUOM, slRoot)
-        InitialiseText(txtMaxDuration, slRoot, Nothing)
-        InitialiseUnitsCombo(cmbMaxDurationUOM, slRoot)
+        Utils.InitialiseCombo(cmbEndCondition, slRoot, Nothing)
+        Utils.InitialiseText(txtDuration, slRoot, Nothing)
+        Utils.InitialiseUnitsCombo(cmbDurationUOM, slRoot)
+        Utils.InitialiseText(txtMaxDuration, slRoot, Nothing)
+        Utils.InitialiseUnitsCombo(cmbMaxDurationUOM, slRoot)
 
-        InitialiseCombo(cmbLocation, slRoot, Nothing)
-        InitialiseText(nudStage, slRoot, Nothing)
+        Utils.InitialiseCombo(cmbLocation, slRoot, Nothing)
+        Utils.InitialiseText(nudStage, slRoot, Nothing)
         ' nstage has limits
         ' update maximum value
         Dim [iN] As Integer = ControlContext.NStage.value
         ' Stage range is 2..NStage-1, e.g. NStage 10 allows stages 2 to 9.
         nudStage.Maximum = [iN] - 1
 
-        InitialiseText(nudReceiver, slRoot, Nothing)
+        Utils.InitialiseText(nudReceiver, slRoot, Nothing)
         ' update maximum value
         [iN] = ControlContext.NDistRecv.value
         ' Receiver range is 1..NDistRecv.
         nudReceiver.Maximum = [iN]
 
-        InitialiseCombo(cmbSideDraw, slRoot, Nothing)
-        InitialiseCombo(cmbVariable, slRoot, Nothing)
-        InitialiseCombo(cmbComponent, slRoot, Nothing)
-        InitialiseCombo(cmbCondition, slRoot, Nothing)
-        InitialiseText(txtValue, slRoot, Nothing)
-        InitialiseUnitsCombo(cmbValueUOM, slRoot)
+        Utils.InitialiseCombo(cmbSideDraw, slRoot, Nothing)
+        Utils.InitialiseCombo(cmbVariable, slRoot, Nothing)
+        Utils.InitialiseCombo(cmbComponent, slRoot, Nothing)
+        Utils.InitialiseCombo(cmbCondition, slRoot, Nothing)
+        Utils.InitialiseText(txtValue, slRoot, Nothing)
+        Utils.InitialiseUnitsCombo(cmbValueUOM, slRoot)
 
         SetLocationOptions()
         SetTriggerOptions()

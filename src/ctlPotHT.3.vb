@@ -31,60 +31,60 @@ Partial Friend Class ctlPotHT
 		End If
 		MyBase.InitialiseFields()
 		
-		InitialiseCombo(cmbHeatingOption, "", Nothing)
-		InitialiseText(txtDuty, "", Nothing)
-    InitialiseUnitsCombo(cmbDutyUOM, "")
-		InitialiseText(txtMassBoilup, "", Nothing)
-    InitialiseUnitsCombo(cmbMassBoilupUOM, "")
-		InitialiseText(txtMoleBoilup, "", Nothing)
-    InitialiseUnitsCombo(cmbMoleBoilupUOM, "")
-		InitialiseText(txtHeatingTemperature, "", Nothing)
-    InitialiseUnitsCombo(cmbHeatingTemperatureUOM, "")
+		Utils.InitialiseCombo(cmbHeatingOption, "", Nothing)
+		Utils.InitialiseText(txtDuty, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbDutyUOM, "")
+		Utils.InitialiseText(txtMassBoilup, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbMassBoilupUOM, "")
+		Utils.InitialiseText(txtMoleBoilup, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbMoleBoilupUOM, "")
+		Utils.InitialiseText(txtHeatingTemperature, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbHeatingTemperatureUOM, "")
 		
-		InitialiseText(txtMedMassFlow, "", Nothing)
-    InitialiseUnitsCombo(cmbMedMassFlowUOM, "")
+		Utils.InitialiseText(txtMedMassFlow, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbMedMassFlowUOM, "")
 		
 		' For ExtHX the coefficient group is hidden, yet the overall coefficient field is still
 		' loaded.
 		If eType <> EquipmentType.ExtHX Then
-			InitialiseRadio(grpHeatTransferCoefficient, "", Nothing)
-			InitialiseText(txtHeatingCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatingCoefficientUOM, "")
-			InitialiseText(txtHeatTransferCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
+			Utils.InitialiseRadio(grpHeatTransferCoefficient, "", Nothing)
+			Utils.InitialiseText(txtHeatingCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatingCoefficientUOM, "")
+			Utils.InitialiseText(txtHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
 		Else
 			grpHeatTransferCoefficient.Visible = False
-			InitialiseText(txtHeatTransferCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
+			Utils.InitialiseText(txtHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
 		End If
 		
-		InitialiseText(txtInletMedT, "", Nothing)
-    InitialiseUnitsCombo(cmbInletMedTUOM, "")
-    InitialiseText(txtMedMassFlow, "", Nothing)
-    InitialiseUnitsCombo(cmbMedMassFlowUOM, "")
-    InitialiseText(txtMedSpHtCap, "", Nothing)
-    InitialiseUnitsCombo(cmbMedSpHtCapUOM, "")
+		Utils.InitialiseText(txtInletMedT, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbInletMedTUOM, "")
+    Utils.InitialiseText(txtMedMassFlow, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbMedMassFlowUOM, "")
+    Utils.InitialiseText(txtMedSpHtCap, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbMedSpHtCapUOM, "")
 		
-		InitialiseRadio(grpThermalFluidProperties, "", Nothing)
+		Utils.InitialiseRadio(grpThermalFluidProperties, "", Nothing)
 		InitialiseThermalFluidSet(cmbSelectThermalFluid)
     If eType <> EquipmentType.ExtHX Then
-      InitialiseText(txtDensity, "", Nothing)
-      InitialiseUnitsCombo(cmbDensityUOM, "")
-      InitialiseText(txtThermalViscosity, "", Nothing)
-      InitialiseUnitsCombo(cmbThermalViscosityUOM, "")
-      InitialiseText(txtThermalConductivity, "", Nothing)
-      InitialiseUnitsCombo(cmbThermalConductivityUOM, "")
+      Utils.InitialiseText(txtDensity, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbDensityUOM, "")
+      Utils.InitialiseText(txtThermalViscosity, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbThermalViscosityUOM, "")
+      Utils.InitialiseText(txtThermalConductivity, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbThermalConductivityUOM, "")
 
-      InitialiseText(txtFixedFilmHeatTransferCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbFixedFilmHeatTransferCoefficientUOM, "")
-      InitialiseText(txtNusseltDiameterDn, "", Nothing)
-      InitialiseUnitsCombo(cmbNusseltDiameterDnUOM, "")
-      InitialiseText(txtHydraulicDiameterDh, "", Nothing)
-      InitialiseUnitsCombo(cmbHydraulicDiameterDhUOM, "")
-      InitialiseText(txtCoefficientf, "", Nothing)
-      InitialiseText(txtReynoldsExponentA, "", Nothing)
-      InitialiseText(txtPrandtlExponentB, "", Nothing)
-      InitialiseText(txtViscosityExponentC, "", Nothing)
+      Utils.InitialiseText(txtFixedFilmHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbFixedFilmHeatTransferCoefficientUOM, "")
+      Utils.InitialiseText(txtNusseltDiameterDn, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbNusseltDiameterDnUOM, "")
+      Utils.InitialiseText(txtHydraulicDiameterDh, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHydraulicDiameterDhUOM, "")
+      Utils.InitialiseText(txtCoefficientf, "", Nothing)
+      Utils.InitialiseText(txtReynoldsExponentA, "", Nothing)
+      Utils.InitialiseText(txtPrandtlExponentB, "", Nothing)
+      Utils.InitialiseText(txtViscosityExponentC, "", Nothing)
     Else
       ' ExtHX shows no fluid property fields, and the Sieder-Tate fields are not loaded for it
       ' either.
@@ -100,34 +100,34 @@ Partial Friend Class ctlPotHT
     End If
 	
 		If eType <> EquipmentType.ExtHX Then
-      InitialiseRadio(grpHeatTransferCoefficient, "", Nothing)
-      InitialiseText(txtHeatingCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatingCoefficientUOM, "")
-      InitialiseText(txtHeatTransferCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
+      Utils.InitialiseRadio(grpHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseText(txtHeatingCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatingCoefficientUOM, "")
+      Utils.InitialiseText(txtHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
     Else
       grpHeatTransferCoefficient.Visible = False
-      InitialiseText(txtHeatTransferCoefficient, "", Nothing)
-      InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
+      Utils.InitialiseText(txtHeatTransferCoefficient, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbHeatTransferCoefficientUOM, "")
     End If
 		
     ' Steam supply and limit fields apply only when heating.
     If isHeating Then
-      InitialiseCombo(cmbSteamSpec, "", Nothing)
-      InitialiseText(txtSteamP, "", Nothing)
-      InitialiseUnitsCombo(cmbSteamPUOM, "")
-      InitialiseText(txtSteamT, "", Nothing)
-      InitialiseUnitsCombo(cmbSteamTUOM, "")
-      InitialiseCombo(cmbSteamLimit, "", Nothing)
-      InitialiseText(txtSteamMassFlow, "", Nothing)
-      InitialiseUnitsCombo(cmbSteamMassFlowUOM, "")
-      InitialiseText(txtMaxDuty, "", Nothing)
-      InitialiseUnitsCombo(cmbMaxDutyUOM, "")
+      Utils.InitialiseCombo(cmbSteamSpec, "", Nothing)
+      Utils.InitialiseText(txtSteamP, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbSteamPUOM, "")
+      Utils.InitialiseText(txtSteamT, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbSteamTUOM, "")
+      Utils.InitialiseCombo(cmbSteamLimit, "", Nothing)
+      Utils.InitialiseText(txtSteamMassFlow, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbSteamMassFlowUOM, "")
+      Utils.InitialiseText(txtMaxDuty, "", Nothing)
+      Utils.InitialiseUnitsCombo(cmbMaxDutyUOM, "")
     End If
 
     ' The vapour fraction field applies only to the external exchanger.
     If eType = EquipmentType.ExtHX Then
-      InitialiseText(txtExtHXFracVap, "", Nothing)
+      Utils.InitialiseText(txtExtHXFracVap, "", Nothing)
     End If
 
 		' This reads rdUseOpt after the radio groups have been loaded above. For ExtHX the film
@@ -194,7 +194,7 @@ Partial Friend Class ctlPotHT
 		Catch ex As Exception
 			Dim msgstr As String
 			msgstr = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " & vbNewLine & msgstr)
+			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & msgstr)
 			theCombo.Focus()
 			
 		End Try
@@ -217,16 +217,16 @@ Partial Friend Class ctlPotHT
       grpSiederTate.Enabled = True
     End If
 		
-    InitialiseText(txtFixedFilmHeatTransferCoefficient, "", Nothing)
-    InitialiseUnitsCombo(cmbFixedFilmHeatTransferCoefficientUOM, "")
-    InitialiseText(txtNusseltDiameterDn, "", Nothing)
-    InitialiseUnitsCombo(cmbNusseltDiameterDnUOM, "")
-    InitialiseText(txtHydraulicDiameterDh, "", Nothing)
-    InitialiseUnitsCombo(cmbHydraulicDiameterDhUOM, "")
-    InitialiseText(txtCoefficientf, "", Nothing)
-    InitialiseText(txtReynoldsExponentA, "", Nothing)
-    InitialiseText(txtPrandtlExponentB, "", Nothing)
-    InitialiseText(txtViscosityExponentC, "", Nothing)
+    Utils.InitialiseText(txtFixedFilmHeatTransferCoefficient, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbFixedFilmHeatTransferCoefficientUOM, "")
+    Utils.InitialiseText(txtNusseltDiameterDn, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbNusseltDiameterDnUOM, "")
+    Utils.InitialiseText(txtHydraulicDiameterDh, "", Nothing)
+    Utils.InitialiseUnitsCombo(cmbHydraulicDiameterDhUOM, "")
+    Utils.InitialiseText(txtCoefficientf, "", Nothing)
+    Utils.InitialiseText(txtReynoldsExponentA, "", Nothing)
+    Utils.InitialiseText(txtPrandtlExponentB, "", Nothing)
+    Utils.InitialiseText(txtViscosityExponentC, "", Nothing)
 		
     ' Runs after the fields are loaded so it acts on the stored values.
     HandleFilmHTCOptionChange()

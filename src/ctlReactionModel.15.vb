@@ -74,7 +74,7 @@ Partial Friend Class ctlReactionModel
 
         Catch ex As Exception
             Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
         End Try
     End Function
 
@@ -102,12 +102,12 @@ Partial Friend Class ctlReactionModel
         Catch exCOM As System.Runtime.InteropServices.COMException
 
             Dim strMsg As String = exCOM.Message & vbNewLine & exCOM.Source & vbNewLine & exCOM.StackTrace
-            ABMMsgBox("COM exception: " & vbNewLine & strMsg)
+            Utils.ABMMsgBox("COM exception: " & vbNewLine & strMsg)
 
         Catch ex As Exception
 
             Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
         End Try
     End Sub
 
@@ -126,7 +126,7 @@ Partial Friend Class ctlReactionModel
         ' InitialiseUnitsCombo must resolve Units against this control's context, so the shared
         ' Utils context is switched for the call and then set back to the top-level one.
         Utils.ControlContext = ControlContext
-        Call InitialiseUnitsCombo(cmbTRefUOM, Units)
+        Call Utils.InitialiseUnitsCombo(cmbTRefUOM, Units)
         Utils.ControlContext = BSTop.ControlContext
         ' The combo is filled before its text is set, so the shown unit matches the one the value
         ' was read in.
@@ -136,7 +136,7 @@ Partial Friend Class ctlReactionModel
         Str = oDH.DHRxnRef.units
         txtdHRxn.Text = FormatValue(oDH.dHRxnRef.Value(Str))
         Utils.ControlContext = ControlContext
-        Call InitialiseUnitsCombo(cmbdHRxnUOM, Units)
+        Call Utils.InitialiseUnitsCombo(cmbdHRxnUOM, Units)
         Utils.ControlContext = BSTop.ControlContext
         cmbdHRxnUOM.Text = Str
     End Sub
@@ -171,12 +171,12 @@ Partial Friend Class ctlReactionModel
         Catch exCOM As System.Runtime.InteropServices.COMException
 			
 			Dim strMsg As String = exCOM.Message & vbNewLine & exCOM.Source & vbNewLine & exCOM.StackTrace
-			ABMMsgBox("COM exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("COM exception: " & vbNewLine & strMsg)
 			
 		Catch ex As Exception
 			
 			Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
 		End Try
 	End Sub
 
@@ -209,12 +209,12 @@ Partial Friend Class ctlReactionModel
 		Catch exCOM As System.Runtime.InteropServices.COMException
 			
 			Dim strMsg As String = exCOM.Message & vbNewLine & exCOM.Source & vbNewLine & exCOM.StackTrace
-			ABMMsgBox("COM exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("COM exception: " & vbNewLine & strMsg)
 			
 		Catch ex As Exception
 			
 			Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
 		End Try
     End Sub
 
@@ -297,10 +297,10 @@ Partial Friend Class ctlReactionModel
 			isInitialising = False
 		Catch exCOM As System.Runtime.InteropServices.COMException
 			Dim strMsg As String = exCOM.Message & vbNewLine & exCOM.Source & vbNewLine & exCOM.StackTrace
-			ABMMsgBox("COM exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("COM exception: " & vbNewLine & strMsg)
 		Catch ex As Exception
 			Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
 		End Try
 	End Sub
 
@@ -314,10 +314,10 @@ Partial Friend Class ctlReactionModel
 			IsACMUpToDate = False
 		Catch exCOM As System.Runtime.InteropServices.COMException
 			Dim strMsg As String = exCOM.Message & vbNewLine & exCOM.Source & vbNewLine & exCOM.StackTrace
-			ABMMsgBox("COM exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("COM exception: " & vbNewLine & strMsg)
 		Catch ex As Exception
 			Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
 		End Try
 	End Sub
 
@@ -368,13 +368,13 @@ Partial Friend Class ctlReactionModel
             Dim oldvalue As String = e.Cell.OriginalValue.ToString
             ' A blank name is accepted only when the cell was already empty.
             If newvalue.Trim = "" And oldvalue <> "" Then
-                ABMMsgBox("Activity name must be specified.")
+                Utils.ABMMsgBox("Activity name must be specified.")
                 e.Cancel = True
                 Exit Sub
             End If
             ' This check does not exit, so the character check below still runs on the same value.
             If CheckActiveActivity(newvalue) And newvalue <> oldvalue Then
-                ABMMsgBox("Validation error:" & vbNewLine & newvalue & " has been used, can not be renamed.")
+                Utils.ABMMsgBox("Validation error:" & vbNewLine & newvalue & " has been used, can not be renamed.")
                 e.Cancel = True
             End If
 

@@ -45,7 +45,7 @@ Partial Friend Class ctlReactionModel
                 End If
                 actCol = Nothing
             Catch ex As Exception
-                ABMMsgBox(ex.StackTrace)
+                Utils.ABMMsgBox(ex.StackTrace)
             End Try
         Next
 
@@ -105,7 +105,7 @@ Partial Friend Class ctlReactionModel
                 bdblErr = Double.TryParse(e.Cell.Text, iVal)
                 bIntErr = bIntErr Or bdblErr
                 If bIntErr = False Then
-                    ABMMsgBox(e.Cell.Column.Header.Caption & " must be specified as a number")
+                    Utils.ABMMsgBox(e.Cell.Column.Header.Caption & " must be specified as a number")
                     e.Cell.CancelUpdate()
                     Exit Sub
                 End If
@@ -130,7 +130,7 @@ Partial Friend Class ctlReactionModel
 		Catch ex As Exception
 			Dim s As String
 			s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
-            ABMMsgBox("Unhandled exception: " & vbCrLf & s)
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
 		End Try
 		
 	End Sub
@@ -328,7 +328,7 @@ Partial Friend Class ctlReactionModel
                 ' If the selection includes the label column or the trailing blank column, the
                 ' whole delete is refused.
                 If c.Column.Index = 0 Or c.Column.Index = iLastColumnIndex Then
-                    ABMMsgBox("The column cannot be deleted.")
+                    Utils.ABMMsgBox("The column cannot be deleted.")
                     Exit Sub
                 End If
             End While
@@ -337,7 +337,7 @@ Partial Friend Class ctlReactionModel
             sAct = TableActCls.Rows(0)(iCol)
             ' An activity that any reaction still uses is kept.
             If CheckActiveActivity(sAct) Then
-                ABMMsgBox(sAct & " cannot be deleted. It has been used for a reaction.")
+                Utils.ABMMsgBox(sAct & " cannot be deleted. It has been used for a reaction.")
             Else
                 TableActCls.Columns.RemoveAt(iCol)
                 ' Rewrites the model from the columns that remain.
@@ -602,7 +602,7 @@ Partial Friend Class ctlReactionModel
             ' cancelled.
             If CheckRxnActivity(sRxnName, sNewActivity) Then
                 sRet = sNewActivity & " has been used for this reaction"
-                ABMMsgBox(sRet)
+                Utils.ABMMsgBox(sRet)
                 e.Cell.CancelUpdate()
                 Exit Sub
             End If
@@ -668,7 +668,7 @@ Partial Friend Class ctlReactionModel
                 c = enumerator.Current
 
                 If c.Column.Index = 0 Or c.Column.Index = iLastColumnIndex Then
-                    ABMMsgBox("The column cannot be deleted.")
+                    Utils.ABMMsgBox("The column cannot be deleted.")
                     Exit Sub
                 End If
 

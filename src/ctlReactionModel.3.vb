@@ -60,10 +60,10 @@ Partial Friend Class ctlReactionModel
 			isInitialising = False
 		Catch ex As System.Runtime.InteropServices.COMException
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("COM exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("COM exception: " + vbNewLine + errMsg)
 		Catch ex As System.Exception
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
 		End Try
 	End Sub
 	''' <summary>
@@ -142,10 +142,10 @@ Partial Friend Class ctlReactionModel
 
 		Catch ex As System.Runtime.InteropServices.COMException
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("COM exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("COM exception: " + vbNewLine + errMsg)
 		Catch ex As System.Exception
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
         End Try
     End Sub
 	Overrides Sub Delete()
@@ -159,13 +159,13 @@ Partial Friend Class ctlReactionModel
 			' The script runs before the model is removed, and if it throws, RemoveReactionModel
 			' is skipped.
 			ControlContext.Application.Simulation.Flowsheet.InvokeLibraryScript(BSTop.LibraryName, "UpdateRxnModelsSet", ReactionModelName)
-			RemoveReactionModel(ReactionModelName)
+			Utils.RemoveReactionModel(ReactionModelName)
 		Catch ex As System.Runtime.InteropServices.COMException
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("COM exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("COM exception: " + vbNewLine + errMsg)
 		Catch ex As System.Exception
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
 		End Try
 	End Sub
 #End Region
@@ -203,10 +203,10 @@ Partial Friend Class ctlReactionModel
 			End If
 		Catch ex As System.Runtime.InteropServices.COMException
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("COM exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("COM exception: " + vbNewLine + errMsg)
 		Catch ex As System.Exception
 			Dim errMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
-			ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
+			Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + errMsg)
 		End Try
 	End Sub
 	Public Sub CheckAndReInitializeFields()

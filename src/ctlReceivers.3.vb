@@ -31,16 +31,16 @@ Partial Friend Class ctlReceivers
                     tabReceivers.TabPages.Add(tpgSideDraws)
                 End If
 
-                InitialiseText(nudNReceivers, "", Nothing)
-                InitialiseText(nudLiquidReceiver, "", Nothing)
-                InitialiseText(nudLiquid1Receiver, "", Nothing)
-                InitialiseText(nudLiquid2Receiver, "", Nothing)
-                InitialiseText(nudVaporReceiver, "", Nothing)
-                InitialiseText(nudRefluxDumpReceiver, "", Nothing)
-                InitialiseText(nudL1RefluxDumpReceiver, "", Nothing)
-                InitialiseText(nudL2RefluxDumpReceiver, "", Nothing)
+                Utils.InitialiseText(nudNReceivers, "", Nothing)
+                Utils.InitialiseText(nudLiquidReceiver, "", Nothing)
+                Utils.InitialiseText(nudLiquid1Receiver, "", Nothing)
+                Utils.InitialiseText(nudLiquid2Receiver, "", Nothing)
+                Utils.InitialiseText(nudVaporReceiver, "", Nothing)
+                Utils.InitialiseText(nudRefluxDumpReceiver, "", Nothing)
+                Utils.InitialiseText(nudL1RefluxDumpReceiver, "", Nothing)
+                Utils.InitialiseText(nudL2RefluxDumpReceiver, "", Nothing)
 
-                InitialiseCheckBoxYesNo(chkRefluxDumpPresent, "")
+                Utils.InitialiseCheckBoxYesNo(chkRefluxDumpPresent, "")
 
                 ' IsMatch finds "Yes" anywhere in the value, not only as the whole value.
                 If System.Text.RegularExpressions.Regex.IsMatch(ControlContext.RefluxDrum.value, "Yes") Then
@@ -246,10 +246,10 @@ Partial Friend Class ctlReceivers
     End Sub
 
     Private Sub InitialiseCondenser2()
-        InitialiseText(nudLiquidReceiver2, "", Nothing)
-        InitialiseText(nudLiquid1receiver2, "", Nothing)
-        InitialiseText(nudLiquid2Receiver2, "", Nothing)
-        InitialiseText(nudVaporReceiver2, "", Nothing)
+        Utils.InitialiseText(nudLiquidReceiver2, "", Nothing)
+        Utils.InitialiseText(nudLiquid1receiver2, "", Nothing)
+        Utils.InitialiseText(nudLiquid2Receiver2, "", Nothing)
+        Utils.InitialiseText(nudVaporReceiver2, "", Nothing)
     End Sub
 
     Private Sub InitialiseSideDraws()

@@ -1,0 +1,3 @@
+' Placeholder until the stand-in is written.
+Friend Module PlaceholderACMHost
+End Module
