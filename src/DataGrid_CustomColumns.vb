@@ -278,3 +278,141 @@ Friend Class DataGridDefaultValEventArgs
     End Property
 
 End Class
+
+''' <summary>
+''' DataGrid column edited through a drop-down list. The list is ColumnComboBox, which the owner
+''' fills; it is laid over the cell while the cell is edited and a chosen item is written straight
+''' to the row.
+''' </summary>
+Friend Class DataGridComboBoxColumn
+    Inherits DataGridTextBoxColumn
+
+    Public WithEvents ColumnComboBox As NoKeyUpCombo
+
+    Private _source As CurrencyManager
+    Private _rowNum As Integer
+    ' True while Edit loads the cell's value into the combo, so that load is not written back.
+    Private _isLoading As Boolean
+
+    Public Sub New()
+        ColumnComboBox = New NoKeyUpCombo
+        ColumnComboBox.Visible = False
+    End Sub
+
+    Protected Overrides Sub Edit(ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal bounds As System.Drawing.Rectangle, ByVal readOnly1 As Boolean, ByVal instantText As String, ByVal cellIsVisible As Boolean)
+
+        MyBase.Edit(source, rowNum, bounds, readOnly1, instantText, cellIsVisible)
+        If readOnly1 Or Me.ReadOnly Or Not cellIsVisible Then Exit Sub
+
+        _rowNum = rowNum
+        _source = source
+
+        ' The combo takes the text box's place, width and position.
+        _isLoading = True
+        ColumnComboBox.Parent = TextBox.Parent
+        ColumnComboBox.Location = TextBox.Location
+        ColumnComboBox.Width = TextBox.Width
+        Dim current As String = TextBox.Text
+        If ColumnComboBox.DropDownStyle = ComboBoxStyle.DropDownList Then
+            ColumnComboBox.SelectedIndex = ColumnComboBox.Items.IndexOf(current)
+        Else
+            ColumnComboBox.Text = current
+        End If
+        _isLoading = False
+
+        TextBox.Visible = False
+        ColumnComboBox.Visible = True
+        ColumnComboBox.BringToFront()
+        ColumnComboBox.Focus()
+    End Sub
+
+    Protected Overrides Function Commit(ByVal dataSource As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer) As Boolean
+        If ColumnComboBox.Visible Then
+            ColumnComboBox.Hide()
+            If ColumnComboBox.Text <> TextBox.Text Then
+                SetColumnValueAtRow(dataSource, rowNum, ColumnComboBox.Text)
+            End If
+        End If
+        Return MyBase.Commit(dataSource, rowNum)
+    End Function
+
+    Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        ColumnComboBox.Hide()
+        MyBase.Abort(rowNum)
+    End Sub
+
+    ''' <summary>
+    ''' A chosen item goes to the row at once (NoKeyUpCombo hides itself on the same change).
+    ''' </summary>
+    Private Sub ColumnComboBox_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnComboBox.SelectionChangeCommitted
+        If _isLoading OrElse _source Is Nothing OrElse ColumnComboBox.SelectedItem Is Nothing Then Exit Sub
+        Dim chosen As String = ColumnComboBox.SelectedItem.ToString()
+        SetColumnValueAtRow(_source, _rowNum, chosen)
+        TextBox.Text = chosen
+        ColumnStartedEditing(ColumnComboBox)
+        Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Text typed into an editable combo is written when the combo loses focus.
+    ''' </summary>
+    Private Sub ColumnComboBox_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles ColumnComboBox.Leave
+        If ColumnComboBox.Visible AndAlso _source IsNot Nothing AndAlso ColumnComboBox.Text <> TextBox.Text Then
+            SetColumnValueAtRow(_source, _rowNum, ColumnComboBox.Text)
+            TextBox.Text = ColumnComboBox.Text
+            Invalidate()
+        End If
+        ColumnComboBox.Hide()
+    End Sub
+End Class
+
+''' <summary>
+''' Combo column whose cells show grey while they hold the model's default value; the owner answers
+''' CheckCellIsDefault for each painted cell, as for DataGridHasDefaultTextBoxColumn.
+''' </summary>
+Friend Class DataGridComboBoxColumnWithDefault
+    Inherits DataGridComboBoxColumn
+
+    Public Event CheckCellIsDefault As DataGridHasDefaultTextBoxColumn.DefaultCellEventHandler
+
+    Private col As Integer
+
+    Public Sub New(ByVal column As Integer)
+        col = column
+    End Sub
+
+    Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
+        If Me.DataGridTableStyle.DataGrid.Enabled Then
+            Dim DefaultValueArgs As New DataGridDefaultValEventArgs(rowNum, col, True)
+            RaiseEvent CheckCellIsDefault(Me, DefaultValueArgs)
+            If DefaultValueArgs.IsDefault Then
+                foreBrush = Brushes.Gray
+            Else
+                foreBrush = Brushes.Black
+            End If
+        End If
+        MyBase.Paint(g, bounds, source, rowNum, backBrush, foreBrush, alignToRight)
+    End Sub
+End Class
+
+''' <summary>
+''' Unit column of the Downcomers table (rows are ctlInternalSection.DowncomerInfo objects). The
+''' row's UOM property checks the unit and raises Refresh, so the column only edits.
+''' </summary>
+Friend Class DataGridComboBoxColumnTPSAR
+    Inherits DataGridComboBoxColumn
+End Class
+
+''' <summary>
+''' Value column of the Downcomers table. The row's setter may refuse or reformat the text, so the
+''' cell is repainted from the row after every commit.
+''' </summary>
+Friend Class DataGridTextBoxColumnTPSAR
+    Inherits DataGridTextBoxColumn
+
+    Protected Overrides Function Commit(ByVal dataSource As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer) As Boolean
+        Dim result As Boolean = MyBase.Commit(dataSource, rowNum)
+        Invalidate()
+        Return result
+    End Function
+End Class

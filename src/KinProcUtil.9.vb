@@ -5,7 +5,6 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 Imports Infragistics.Win
 Imports System.Runtime.Versioning
-Imports infragistics = Infragistics.Win.UltraWinGrid
 
 Partial Public Class KinProcUtil
 

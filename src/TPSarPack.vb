@@ -475,6 +475,16 @@ Public Class TPSARPack
         End Get
     End Property
 
+    ''' <summary>
+    ''' The packing type's catalogue identifier (e.g. "RALU-RING"), which is its PackName; also the
+    ''' default member, so cTPSARPack(-999) reads the current selection's identifier.
+    ''' </summary>
+    Default Public ReadOnly Property PackID(ByVal theIndex As Integer) As String
+        Get
+            Return PackName(theIndex)
+        End Get
+    End Property
+
     Public ReadOnly Property PackData() As PackingData
         Get
             PackData = mvarPackData

@@ -1,5 +1,4 @@
 Imports RenaissanceGlobals.Globals
-Imports System.Windows.Forms
 Imports System.Text.RegularExpressions
 
 Imports Infragistics.Win

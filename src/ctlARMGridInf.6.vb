@@ -5,10 +5,6 @@ Partial Public Class ctlARMGridInf
     Inherits BatchSep.ctlABSForm
 
 #Region " Private Members "
-    Private components As System.ComponentModel.IContainer
-    Friend WithEvents grdGrid As Infragistics.Win.UltraWinGrid.UltraGrid
-    Private WithEvents mTable As DataTable
-    Private isDeleting As Boolean
 #End Region
 
     Private Sub UpdateComponentSet(ByVal theSet)

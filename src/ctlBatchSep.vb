@@ -1337,9 +1337,10 @@ Public Class ctlBatchSep
         Dim hdc As Integer
         Dim ppix, ppiy As Integer
 
-        hdc = GetDC(CType(Me.Handle.ToInt32, Integer))
-        ppix = GetDeviceCaps(hdc, LOGPIXELSX)
-        ppiy = GetDeviceCaps(hdc, LOGPIXELSY)
+        Using g As Graphics = Me.CreateGraphics()
+            ppix = g.DpiX
+            ppiy = g.DpiY
+        End Using
 
         ' 96 dpi is the baseline. For example, 144 dpi gives a scale of 1.5 and 120 dpi gives
         ' 1.25.

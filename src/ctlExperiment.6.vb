@@ -416,9 +416,6 @@ Partial Friend Class ctlExperiment
         End Try
     End Sub
 
-    Private Declare Unicode Sub keybd_event Lib "user32.dll" Alias "keybd_event" _
-    (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, _
-    ByVal dwExtraInfo As Integer)
 
     Public Sub PressKey(ByVal keyCode As Byte)  'capital key avoid mistake to check key
         ' The injected key replays the typed digit into the editor that was just opened, so the

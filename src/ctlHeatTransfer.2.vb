@@ -15,7 +15,6 @@ Imports Infragistics.Win.UltraWinToolbars
 
 Imports CrystallizerGrid
 
-Imports System.EventHandler
 
 
 Imports VB = Microsoft.VisualBasic

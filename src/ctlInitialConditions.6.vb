@@ -234,7 +234,7 @@ Partial Friend Class ctlInitialConditions
             Dim bool As CheckBox = CType(sender, CheckBox)
 
             'update the value
-            Call Utils.BooleanUpdate(bool)
+            Call Utils.BooleanUpdate(bool, False)
 
             'get the value indiating which radio button is selected
             If ControlContext.InitialCond.value = "Total reflux" Then
@@ -326,7 +326,7 @@ Partial Friend Class ctlInitialConditions
             Dim S As String = "SDReceivers(""" & cmbSDReceiver.SelectedItem & """).AddToNextBatchIniCharge"
 
             'update the value
-            Call Utils.BooleanUpdate(bool)
+            Call Utils.BooleanUpdate(bool, False)
 
             'get the value indiating which radio button is selected
             If ControlContext.InitialCond.value = "Total reflux" Then

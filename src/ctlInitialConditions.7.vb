@@ -176,7 +176,7 @@ Partial Friend Class ctlInitialConditions
 
         ' The non-zero composition check runs only in stand-alone mode; otherwise this tab is
         ' always valid.
-        If SourceLibrary.Utilities.IsStandAlone Then
+        If Utilities.IsStandAlone Then
             If Not CheckZeroComposition() Then
                 ErrProvider.SetError(pnlCompositions, "Non-zero composition must be specified for the initial charge.")
                 PVal = False
@@ -352,7 +352,7 @@ Partial Friend Class ctlInitialConditions
                             ' on that first change and only when not stand-alone.
                             If Not ControlContext.ReInit.value Then
                                 ControlContext.ReInit.value = True
-                                If Not SourceLibrary.Utilities.IsStandAlone Then ControlContext.RaiseParameterChanged("ReInit")
+                                If Not Utilities.IsStandAlone Then ControlContext.RaiseParameterChanged("ReInit")
                             End If
                         End If
                     End If

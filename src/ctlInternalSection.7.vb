@@ -1,7 +1,7 @@
 Imports SymbolEditor
 
 Partial Class ctlInternalSection
-    Inherits SymbolEditor.ATNodeControl
+    Inherits ATNodeControl
 
     ''' <summary>
     ''' Fills the packing fields for this section. If a catalogue packing is chosen, each field

@@ -252,7 +252,7 @@ Partial Friend Class ctlInternalSection
     ''' Graphics come from the grid's parent. Because root is late bound, any control with a Parent
     ''' works.
     ''' </summary>
-    Private Function MeasureTextWidth(ByVal value As String, ByVal root) As Integer
+    Private Function MeasureTextWidth(ByVal value As String, ByVal root As Object) As Integer
         Dim f As Font = root.Parent.font
         Dim g As Graphics = root.Parent.CreateGraphics()
 

@@ -654,7 +654,7 @@ Partial Class ctlOperatingSteps
         ' grid.
         grdParms.SetDataBinding(DataSet, "Dummy")
         grdParms.SetDataBinding(DView, "")
-        ResizeGrid(grdParms)
+        Utils.ResizeGrid(grdParms)
 
         InitialiseCombos()
 

@@ -58,7 +58,6 @@ Partial Friend Class ctlOperatingSteps
 		
 	End Sub
 
-    Private WithEvents DataTable As DataTable
     Private Sub InitialiseParameterStyle(ByVal tableName As String)
 
         Dim Index As New DataGridTextBoxColumn
@@ -144,6 +143,4 @@ Partial Friend Class ctlOperatingSteps
     End Sub
 
 
-    Private WithEvents DView As DataView
-    Private WithEvents Style As DataGridTableStyle
 End Class

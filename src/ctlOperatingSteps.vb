@@ -8,7 +8,6 @@ Partial Class ctlOperatingSteps
     ''' and attaches them to the new one.
     ''' </summary>
     Private WithEvents mDataTable As DataTable
-    Private Property DataTable As DataTable
     Private WithEvents mStyle As DataGridTableStyle
     Private mNextIndex As Integer = 1
 

@@ -247,8 +247,11 @@ Partial Class ctlPotHT
     ''' </summary>
     Public Overrides Function Validate() As Boolean
         Dim ce As New System.EventArgs
+        Dim wasValid As Boolean = Valid
         tabPotHT_Validated(tabPotHT, ce)
         MyBase.Validate()
+        ' The heat transfer page listens to this page's own ValidChanged.
+        If Valid <> wasValid Then RaiseEvent ValidChanged(Me)
         Return Valid
     End Function
     Public Overrides Sub ACMValueChanged(ByVal var As String)

@@ -10,7 +10,7 @@ Imports System.Math
 
 
 Partial Friend Class ctlProfileResults
-    Inherits CommonUI.ctlABSForm
+    Inherits ctlABSForm
 
 #Region " Private Methods "
 

@@ -528,8 +528,8 @@ Partial Friend Class ctlReactionModel
     Private Sub UpdateRxnActList()
         ' Add activities into value lists, so they can be everwhere
         ' Two lists are provided
-        Dim rxnActNameVL As ValueList
-        Dim rxnActVL As ValueList
+        Dim rxnActNameVL As Infragistics.Win.ValueList
+        Dim rxnActVL As Infragistics.Win.ValueList
 
         If Not grdRxnAct.DisplayLayout.ValueLists.Exists("RxnActName") Then
             rxnActNameVL = grdRxnAct.DisplayLayout.ValueLists.Add("RxnActName")

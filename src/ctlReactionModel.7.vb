@@ -171,7 +171,6 @@ Partial Class ctlReactionModel
         If e.KeyCode = Keys.Enter Then ClickEnterToSelected(sender)
     End Sub
 
-    Private Property TableDrivingForceSummary As DataTable
 
     Private Sub InitialisegrdDrivingForceSummary()
 

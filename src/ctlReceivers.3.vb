@@ -2,7 +2,6 @@ Partial Friend Class ctlReceivers
 
     Inherits ctlABSForm
 
-    Private WithEvents Style As DataGridTableStyle
 
     Public Overrides Sub InitialiseFields()
         ' Compared by exact string equality with "Pot" and "Batch distillation column" here and

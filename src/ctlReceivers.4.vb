@@ -5,11 +5,6 @@ Partial Friend Class ctlReceivers
 
 #Region " Form Elements - Main Entry Point for ctlReceivers form"
 
-    ''' <summary>
-    ''' Rows.Find and Rows.Contains only work when this table has a primary key, so the Name column
-    ''' must stay its key. Removing that key makes every lookup in PopulateSideDraws throw.
-    ''' </summary>
-    Private WithEvents SideDraws As System.Data.DataTable
 
     Private Sub PopulateSideDraws()
         Dim sds As Object

@@ -7,7 +7,6 @@ Imports System.Runtime.InteropServices
 Partial Friend Class ctlReceivers
     Inherits ctlABSForm
 
-    Private Property ACMSetCache As ArrayList
 
     Public Overrides Function Validate() As Boolean
         ' The tab validation runs first so ErrorMsg is rebuilt and shown before the base check.

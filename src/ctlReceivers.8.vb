@@ -6,7 +6,6 @@ Partial Friend Class ctlReceivers
 
 #Region " Windows Form Designer generated code "
 
-    Private Property SideDraws As DataTable
 #End Region
 
     Private Sub tpgDistillate_Validated(sender As Object, e As EventArgs) Handles tpgDistillate.Validated

@@ -146,7 +146,7 @@ Partial Friend Class ctlSetup
     Private Sub chkVentVapor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkVentVapor.CheckedChanged
 
         If Not isInitialising Then
-            Utils.BooleanUpdate(Me.chkVentVapor)
+            Utils.BooleanUpdate(Me.chkVentVapor, False)
             HandleVentVaporChange()
             If Not isInitialising Then
                 Validate()
@@ -207,7 +207,7 @@ Partial Friend Class ctlSetup
 
 	Private Sub chkSolidCatalystPresent_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkSolidCatalystPresent.CheckedChanged
         If Not isInitialising Then
-            Utils.BooleanUpdate(Me.chkSolidCatalystPresent)
+            Utils.BooleanUpdate(Me.chkSolidCatalystPresent, False)
             HandleSolidCatalystPresentChange()
             Validate()
             bReactorConfigChanged = True
@@ -240,7 +240,7 @@ Partial Friend Class ctlSetup
 
     Private Sub chkIgnoreVolume_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkIgnoreVolume.CheckedChanged
         If Not isInitialising Then
-            Utils.BooleanUpdate(Me.chkIgnoreVolume)
+            Utils.BooleanUpdate(Me.chkIgnoreVolume, False)
             HandleIgnoreVolumeChange()
             Validate()
             bReactorConfigChanged = True

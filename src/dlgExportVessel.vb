@@ -293,12 +293,19 @@ Public Class dlgExportVessel
         If ControlContext.Pot.VesselLibraryPath.value = "" Then
             ' With no stored path, the default library goes under the common application data
             ' folder.
-            UserLibrarypath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BelneLia\Aspen Batch Modeler " & mParent.BSTop.ExternalVersion & "\UserVesselLibrary.vsll"
+            UserLibrarypath = DefaultLibraryPath(mParent.BSTop)
         Else
             UserLibrarypath = ControlContext.Pot.VesselLibraryPath.value
         End If
         txtVesselLibrary.Text = UserLibrarypath
     End Sub
+
+    ''' <summary>
+    ''' The default library, also the one dlgImportVessel opens when the pot stores no path.
+    ''' </summary>
+    Friend Shared Function DefaultLibraryPath(ByVal BSTop As ctlBatchSep) As String
+        Return Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BelneLia\Aspen Batch Modeler " & BSTop.ExternalVersion & "\UserVesselLibrary.vsll"
+    End Function
 
     Private Sub txtVesselLibraryLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtVesselLibrary.Leave
         ' Typed paths take effect only on leaving the box or pressing Enter.

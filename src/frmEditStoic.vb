@@ -8,7 +8,6 @@ Imports System.Runtime.InteropServices
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinGrid
 Imports SourceGrid2
-Imports System.Windows.Forms
 Imports RxnXML
 
 Friend Class frmEditStoic

@@ -1,0 +1,183 @@
+' Stand-in for the host's model objects: a block, a structure or a sub-model, made from the
+' declarations in BlockModel.txt. Members are reached late-bound by name (ModelMembers.vb holds one
+' real property per name the code uses), by Resolve(path), or indexed: Charge("S1"), Drum(1), T(-1).
+Imports System.Collections.Generic
+
+Namespace AspenCustomModelerLibrary
+
+    Partial Public Class ModelObject
+        Implements INamed
+
+        Private ReadOnly mApp As AspenCustomModeler
+        Private ReadOnly mTemplate As TemplateNode
+        Private ReadOnly mName As String
+        Private ReadOnly mPath As String
+        Private ReadOnly mChildren As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        ''' <summary>Names given to RaiseParameterChanged and UpdateVariables, in order.</summary>
+        Public ReadOnly ParameterChanges As New List(Of String)
+
+        Friend Sub New(ByVal app As AspenCustomModeler, ByVal template As TemplateNode, ByVal name As String, ByVal path As String)
+            mApp = app
+            mTemplate = template
+            mName = name
+            mPath = path
+        End Sub
+
+        Friend Shared Function CreateRoot(ByVal app As AspenCustomModeler, ByVal template As TemplateNode, ByVal name As String, ByVal path As String) As ModelObject
+            Return New ModelObject(app, template, name, path)
+        End Function
+
+        Public ReadOnly Property Application As AspenCustomModeler
+            Get
+                Return mApp
+            End Get
+        End Property
+
+        Public ReadOnly Property ActiveDocument As Document
+            Get
+                Return mApp.ActiveDocument
+            End Get
+        End Property
+
+        Public ReadOnly Property Name As String Implements INamed.Name
+            Get
+                Return mName
+            End Get
+        End Property
+
+        Public Function GetPath(Optional ByVal dummy As Object = Nothing) As String
+            Return mPath
+        End Function
+
+        Public Overrides Function ToString() As String
+            Return mPath
+        End Function
+
+        ''' <summary>The member <paramref name="name"/> with these keys, made from its declaration on first use.</summary>
+        Public Function Member(ByVal name As String, ByVal keys As Object()) As Object
+            Dim ks(keys.Length - 1) As String
+            For i As Integer = 0 To keys.Length - 1
+                ks(i) = PathSegment.KeyText(keys(i))
+            Next
+            Return ChildOf(name, ks)
+        End Function
+
+        ''' <summary>Writing to a member writes the variable's value (as a COM default property put does).</summary>
+        Public Sub SetMember(ByVal name As String, ByVal keys As Object(), ByVal value As Object)
+            Dim o As Object = Member(name, keys)
+            Dim v As Variable = TryCast(o, Variable)
+            If v Is Nothing Then Throw New HostException(mPath & "." & name & " is not a variable")
+            v.Value() = value
+        End Sub
+
+        Private Function ChildOf(ByVal name As String, ByVal keys As String()) As Object
+            Dim key As String = PathSegment.Text(name, keys)
+            Dim o As Object = Nothing
+            If mChildren.TryGetValue(key, o) Then Return o
+            Dim t As TemplateNode = mTemplate.Child(name, keys.Length)
+            If t Is Nothing Then Throw New HostException(mPath & "." & key & " does not exist")
+            Dim seg As String = PathSegment.Text(t.Name, keys)
+            Dim p As String = mPath & "." & seg
+            If t.Decl IsNot Nothing Then
+                o = Variable.Create(mApp, t.Decl, p)
+            Else
+                o = New ModelObject(mApp, t, seg, p)
+            End If
+            mChildren(key) = o
+            Return o
+        End Function
+
+        ''' <summary>A path below this object: dotted names with optional keys, e.g. OpStep("S1").Change(2).Loc.</summary>
+        Public Function Resolve(ByVal path As Object) As Object
+            Return ResolveSegments(PathSegment.Parse(CStr(path)), CStr(path))
+        End Function
+
+        Friend Function ResolveSegments(ByVal segs As List(Of PathSegment), ByVal path As String) As Object
+            Dim cur As Object = Me
+            For Each seg As PathSegment In segs
+                Dim m As ModelObject = TryCast(cur, ModelObject)
+                If m Is Nothing Then Throw New HostException("Cannot resolve " & path & " in " & mPath)
+                cur = m.ChildOf(seg.Name, seg.Keys)
+            Next
+            Return cur
+        End Function
+
+        Public Function NewStringSet(Optional ByVal dummy As Object = Nothing) As HostSet
+            Return New HostSet
+        End Function
+
+        Public Function NewIntegerSet(Optional ByVal dummy As Object = Nothing) As HostSet
+            Return New HostSet
+        End Function
+
+        Public Sub RaiseParameterChanged(ByVal name As Object)
+            ParameterChanges.Add(CStr(name))
+        End Sub
+
+        Public Sub UpdateVariables(ByVal ParamArray paths As Object())
+            For Each p As Object In paths
+                ParameterChanges.Add(CStr(p))
+            Next
+        End Sub
+
+        Public Sub DisableIncrementalUpdate()
+            mApp.Simulation.Flowsheet.DisableIncrementalUpdate()
+        End Sub
+
+        Public Sub EnableIncrementalUpdate()
+            mApp.Simulation.Flowsheet.EnableIncrementalUpdate()
+        End Sub
+
+        ''' <summary>The block's check before a configuration change: any declared configuration is a clean switch.</summary>
+        Public Sub ValidateConfigSwitch()
+            Dim target As String = CStr(Member("NewConfiguration", New Object() {}).Value()).Trim()
+            Dim cfg As Variable = CType(Member("Configuration", New Object() {}), Variable)
+            Dim ok As Boolean = Array.IndexOf(cfg.Decl.ValidValues, target) >= 0
+            SetMember("ConfigSwitchOK", New Object() {}, ok)
+            SetMember("ConfigSwitchMsg", New Object() {}, If(ok, "", "Unknown configuration " & target))
+        End Sub
+
+        ''' <summary>The block's configuration change: Configuration takes NewConfiguration.</summary>
+        Public Sub ExecuteConfigSwitch()
+            Dim target As String = CStr(Member("NewConfiguration", New Object() {}).Value()).Trim()
+            SetMember("Configuration", New Object() {}, target)
+        End Sub
+
+        ''' <summary>Model procedures the block runs on request; the stand-in records the request.</summary>
+        Public Sub UpdateStageReactionModel()
+            ParameterChanges.Add("UpdateStageReactionModel")
+        End Sub
+
+        Public Sub UpdateEfficiencies()
+            ParameterChanges.Add("UpdateEfficiencies")
+        End Sub
+
+        ''' <summary>
+        ''' Variables directly in this object whose name matches the pattern ("~" or "*": any), with an
+        ''' optional spec filter (second argument); the other arguments select kinds and are accepted.
+        ''' </summary>
+        Public Function FindMatchingVariables(ByVal ParamArray args As Object()) As HostSet
+            Dim pattern As String = If(args.Length > 0, CStr(args(0)), "~")
+            Dim spec As String = If(args.Length > 1, CStr(args(1)), "")
+            Dim result As New HostSet
+            For Each t As TemplateNode In mTemplate.Children.Values
+                If t.Decl IsNot Nothing AndAlso t.Arity = 0 Then ChildOf(t.Name, New String() {})
+            Next
+            For Each o As Object In mChildren.Values
+                Dim v As Variable = TryCast(o, Variable)
+                If v Is Nothing Then Continue For
+                Dim local As String = v.Name.Substring(mPath.Length + 1)
+                If pattern <> "~" AndAlso pattern <> "*" AndAlso Not (local Like pattern.Replace("~", "*")) Then Continue For
+                If spec <> "" AndAlso Not String.Equals(v.Spec, spec, StringComparison.OrdinalIgnoreCase) Then Continue For
+                result.AddValues(v)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The host moved simulated time: a block with CurrentTime shows it.</summary>
+        Friend Sub SetTime(ByVal time As Double)
+            If mTemplate.Child("CurrentTime", 0) IsNot Nothing Then SetMember("CurrentTime", New Object() {}, time)
+        End Sub
+    End Class
+
+End Namespace

@@ -1,3 +1,0 @@
-' Placeholder until the stand-in is written.
-Friend Module PlaceholderACMHost
-End Module
