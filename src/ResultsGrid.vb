@@ -22,13 +22,19 @@ Class ResultsGrid
     ''' </summary>
     Private mRect As Rectangle
     Private mScreenOffset As Point
-    Private WithEvents mContextMenu As ContextMenu
-    Private WithEvents mSelect As MenuItem
-    Private WithEvents mCopy As MenuItem
+    Private WithEvents mContextMenu As New ContextMenu
+    Private WithEvents mSelect As New MenuItem("Select All")
+    Private WithEvents mCopy As New MenuItem("Copy")
 	''' <summary>
 	''' Copy adds the ASI XML format only when this is True and Utilities.IsStandAlone is True.
 	''' </summary>
 	Public bSupportASICopy As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        ' The right-click menu offers the two commands handled by mSelect_Click and mCopy_Click.
+        mContextMenu.MenuItems.AddRange(New MenuItem() {mSelect, mCopy})
+    End Sub
 
     Public Sub HidePlot()
         'do nothing with this

@@ -120,7 +120,7 @@ Public Class ctlABSForm
                     RemoveHandler mACMEvents.ACMValueChange, AddressOf ACMValueChanged
                     RemoveHandler mACMEvents.ACMUnitChange, AddressOf ACMUnitChanged
                     RemoveHandler mACMEvents.ACMBlockDeleted, AddressOf ACMBlockDeletedHandler
-                    RemoveHandler mACMEvents.ACMBlockDeleted, AddressOf ACMBlockAddedHandler
+                    RemoveHandler mACMEvents.ACMBlockAdded, AddressOf ACMBlockAddedHandler
                     mACMEvents = value
                 End If
             Else
@@ -128,7 +128,7 @@ Public Class ctlABSForm
                 AddHandler mACMEvents.ACMValueChange, AddressOf ACMValueChanged
                 AddHandler mACMEvents.ACMUnitChange, AddressOf ACMUnitChanged
                 AddHandler mACMEvents.ACMBlockDeleted, AddressOf ACMBlockDeletedHandler
-                AddHandler mACMEvents.ACMBlockDeleted, AddressOf ACMBlockAddedHandler
+                AddHandler mACMEvents.ACMBlockAdded, AddressOf ACMBlockAddedHandler
             End If
 
         End Set

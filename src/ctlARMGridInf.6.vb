@@ -255,6 +255,7 @@ Partial Public Class ctlARMGridInf
 
     Private Sub mTable_RowDeleted(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles mTable.RowDeleted
         If IsInitialising Then Exit Sub
+        RaiseEvent TableRowDeleted(sender, e)
 
         ' Just tell mgr to reset normally - acm arraysize defined all the time
         Me.ResetACMAfterRowDelete()
@@ -263,6 +264,23 @@ Partial Public Class ctlARMGridInf
         ' before listeners rebuild.
         Me.mTable.AcceptChanges()
         RaiseEvent TableRowDeleteComplete(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' A committed cell edit of a table row is written to the model at that row's index (the units
+    ''' row re-reads its column in the new units); the page is then told through TableColumnChanged.
+    ''' A template row not yet added is left to RowChanged (Add).
+    ''' </summary>
+    Private Sub mTable_ColumnChanged(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) Handles mTable.ColumnChanged
+        If IsInitialising Then Exit Sub
+        Try
+            If e.Row.RowState <> DataRowState.Detached Then WriteCellToModel(e.Row, e.Column)
+        Catch comexp As COMException
+            Utilities.ABMDlgMsgBox("COM exception: " + vbCrLf & comexp.Message & vbCrLf & comexp.Source & vbCrLf & comexp.StackTrace)
+        Catch exp As Exception
+            Utilities.ABMDlgMsgBox("Unhandled exception: " + vbCrLf & exp.Message & vbCrLf & exp.Source & vbCrLf & exp.StackTrace)
+        End Try
+        RaiseEvent TableColumnChanged(sender, e)
     End Sub
 
     Private Sub mTable_TableNewRow(ByVal sender As Object, ByVal e As System.Data.DataTableNewRowEventArgs) Handles mTable.TableNewRow

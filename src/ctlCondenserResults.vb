@@ -874,7 +874,7 @@ Friend Class ctlCondenserResults
             showComp = True
         End If
         showVapor = False
-        If Object.Equals(Me.ControlContext.Condenser.CondType.Value, "Partial") Then
+        If Object.Equals(Me.ControlContext.Condenser.CondenserType.Value, "Partial") Then
             showVapor = True
         End If
         ' The basis here comes from the stored ResultsBasis value, not from cboCompBasis.

@@ -934,9 +934,10 @@ Partial Friend Class ctlNodeManager
 		Dim nodeName As String, aNodeControl As ATNodeControl
 		Dim theRow As DataRow, isValid As Boolean, setValid As Boolean
 
-		' Takes the quoted index of a validity variable, then the run of word, "*" and "|"
-		' characters inside it. Example: ControllersValid("PID_1") gives ("PID_1"), then PID_1.
-		nodeName = Regex.Match(var, "\("".+""\)").ToString
+		' Takes the index of a validity variable (quoted, or a bare number for Internals), then the
+		' run of word, "*" and "|" characters inside it. Example: ControllersValid("PID_1") gives
+		' ("PID_1"), then PID_1; InternalsSecValid(2) gives (2), then 2.
+		nodeName = Regex.Match(var, "\(""?.+""?\)").ToString
 		isValid = ControlContext.Resolve(var).Value
 		nodeName = Regex.Match(nodeName, "[\w*|\d*|_*]+").ToString
 
@@ -1330,7 +1331,7 @@ Partial Friend Class ctlNodeManager
 			Case "Operating Steps"
 				valString = "OpStepsValid(""" & nodeName & """)"
 			Case "Internals"
-				valString = "InternalsSecValid(""" & nodeName & """)"
+				valString = "InternalsSecValid(" & nodeName & ")"
 			Case "Experiments"
 				valString = "ExperimentsValid(""" & nodeName & """)"
 			Case "Fitting Cases"

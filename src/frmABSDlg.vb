@@ -130,7 +130,7 @@ Public Class frmABSDlg
                     RemoveHandler mACMEvents.ACMValueChange, AddressOf Me.ACMValueChanged
                     RemoveHandler mACMEvents.ACMUnitChange, AddressOf Me.ACMUnitChanged
                     RemoveHandler mACMEvents.ACMBlockDeleted, AddressOf Me.ACMBlockDeletedHandler
-                    RemoveHandler mACMEvents.ACMBlockDeleted, AddressOf Me.ACMBlockAddedHandler
+                    RemoveHandler mACMEvents.ACMBlockAdded, AddressOf Me.ACMBlockAddedHandler
                     mACMEvents = Value
                 End If
             Else
@@ -138,7 +138,7 @@ Public Class frmABSDlg
                 AddHandler mACMEvents.ACMValueChange, AddressOf Me.ACMValueChanged
                 AddHandler mACMEvents.ACMUnitChange, AddressOf Me.ACMUnitChanged
                 AddHandler mACMEvents.ACMBlockDeleted, AddressOf Me.ACMBlockDeletedHandler
-                AddHandler mACMEvents.ACMBlockDeleted, AddressOf Me.ACMBlockAddedHandler
+                AddHandler mACMEvents.ACMBlockAdded, AddressOf Me.ACMBlockAddedHandler
             End If
         End Set
     End Property

@@ -579,6 +579,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("ChargeStreams", keys, value)
             End Set
         End Property
+        Public Property [ChargeStreamsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ChargeStreamsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ChargeStreamsValid", keys, value)
+            End Set
+        End Property
         Public Property [ChargeType](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("ChargeType", keys)
@@ -611,6 +619,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("CoilsCooling", keys, value)
             End Set
         End Property
+        Public Property [CoilsCoolingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("CoilsCoolingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("CoilsCoolingValid", keys, value)
+            End Set
+        End Property
         Public Property [CoilsCoolOpt](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("CoilsCoolOpt", keys)
@@ -625,6 +641,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("CoilsHeating", keys, value)
+            End Set
+        End Property
+        Public Property [CoilsHeatingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("CoilsHeatingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("CoilsHeatingValid", keys, value)
             End Set
         End Property
         Public Property [CoilsHeatOpt](ByVal ParamArray keys As Object()) As Object
@@ -825,6 +849,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("Controllers", keys, value)
+            End Set
+        End Property
+        Public Property [ControllersValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ControllersValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ControllersValid", keys, value)
             End Set
         End Property
         Public Property [Converged](ByVal ParamArray keys As Object()) As Object
@@ -1395,6 +1427,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("ExperimentsSet", keys, value)
             End Set
         End Property
+        Public Property [ExperimentsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ExperimentsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ExperimentsValid", keys, value)
+            End Set
+        End Property
         Public Property [Exponent](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("Exponent", keys)
@@ -1419,12 +1459,28 @@ Namespace AspenCustomModelerLibrary
                 SetMember("ExternalChargeStreams", keys, value)
             End Set
         End Property
+        Public Property [ExternalChargeStreamsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ExternalChargeStreamsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ExternalChargeStreamsValid", keys, value)
+            End Set
+        End Property
         Public Property [ExtHXCooling](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("ExtHXCooling", keys)
             End Get
             Set(ByVal value As Object)
                 SetMember("ExtHXCooling", keys, value)
+            End Set
+        End Property
+        Public Property [ExtHXCoolingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ExtHXCoolingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ExtHXCoolingValid", keys, value)
             End Set
         End Property
         Public Property [ExtHXCoolOpt](ByVal ParamArray keys As Object()) As Object
@@ -1441,6 +1497,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("ExtHXHeating", keys, value)
+            End Set
+        End Property
+        Public Property [ExtHXHeatingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ExtHXHeatingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ExtHXHeatingValid", keys, value)
             End Set
         End Property
         Public Property [ExtHXHeatOpt](ByVal ParamArray keys As Object()) As Object
@@ -1563,12 +1627,36 @@ Namespace AspenCustomModelerLibrary
                 SetMember("Fin", keys, value)
             End Set
         End Property
+        Public Property [FinalConditionsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("FinalConditionsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("FinalConditionsValid", keys, value)
+            End Set
+        End Property
         Public Property [FittingCases](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("FittingCases", keys)
             End Get
             Set(ByVal value As Object)
                 SetMember("FittingCases", keys, value)
+            End Set
+        End Property
+        Public Property [FittingCasesSet](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("FittingCasesSet", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("FittingCasesSet", keys, value)
+            End Set
+        End Property
+        Public Property [FittingCasesValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("FittingCasesValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("FittingCasesValid", keys, value)
             End Set
         End Property
         Public Property [FittingInProgress](ByVal ParamArray keys As Object()) As Object
@@ -1995,6 +2083,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("HeatCap", keys, value)
             End Set
         End Property
+        Public Property [HeatCapSec](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("HeatCapSec", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("HeatCapSec", keys, value)
+            End Set
+        End Property
         Public Property [HeatCapSections](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("HeatCapSections", keys)
@@ -2017,6 +2113,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("HeatTransfer", keys, value)
+            End Set
+        End Property
+        Public Property [HeatTransferValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("HeatTransferValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("HeatTransferValid", keys, value)
             End Set
         End Property
         Public Property [HETP](ByVal ParamArray keys As Object()) As Object
@@ -2081,6 +2185,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("HoldupBasis", keys, value)
+            End Set
+        End Property
+        Public Property [HoldupSec](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("HoldupSec", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("HoldupSec", keys, value)
             End Set
         End Property
         Public Property [HoldupSections](ByVal ParamArray keys As Object()) As Object
@@ -2307,6 +2419,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("InitialCond", keys, value)
             End Set
         End Property
+        Public Property [InitialConditionsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("InitialConditionsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("InitialConditionsValid", keys, value)
+            End Set
+        End Property
         Public Property [InitMode](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("InitMode", keys)
@@ -2435,6 +2555,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("InternalsSections", keys, value)
             End Set
         End Property
+        Public Property [InternalsSecValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("InternalsSecValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("InternalsSecValid", keys, value)
+            End Set
+        End Property
         Public Property [Interrupt](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("Interrupt", keys)
@@ -2467,6 +2595,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("JacketCooling", keys, value)
             End Set
         End Property
+        Public Property [JacketCoolingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("JacketCoolingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("JacketCoolingValid", keys, value)
+            End Set
+        End Property
         Public Property [JacketCoolOpt](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("JacketCoolOpt", keys)
@@ -2489,6 +2625,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("JacketHeating", keys, value)
+            End Set
+        End Property
+        Public Property [JacketHeatingValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("JacketHeatingValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("JacketHeatingValid", keys, value)
             End Set
         End Property
         Public Property [JacketHeatOpt](ByVal ParamArray keys As Object()) As Object
@@ -3507,6 +3651,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("OpSteps", keys, value)
             End Set
         End Property
+        Public Property [OpStepsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("OpStepsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("OpStepsValid", keys, value)
+            End Set
+        End Property
         Public Property [OPType](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("OPType", keys)
@@ -3553,6 +3705,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("Out_SD", keys, value)
+            End Set
+        End Property
+        Public Property [OverHeadValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("OverHeadValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("OverHeadValid", keys, value)
             End Set
         End Property
         Public Property [P](ByVal ParamArray keys As Object()) As Object
@@ -3779,6 +3939,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("PotFinalCondRec", keys, value)
             End Set
         End Property
+        Public Property [PotGeometryValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("PotGeometryValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("PotGeometryValid", keys, value)
+            End Set
+        End Property
         Public Property [PotHoldupCheck](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("PotHoldupCheck", keys)
@@ -3827,12 +3995,28 @@ Namespace AspenCustomModelerLibrary
                 SetMember("PrecipitatedSolid", keys, value)
             End Set
         End Property
+        Public Property [PrecipitatingComps](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("PrecipitatingComps", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("PrecipitatingComps", keys, value)
+            End Set
+        End Property
         Public Property [PressureHoldups](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("PressureHoldups", keys)
             End Get
             Set(ByVal value As Object)
                 SetMember("PressureHoldups", keys, value)
+            End Set
+        End Property
+        Public Property [PressureHoldupsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("PressureHoldupsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("PressureHoldupsValid", keys, value)
             End Set
         End Property
         Public Property [PresUnit](ByVal ParamArray keys As Object()) As Object
@@ -4163,6 +4347,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("ReactionModelsSet", keys, value)
             End Set
         End Property
+        Public Property [ReactionModelsValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("ReactionModelsValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("ReactionModelsValid", keys, value)
+            End Set
+        End Property
         Public Property [ReactionsValid](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("ReactionsValid", keys)
@@ -4467,6 +4659,14 @@ Namespace AspenCustomModelerLibrary
                 SetMember("SDRecv", keys, value)
             End Set
         End Property
+        Public Property [SecondaryChargeStreams](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("SecondaryChargeStreams", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("SecondaryChargeStreams", keys, value)
+            End Set
+        End Property
         Public Property [SelectedOpStep](ByVal ParamArray keys As Object()) As Object
             Get
                 Return Member("SelectedOpStep", keys)
@@ -4481,6 +4681,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("SelectedVarsSet", keys, value)
+            End Set
+        End Property
+        Public Property [SetupValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("SetupValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("SetupValid", keys, value)
             End Set
         End Property
         Public Property [SimOption](ByVal ParamArray keys As Object()) As Object
@@ -4529,6 +4737,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("SP", keys, value)
+            End Set
+        End Property
+        Public Property [SpeciesValid](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("SpeciesValid", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("SpeciesValid", keys, value)
             End Set
         End Property
         Public Property [SpecType](ByVal ParamArray keys As Object()) As Object
@@ -4609,6 +4825,14 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal value As Object)
                 SetMember("StageEffSections", keys, value)
+            End Set
+        End Property
+        Public Property [Stages](ByVal ParamArray keys As Object()) As Object
+            Get
+                Return Member("Stages", keys)
+            End Get
+            Set(ByVal value As Object)
+                SetMember("Stages", keys, value)
             End Set
         End Property
         Public Property [Standard_error](ByVal ParamArray keys As Object()) As Object

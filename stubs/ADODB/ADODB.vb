@@ -2,7 +2,6 @@
 ' uses it (src/Module1.vb, src/KinProcUtil.7.vb): a flat Recordset over a DataTable with a row
 ' cursor. There is no SHAPE (hierarchical recordset) engine: opening SHAPE text raises
 ' NotSupportedException.
-Option Strict On
 Imports System.Data
 
 Namespace ADODB
@@ -24,10 +23,10 @@ Namespace ADODB
 
     ''' <summary>Holds the connection string it is opened with.</summary>
     Public Class Connection
-        Public Property ConnectionString As String = ""
+        Private m_ConnectionString As String = ""
 
         Public Sub Open(Optional ByVal ConnectionString As String = "")
-            Me.ConnectionString = ConnectionString
+            m_ConnectionString = ConnectionString
         End Sub
     End Class
 
@@ -40,12 +39,6 @@ Namespace ADODB
             m_Owner = owner
             m_Column = column
         End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return m_Column.ColumnName
-            End Get
-        End Property
 
         Public Property Value As Object
             Get
@@ -129,7 +122,10 @@ Namespace ADODB
             m_Position = 0
         End Sub
 
+        Private m_ActiveConnection As Object
+
         Public Sub let_ActiveConnection(ByVal Connection As Object)
+            m_ActiveConnection = Connection
         End Sub
 
         ''' <summary>Adds a row, makes it current and sets the given fields: one name and value, or arrays of each.</summary>

@@ -3,8 +3,6 @@
 ' regard to case (the first match wins), raise an error for a missing name or index, and hold
 ' references (Add never copies). For Each walks a snapshot in insertion order, so a loop body
 ' may change the collection.
-Option Strict On
-Imports System.Collections.Generic
 
 Namespace KINPROCLib
 
@@ -41,13 +39,10 @@ Namespace KINPROCLib
             End Get
         End Property
 
-        Default Public Property Item(ByVal Index As Integer) As String
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As String
             Get
                 Return m_Items(Position(m_Items, Index, Function(s) s))
             End Get
-            Set(ByVal value As String)
-                m_Items(Position(m_Items, Index, Function(s) s)) = value
-            End Set
         End Property
 
         ''' <summary>Returns the 1-based position of the string.</summary>
@@ -161,12 +156,6 @@ Namespace KINPROCLib
         Implements IEnumerable
         Private ReadOnly m_Items As New List(Of KinCls)
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Items.Count
-            End Get
-        End Property
-
         Default Public ReadOnly Property Item(ByVal IndexOrName As Object) As KinCls
             Get
                 Return m_Items(Position(m_Items, IndexOrName, Function(c) c.Name))
@@ -187,18 +176,6 @@ Namespace KINPROCLib
     Public Class StoichColl
         Implements IEnumerable
         Private ReadOnly m_Items As New List(Of Stoich)
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As Stoich
-            Get
-                Return m_Items(Position(m_Items, Index, Function(s) s.Component))
-            End Get
-        End Property
 
         ''' <summary>Adds and returns a new entry for the component.</summary>
         Public Function Add(ByVal Component As String) As Stoich

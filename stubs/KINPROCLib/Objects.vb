@@ -1,7 +1,6 @@
 ' Stand-in for the KINPROCLib kinetics object model (a COM library): the configuration, module,
 ' class, group, reaction, variable and stoichiometry objects. Written from the callers in src.
 ' Every sub-object and list exists right after New; setters store the given object as it is.
-Option Strict On
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 

@@ -4,7 +4,6 @@
 ' its values are the items of FindMatchingVariables("~") (GetPath, value in base units), and a
 ' value is written back with structure.Resolve(path).value = x. Written from the callers in
 ' src/ctlARMNodeManager.vb.
-Option Strict Off
 Imports System.Globalization
 Imports System.Xml
 
