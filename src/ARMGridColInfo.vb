@@ -36,7 +36,21 @@ Public Class ARMGridColInfo
     ''' <summary>The column key (the ARMDataStyle MappingName).</summary>
     Public Property Name As String
     Public Property Tag As String
+    ''' <summary>
+    ''' Set to a page or grid route, it gets the column's Tag (the variable under that route)
+    ''' appended, as the pages' String.Format(Route, key) calls expect; a route that already ends
+    ''' with the Tag is kept as it is.
+    ''' </summary>
     Public Property Route As String
+        Get
+            Return mRoute
+        End Get
+        Set(ByVal value As String)
+            If Tag <> "" AndAlso value IsNot Nothing AndAlso value <> Tag AndAlso Not value.EndsWith("." & Tag) Then value = value & "." & Tag
+            mRoute = value
+        End Set
+    End Property
+    Private mRoute As String
     Public ReadOnly Property HasUnits As Boolean
     Public ReadOnly Property HasComponent As Boolean
     Public ReadOnly Property HasPhase As Boolean

@@ -19,9 +19,11 @@ Partial Public Class ctlARMGridInf
 
     ''' <summary>
     ''' The model route of a tagged column for the row with the given index: {0} in the column's
-    ''' route takes the index.
+    ''' route takes the index. Pages set Route to the parent route (e.g. "HoldupSections({0})"), and
+    ''' the column's tag names the variable under it, unless Route already ends with the tag.
     ''' </summary>
     Private Function ColumnRoute(ByVal info As ARMGridColInfo, ByVal index As Object) As String
+        If info.Tag <> "" AndAlso Not info.Route.EndsWith(info.Tag) Then Return String.Format(info.Route & "." & info.Tag, index)
         Return String.Format(info.Route, index)
     End Function
 
@@ -96,29 +98,53 @@ Partial Public Class ctlARMGridInf
     ''' units are written in the units shown in the units row.
     ''' </summary>
     Private Sub UpdateValuesFromRow(ByVal theRow As DataRow)
-        Dim index As Object = theRow.Item(Me.IndexColumnName)
         For Each col As DataColumn In mTable.Columns
-            Dim info As ARMGridColInfo = RoutedColumnInfo(col)
-            If info IsNot Nothing AndAlso info.AllowEdit AndAlso Not theRow.IsNull(col) _
-                    AndAlso theRow(col).ToString.Trim <> "" Then
-                Dim var As Object = ControlContext.resolve(ColumnRoute(info, index))
-                Select Case Type.GetTypeCode(info.DataType)
-                    Case TypeCode.Single, TypeCode.Double
-                        If info.HasUnits Then
-                            If Me.HasUnitsRow AndAlso Not mTable.Rows(0).IsNull(col) Then
-                                var.Units = mTable.Rows(0).Item(col)
-                            End If
-                            var.value("CurrentUnits") = CDbl(theRow(col))
-                        Else
-                            var.value = CDbl(theRow(col))
-                        End If
-                    Case TypeCode.Int32
-                        var.value = CInt(theRow(col))
-                    Case Else
-                        var.value = CStr(theRow(col))
-                End Select
-            End If
+            WriteCellToModel(theRow, col)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes one editable, non-empty cell to the model at its row's index. A cell of the units row
+    ''' instead sets the column's units on every row's variable and re-reads the values in them.
+    ''' </summary>
+    Private Sub WriteCellToModel(ByVal theRow As DataRow, ByVal col As DataColumn)
+        Dim info As ARMGridColInfo = RoutedColumnInfo(col)
+        If info Is Nothing OrElse Not info.AllowEdit Then Exit Sub
+        If Me.HasUnitsRow AndAlso mTable.Rows.Count > 0 AndAlso theRow Is mTable.Rows(0) Then
+            If Not info.HasUnits OrElse theRow.IsNull(col) Then Exit Sub
+            Dim wasInitialising As Boolean = Me.IsInitialising
+            Me.IsInitialising = True
+            Try
+                For Each r As DataRow In StageRows()
+                    If Not r.IsNull(Me.IndexColumnName) AndAlso r(Me.IndexColumnName).ToString <> "" Then
+                        r(col) = ReadModelValue(info, ColumnRoute(info, r(Me.IndexColumnName)), col.ColumnName)
+                    End If
+                Next
+            Finally
+                Me.IsInitialising = wasInitialising
+            End Try
+            Exit Sub
+        End If
+        If theRow.IsNull(col) OrElse theRow(col).ToString.Trim = "" Then Exit Sub
+        If theRow.IsNull(Me.IndexColumnName) OrElse theRow(Me.IndexColumnName).ToString = "" Then Exit Sub
+        Dim var As Object = ControlContext.resolve(ColumnRoute(info, theRow.Item(Me.IndexColumnName)))
+        Select Case Type.GetTypeCode(info.DataType)
+            Case TypeCode.Single, TypeCode.Double
+                If info.HasUnits Then
+                    If Me.HasUnitsRow AndAlso Not mTable.Rows(0).IsNull(col) Then
+                        var.Units = mTable.Rows(0).Item(col)
+                    End If
+                    var.value("CurrentUnits") = CDbl(theRow(col))
+                Else
+                    var.value = CDbl(theRow(col))
+                End If
+            Case TypeCode.Int32
+                var.value = CInt(theRow(col))
+            Case TypeCode.Boolean
+                var.value = CBool(theRow(col))
+            Case Else
+                var.value = CStr(theRow(col))
+        End Select
     End Sub
 
     ''' <summary>

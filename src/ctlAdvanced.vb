@@ -53,7 +53,6 @@ Partial Public Class ctlAdvanced
         Utils.InitialiseText(txtInitRelTol, "", ttToolTip)
         Utils.InitialiseText(txtInitAbsTol, "", ttToolTip)
         Utils.InitialiseCheckBoxYesNo(chkLegacy, "")
-        Utils.InitialiseCheckBoxYesNo(chkUpdateResults, "")
         Utils.InitialiseCheckBoxYesNo(chkTearHoldups, "")
         Utils.InitialiseCombo(cmbPropertyMode, "", ttToolTip)
         Utils.InitialiseCombo(cmbDrumKLLSpec, "", ttToolTip)

@@ -288,15 +288,8 @@ Partial Friend Class ctlExperiment
                                                ByVal obj1 As Object, ByVal obj2 As Object, ByVal obj3 As Object, ByVal obj4 As Object)
         Try
             Dim col As UltraGridColumn = grdMeasurements.DisplayLayout.Bands(0).Columns(strColName)
-            ' The tag carries the column name, so the renamed column gets a copy under its new name.
-            If TypeOf obj Is ARMGridColInfo Then
-                Dim old As ARMGridColInfo = CType(obj, ARMGridColInfo)
-                Dim renamed As New ARMGridColInfo(strColName, old.Tag, old.HasComponent, old.HasPhase, old.HasStream, _
-                                                  old.HasUnits, old.HasStandardError, old.CustomUnitRoute, old.DataType)
-                renamed.Route = old.Route
-                renamed.ToolTip = old.ToolTip
-                obj = renamed
-            End If
+            ' The tag carries the column name, so it follows the rename.
+            If TypeOf obj Is ARMGridColInfo Then CType(obj, ARMGridColInfo).Name = strColName
             col.Tag = obj
             col.Header.Caption = ""
             grdMeasurements.Rows(0).Cells(strColName).ValueList = obj0

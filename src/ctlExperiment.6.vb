@@ -612,6 +612,126 @@ Partial Friend Class ctlExperiment
         Return False
     End Function
 
+    ''' <summary>
+    ''' A committed cell of the measurement grid is sent to the model once the grid has finished
+    ''' with the edit (the save rebuilds the table's last row and column names).
+    ''' </summary>
+    Private Sub grdMeasurements_AfterCellUpdate(ByVal sender As Object, ByVal e As CellEventArgs) Handles grdMeasurements.AfterCellUpdate
+        If isInitialising OrElse bIsInitialising OrElse bPasting Then Exit Sub
+        Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf SaveMeasurementsData))
+    End Sub
+
+    ''' <summary>
+    ''' The column chooser is not shown. Its button instead selects every row for copying.
+    ''' </summary>
+    Private Sub grdMeasurements_BeforeColumnChooserDisplayed(ByVal sender As Object, ByVal e As BeforeColumnChooserDisplayedEventArgs) Handles grdMeasurements.BeforeColumnChooserDisplayed
+        e.Cancel = True
+        CopyToolStripMenuItem.Enabled = True
+        PasteToolStripMenuItem.Enabled = False
+        For Each r As UltraGridRow In grdMeasurements.Rows
+            r.Selected = True
+        Next
+    End Sub
+
+    Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
+        grdMeasurements.PerformAction(UltraGridAction.Copy)
+    End Sub
+
+    ''' <summary>
+    ''' The pasted cells are saved once, after the whole paste.
+    ''' </summary>
+    Private Sub PasteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PasteToolStripMenuItem.Click
+        bPasting = True
+        Try
+            grdMeasurements.PerformAction(UltraGridAction.Paste)
+        Finally
+            bPasting = False
+        End Try
+        SaveMeasurementsData()
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected data rows or measurement columns, or clears the selected cells.
+    ''' </summary>
+    Private Sub btnRemoveRowOrCol_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemoveRowOrCol.Click, DeleteToolStripMenuItem.Click
+        DeleteItems()
+        SaveMeasurementsData()
+    End Sub
+
+    ''' <summary>
+    ''' Inserts a blank data row above the active data row (or above the entry row); its time is
+    ''' typed in next.
+    ''' </summary>
+    Private Sub btnInsertOneRow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInsertOneRow.Click
+        Dim iRow As Integer = mTable.Rows.Count - 1
+        If grdMeasurements.ActiveCell IsNot Nothing AndAlso grdMeasurements.ActiveCell.Row.Index >= 6 Then
+            iRow = Math.Min(grdMeasurements.ActiveCell.Row.Index, iRow)
+        End If
+        mTable.Rows.InsertAt(mTable.NewRow(), iRow)
+        mTable.AcceptChanges()
+        grdMeasurements.Rows(iRow).Cells(2).Activate()
+    End Sub
+
+    ''' <summary>
+    ''' Marks the selected data rows (by time) and measurement columns as excluded from the
+    ''' experiment.
+    ''' </summary>
+    Private Sub btnMeasExclude_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMeasExclude.Click, ExcludeToolStripMenuItem.Click
+        Dim dTime As Double
+        For Each r As UltraGridRow In grdMeasurements.Selected.Rows
+            If r.Index >= 6 AndAlso Double.TryParse(mTable.Rows(r.Index)(2).ToString, dTime) Then
+                If Not arrRowSel.Contains(Math.Round(dTime, 5)) Then arrRowSel.Add(Math.Round(dTime, 5))
+                DyeExcludeRow(r)
+            End If
+        Next
+        For Each c As ColumnHeader In grdMeasurements.Selected.Columns
+            If c.Column.Index > 2 AndAlso c.Column.Key <> "New measurement" AndAlso Not arrColumnSel.Contains(c.Column.Key) Then
+                arrColumnSel.Add(c.Column.Key)
+                DyeExcludeColumn(c.Column)
+            End If
+        Next
+        btnMeasInclude.Enabled = arrRowSel.Count > 0 OrElse arrColumnSel.Count > 0
+        SaveMeasurementsData()
+    End Sub
+
+    ''' <summary>
+    ''' Takes the selected rows and columns back into the experiment.
+    ''' </summary>
+    Private Sub btnMeasInclude_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMeasInclude.Click, IncludeToolStripMenuItem.Click
+        Dim dTime As Double
+        For Each r As UltraGridRow In grdMeasurements.Selected.Rows
+            If r.Index >= 6 AndAlso Double.TryParse(mTable.Rows(r.Index)(2).ToString, dTime) Then
+                arrRowSel.Remove(Math.Round(dTime, 5))
+                r.Appearance.BackColor = SystemColors.Window
+                r.Appearance.ForeColor = SystemColors.WindowText
+            End If
+        Next
+        For Each c As ColumnHeader In grdMeasurements.Selected.Columns
+            If arrColumnSel.Remove(c.Column.Key) Then
+                c.Column.CellAppearance.BackColor = SystemColors.Window
+                c.Column.CellAppearance.ForeColor = SystemColors.WindowText
+            End If
+        Next
+        btnMeasInclude.Enabled = arrRowSel.Count > 0 OrElse arrColumnSel.Count > 0
+        SaveMeasurementsData()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the measurement grid, header rows included, to a workbook the user names.
+    ''' </summary>
+    Private Sub btnMeasExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMeasExport.Click
+        Using dlg As New SaveFileDialog()
+            dlg.Filter = "Excel workbook (*.xlsx)|*.xlsx"
+            dlg.FileName = Index & ".xlsx"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Try
+                UltraGridExcelExporter1.Export(grdMeasurements, dlg.FileName)
+            Catch ex As Exception
+                Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace)
+            End Try
+        End Using
+    End Sub
+
     Private Sub UpdateAllMeasurementSetDropDownList()
         Try
             ' Columns 0 to 2 are fixed and skipped. The placeholder column gets no list of its own

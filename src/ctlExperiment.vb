@@ -22,7 +22,7 @@ Partial Friend Class ctlExperiment
     Private arrRowSel As List(Of Double)
     Private iColumnNumber As Integer  'number of existing dependent variables in measurement table
     Private iNewColumnNumber As Integer
-    Private mTable As DataTable
+    Private mTable As DataTable = New DataTable
     Private bExperimentChanged As Boolean 'set true when changing from unused to used
     Private frm As dlgPromptInfo
     ''' <summary>

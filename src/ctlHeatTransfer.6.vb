@@ -100,17 +100,17 @@ Partial Class ctlHeatTransfer
     ''' The grdHeatCap table handlers re-run validation after each edit so grid validity is
     ''' rechecked. They do nothing while the form is initialising.
     ''' </summary>
-    Private Sub grdHeatCap_TableColumnChanged(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs)
+    Private Sub grdHeatCap_TableColumnChanged(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) Handles grdHeatCap.TableColumnChanged
         If isInitialising Then Exit Sub
         Me.Validate()
     End Sub
 
-    Private Sub grdHeatCap_TableRowAddComplete(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdHeatCap_TableRowAddComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdHeatCap.TableRowAddComplete
         If isInitialising Then Exit Sub
         Me.Validate()
     End Sub
 
-    Private Sub grdHeatCap_TableRowChanged(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs)
+    Private Sub grdHeatCap_TableRowChanged(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles grdHeatCap.TableRowChanged
         If isInitialising Then Exit Sub
         Me.Validate()
     End Sub
@@ -119,11 +119,11 @@ Partial Class ctlHeatTransfer
     ''' Validation waits for TableRowDeleteComplete, so it runs once per delete rather than at this
     ''' point.
     ''' </summary>
-    Private Sub grdHeatCap_TableRowDeleted(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs)
+    Private Sub grdHeatCap_TableRowDeleted(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles grdHeatCap.TableRowDeleted
         If isInitialising Then Exit Sub
     End Sub
 
-    Private Sub grdHeatCap_TableRowDeleteComplete(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdHeatCap_TableRowDeleteComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdHeatCap.TableRowDeleteComplete
         If isInitialising Then Exit Sub
         Me.Validate()
     End Sub

@@ -840,7 +840,7 @@ Friend Class ctlOpStepManager
             NewVarstream = 1
             For Each CurrentVarstream In CurrentVar.Vars.value
                 With CurrentVar.change(CurrentVarstream)
-                    If .loc.value = "Material addition" Then
+                    If .loc.value = "Charge stream" Then
                         theCharge = CurrentVar.change(CurrentVarstream).charge.value
                         If theCharge <> "" Then
                             If Not ControlContext.Charge(theCharge).IsDose.value Then
@@ -855,7 +855,7 @@ Friend Class ctlOpStepManager
                                     ' before Change(n) is written.
                                     NewVarName.AddValues(NewVarstream)
                                     OpStep.Vars.value = NewVarName
-                                    OpStep.Change(NewVarstream).Loc.value = "Material addition"
+                                    OpStep.Change(NewVarstream).Loc.value = "Charge stream"
                                     OpStep.Change(NewVarstream).Charge.value = theCharge
                                     OpStep.Change(NewVarstream).Change.value = change
                                     NewVarstream += 1

@@ -280,7 +280,7 @@ Partial Friend Class ctlPotHT
     ''' The page needs a heating or cooling option that the device offers and, where the fluid
     ''' is taken from the library, a chosen fluid. The tab icon follows through PageValidChanged.
     ''' </summary>
-    Private Sub tabPotHT_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tabPotHT_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabPotHT.Validated, tpgPotHT.Validated
         Dim oldValid As Boolean = Utils.PageValidP(tpgPotHT)
         Dim newValid As Boolean = True
         Dim msg As String

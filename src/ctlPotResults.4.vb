@@ -151,6 +151,18 @@ Partial Friend Class ctlPotResults
         End If
     End Sub
     Private Sub InitialiseConditions()
+        ' The rows follow UpdateConditionsUnits: Duty, T and P, then the optional rows in its order.
+        Dim phases As String = ControlContext.ValidPhases.value
+        Dim twoLiquids As Boolean = phases.Contains("Liquid-Liquid") Or phases.Contains("Liquid-FreeWater")
+        Dim labels As New List(Of String)(New String() {"Duty", "Temperature", "Pressure"})
+        Dim vois As New List(Of String)(New String() {"Pot.Duty", "Pot.T", "Pot.P"})
+        If phases.Contains("Vapor") Then labels.Add("Vapor fraction") : vois.Add("Pot.vf")
+        If twoLiquids Then labels.AddRange(New String() {"Liquid 1 fraction", "Liquid 2 fraction"}) : vois.AddRange(New String() {"Pot.lf1", "Pot.lf2"})
+        If ControlContext.Pot.ModelDetail.value = "Detailed" Then
+            labels.AddRange(New String() {"Level", "Liquid volume"}) : vois.AddRange(New String() {"Pot.Level", "Pot.Vl"})
+            If twoLiquids Then labels.AddRange(New String() {"Liquid 2 level", "Liquid 1 volume", "Liquid 2 volume"}) : vois.AddRange(New String() {"Pot.LevelL2", "Pot.Vl1", "Pot.Vl2"})
+        End If
+        BuildVarGrid(grdConditions, labels.ToArray, vois.ToArray, ConditionsUnits, AddressOf UpdateConditionsUnits)
     End Sub
 #End Region
 

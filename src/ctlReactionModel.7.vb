@@ -409,4 +409,92 @@ Partial Class ctlReactionModel
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the kinetics of the reaction picked in CmbKineticsRxn: its class, phase, bases and
+    ''' units, chosen from the valid lists of the reaction configuration.
+    ''' </summary>
+    Private Sub CmbKineticsRxn_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbKineticsRxn.SelectedValueChanged
+        If CmbKineticsRxn.SelectedIndex < 0 Then Exit Sub
+        Dim wasInitialising As Boolean = isInitialising
+        isInitialising = True
+        Try
+            iRxn = KinRxnIndex(CmbKineticsRxn.SelectedIndex)
+            Dim aRxnCfg As KINPROCLib.Rxn = KinProc.RxnCfg(iRxn)
+            FillKineticsCombo(cmbRxnClass, New String() {"PowerLaw", "LHHW", "Equil", "Custom"}, aRxnCfg.Class)
+            FillKineticsCombo(CmbPhase, KinProc.ValidPhase, aRxnCfg.Phase)
+            FillKineticsCombo(CmbCBasis, KinProc.ValidCBasis, aRxnCfg.CBasis.Name)
+            FillKineticsCombo(CmbRBasis, KinProc.ValidRBasis, aRxnCfg.RBasis.Name)
+            FillKineticsCombo(cmbPresUnit, KinProc.ValidPresUnit, aRxnCfg.PresUnit)
+            FillKineticsCombo(cmbRateUnitVol, KinProc.ValidRateUnitVol, aRxnCfg.RateUnitVol)
+            FillKineticsCombo(cmbRateUnitCat, KinProc.ValidRateUnitCatWt, aRxnCfg.RateUnitCatWt)
+        Catch ex As Exception
+            Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace)
+        Finally
+            isInitialising = wasInitialising
+        End Try
+    End Sub
+
+    Private Sub FillKineticsCombo(ByVal theCombo As System.Windows.Forms.ComboBox, ByVal items As Object, ByVal current As String)
+        theCombo.Items.Clear()
+        For Each s As String In items
+            theCombo.Items.Add(s)
+        Next
+        theCombo.SelectedItem = current
+    End Sub
+
+    ''' <summary>
+    ''' A kinetics choice of the shown reaction is stored in the reaction configuration and in the
+    ''' model, as the same choice made in the kinetic summary grid is.
+    ''' </summary>
+    Private Sub KineticsCombo_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
+      Handles cmbRxnClass.SelectedValueChanged, CmbPhase.SelectedValueChanged, CmbCBasis.SelectedValueChanged, CmbRBasis.SelectedValueChanged,
+              cmbPresUnit.SelectedValueChanged, cmbRateUnitVol.SelectedValueChanged, cmbRateUnitCat.SelectedValueChanged
+
+        If isInitialising OrElse iRxn < 1 OrElse CType(sender, ComboBox).SelectedItem Is Nothing Then Exit Sub
+
+        Try
+            Dim aRxnCfg As KINPROCLib.Rxn = KinProc.RxnCfg(iRxn)
+            Dim value As String = CType(sender, ComboBox).SelectedItem.ToString
+
+            If sender Is cmbRxnClass Then
+                IKinProcUtil.SaveClassEdit(aRxnCfg, KinProc, value)
+                UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
+            ElseIf sender Is CmbPhase Then
+                aRxnCfg.Phase = value
+                UpdateACMRxnPhase()
+            ElseIf sender Is CmbCBasis Then
+                aRxnCfg.CBasis.Name = value
+                ControlContext.RxnParam(aRxnCfg.Name).CBasis.value = value
+            ElseIf sender Is CmbRBasis Then
+                aRxnCfg.RBasis.Name = value
+                ControlContext.RxnParam(aRxnCfg.Name).RBasis.value = value
+            ElseIf sender Is cmbPresUnit Then
+                aRxnCfg.PresUnit = value
+                ControlContext.RxnParam(aRxnCfg.Name).PresUnit.value = value
+            ElseIf sender Is cmbRateUnitVol Then
+                aRxnCfg.RateUnitVol = value
+                ControlContext.RxnParam(aRxnCfg.Name).RateUnitVol.value = value
+            ElseIf sender Is cmbRateUnitCat Then
+                aRxnCfg.RateUnitCatWt = value
+                ControlContext.RxnParam(aRxnCfg.Name).RateUnitCatWt.value = value
+            End If
+            ' Custom concentration variables take their units from the basis and pressure unit.
+            If (sender Is CmbCBasis OrElse sender Is cmbPresUnit) AndAlso aRxnCfg.Class = "Custom" AndAlso m_CR IsNot Nothing Then
+                UpdateCustomConcUnits()
+            End If
+
+            If Not BSTop.ControlContext.Reinit.value Then
+                BSTop.ControlContext.Reinit.value = True
+            End If
+            bReactionModelChanged = True
+
+        Catch ex As COMException
+            Dim sMessage As String = ex.Message + Chr(13) + Chr(10) + ex.Source + Chr(13) + Chr(10) + ex.StackTrace
+            Utils.ABMMsgBox("COM exception: " + Chr(13) + Chr(10) + sMessage)
+        Catch ex As Exception
+            Dim sMessage As String = ex.Message + Chr(13) + Chr(10) + ex.Source + Chr(13) + Chr(10) + ex.StackTrace
+            Utils.ABMMsgBox("Unhandled exception: " + Chr(13) + Chr(10) + sMessage)
+        End Try
+    End Sub
+
 End Class

@@ -143,6 +143,19 @@ Partial Friend Class ctlSetup
         End If
     End Sub
 
+    ''' <summary>
+    ''' Enter in the units box commits the chosen units, as leaving a value box commits its value.
+    ''' </summary>
+    Private Sub cmbKLAsolidUOM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbKLAsolidUOM.KeyPress
+        If e.KeyChar = Microsoft.VisualBasic.vbCr Then
+            If Not isInitialising Then
+                Utils.UnitsUpdate(sender, Me.txtKLAsolid)
+                Validate()
+            End If
+            e.Handled = True
+        End If
+    End Sub
+
     Private Sub chkVentVapor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkVentVapor.CheckedChanged
 
         If Not isInitialising Then

@@ -8,6 +8,7 @@ Public Class dlgPlotComposition
     Inherits Form
 
     Private mParent As ctlPlotManager
+    Private mShowPhase, mShowBasis, mShowComponents As Boolean
 
     Public Sub New(ByVal Parent As ctlPlotManager, ByVal ShowPhase As Boolean, ByVal ShowBasis As Boolean, _
                    ByVal ShowComponents As Boolean, ByVal ShowVolume As Boolean, ByVal Title As String)
@@ -15,6 +16,9 @@ Public Class dlgPlotComposition
         InitializeComponent()
         mParent = Parent
         Me.Text = Title
+        mShowPhase = ShowPhase
+        mShowBasis = ShowBasis
+        mShowComponents = ShowComponents
         grpPhase.Visible = ShowPhase
         grpBasis.Visible = ShowBasis
         grpComponents.Visible = ShowComponents
@@ -58,9 +62,9 @@ Public Class dlgPlotComposition
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If grpPhase.Visible Then mParent.Phase = CStr(cmbPhase.SelectedItem)
-        If grpBasis.Visible Then mParent.Basis = CStr(cmbBasis.SelectedItem)
-        If grpComponents.Visible Then
+        If mShowPhase Then mParent.Phase = CStr(cmbPhase.SelectedItem)
+        If mShowBasis Then mParent.Basis = CStr(cmbBasis.SelectedItem)
+        If mShowComponents Then
             mParent.comps.Clear()
             For Each comp As Object In clbComponents.CheckedItems
                 mParent.comps.Add(CStr(comp))

@@ -145,6 +145,8 @@ Namespace AspenCustomModelerLibrary
                     If Field(f, 6, "") <> "" Then d.Upper = Double.Parse(f(6), CultureInfo.InvariantCulture)
                     d.ValidValues = Field(f, 7, "").Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
                     If d.Description = "" Then d.Description = d.Path
+                    If d.Type = "int" AndAlso Field(f, 5, "") = "" Then d.Lower = Integer.MinValue
+                    If d.Type = "int" AndAlso Field(f, 6, "") = "" Then d.Upper = Integer.MaxValue
                     Dim node As TemplateNode = root
                     For Each seg As PathSegment In PathSegment.Parse(d.Path)
                         node = node.AddChild(seg.Name, seg.Keys.Length)
