@@ -219,6 +219,60 @@ Partial Friend Class ctlExperiment
 
     End Function
 
+    ''' <summary>
+    ''' Takes the measurements from the first sheet of a workbook the user names, laid out as the
+    ''' export writes them (header rows, then one row per time), in place of the grid's. Blank
+    ''' sheet rows are skipped.
+    ''' </summary>
+    Private Sub btnMeasImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMeasImport.Click
+        Using dlg As New OpenFileDialog()
+            dlg.Filter = "Excel workbook (*.xlsx)|*.xlsx"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Try
+                Dim dtTemp As New System.Data.DataTable
+                For Each wsRow As WorksheetRow In Workbook.Load(dlg.FileName).Worksheets(0).Rows
+                    Dim values(-1) As Object
+                    For Each wsCell As WorksheetCell In wsRow.Cells
+                        If wsCell.Value IsNot Nothing AndAlso wsCell.Value.ToString.Trim <> "" Then
+                            If values.Length <= wsCell.ColumnIndex Then ReDim Preserve values(wsCell.ColumnIndex)
+                            values(wsCell.ColumnIndex) = wsCell.Value
+                        End If
+                    Next
+                    If values.Length = 0 Then Continue For
+                    Do While dtTemp.Columns.Count < values.Length
+                        dtTemp.Columns.Add(Nothing, GetType(Object))
+                    Loop
+                    dtTemp.Rows.Add(values)
+                Next
+                If dtTemp.Rows.Count = 0 Then Exit Sub
+
+                htMeasurementSet.Clear()
+                UpdateColNameToStandard(dtTemp)
+
+                ' The grid keeps only its fixed columns; the sheet's columns go in by measurement key
+                ' or, for the Measurement and Time columns, by their row-0 text.
+                mTable.Clear()
+                For i As Integer = mTable.Columns.Count - 1 To 3 Step -1
+                    If mTable.Columns(i).ColumnName <> "New measurement" Then mTable.Columns.RemoveAt(i)
+                Next
+                InitialiseMeasurementTableInf(htMeasurementSet)
+                For Each r As System.Data.DataRow In dtTemp.Rows
+                    Dim row As System.Data.DataRow = mTable.NewRow()
+                    For Each c As System.Data.DataColumn In dtTemp.Columns
+                        Dim strCol As String = If(mTable.Columns.Contains(c.ColumnName), c.ColumnName, dtTemp.Rows(0)(c).ToString.Trim)
+                        If strCol <> "" AndAlso mTable.Columns.Contains(strCol) Then row(strCol) = r(c)
+                    Next
+                    mTable.Rows.Add(row)
+                Next
+                AddANullRowToUnderlyingTable()
+
+                If UpdateGridSource() Then SaveMeasurementsData()
+            Catch ex As Exception
+                Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace)
+            End Try
+        End Using
+    End Sub
+
 
     Private Function PopulateCopyMeasurementColumnInf(key As String, theRoute As String, grd As Infragistics.Win.UltraWinGrid.UltraGrid) As Boolean
         Dim uCol As Infragistics.Win.UltraWinGrid.UltraGridColumn

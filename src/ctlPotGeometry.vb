@@ -73,17 +73,11 @@ Friend Class ctlPotGeometry
         If VarMap.Count = 0 Then InitialiseVarMap()
 
         ' Initialise pot orientation
-        Utils.InitialiseCombo(cmbPotOrientation, _
-                              ControlContext.Pot.orientation.value, _
-                              ControlContext.Pot.orientation.SelectList)
+        Utils.InitialiseCombo(cmbPotOrientation, "", Nothing)
 
         ' Initialise bottom, pot top head type
-        Utils.InitialiseCombo(cmbPotTopHeadType, _
-                              ControlContext.Pot.TopHead.value, _
-                              ControlContext.Pot.TopHead.selectList)
-        Utils.InitialiseCombo(cmbPotBottomHeadType, _
-                              ControlContext.Pot.BottomHead.value, _
-                              ControlContext.Pot.BottomHead.SelectList)
+        Utils.InitialiseCombo(cmbPotTopHeadType, "", Nothing)
+        Utils.InitialiseCombo(cmbPotBottomHeadType, "", Nothing)
 
         ' Setting a radio button fires its CheckedChanged. During InitialiseFields isInitialising
         ' is True, so only the enabled state changes. After an import the handler also writes
@@ -91,27 +85,27 @@ Friend Class ctlPotGeometry
         InitialiseGeometrySpec()
 
         ' initialise Pot diameter
-        Utils.InitialiseText(txtPotDiameter, ControlContext.Pot.D.value, Nothing)
-        Utils.InitialiseUnitsCombo(cmbPotDiameterUOM, ControlContext.Pot.D.CurrentUnits)
+        Utils.InitialiseText(txtPotDiameter, "", Nothing)
+        Utils.InitialiseUnitsCombo(cmbPotDiameterUOM, "")
 
         ' initialise Pot height
-        Utils.InitialiseText(txtPotHeight, ControlContext.Pot.L.value, Nothing)
-        Utils.InitialiseUnitsCombo(cmbPotHeightUOM, ControlContext.Pot.L.CurrentUnits)
+        Utils.InitialiseText(txtPotHeight, "", Nothing)
+        Utils.InitialiseUnitsCombo(cmbPotHeightUOM, "")
 
         ' initialise Pot volume
-        Utils.InitialiseText(txtPotVolume, ControlContext.Pot.V.Value, Nothing)
-        Utils.InitialiseUnitsCombo(cmbPotVolumeUOM, ControlContext.Pot.V.CurrentUnits)
+        Utils.InitialiseText(txtPotVolume, "", Nothing)
+        Utils.InitialiseUnitsCombo(cmbPotVolumeUOM, "")
 
         ' initialisePot head geometry
-        Utils.InitialiseText(txtConeHeight, ControlContext.Pot.ConeHeight.value, Nothing)
-        Utils.InitialiseUnitsCombo(cmbConeHeightUOM, ControlContext.Pot.ConeHeight.CurrentUnits)
-        Utils.InitialiseText(txtDishRatio, ControlContext.Pot.fd.value, Nothing)
-        Utils.InitialiseText(txtKnuckleRatio, ControlContext.Pot.kd.value, Nothing)
+        Utils.InitialiseText(txtConeHeight, "", Nothing)
+        Utils.InitialiseUnitsCombo(cmbConeHeightUOM, "")
+        Utils.InitialiseText(txtDishRatio, "", Nothing)
+        Utils.InitialiseText(txtKnuckleRatio, "", Nothing)
         ' Must follow the combo setup, since it reads the selected orientation and head types.
         EnableHeadTypeFields()
 
-        Utils.InitialiseTextString(txtVesselID, ControlContext.Pot.VesselID.value, Nothing)
-        Utils.InitialiseTextString(txtVesselDescription, ControlContext.Pot.VesselDescription.value, Nothing)
+        Utils.InitialiseTextString(txtVesselID, "", Nothing)
+        Utils.InitialiseTextString(txtVesselDescription, "", Nothing)
         ' Reads the orientation from the model, not from the combo.
         SetPotGeometryLabels()
 

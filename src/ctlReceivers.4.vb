@@ -277,8 +277,8 @@ Partial Friend Class ctlReceivers
         Info.Add("lblVaporReceiver", New InfoItem("Vapor receiver only allowed when" & vbNewLine & "Condenser type = Partial on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
 
         Info.Add("lblDumpReceiver", New InfoItem("Dump liquid receiver only allowed when" & vbNewLine & "Valid phases = Vapor-Liquid on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
-        Info.Add("lblDumpl1Receiver", New InfoItem("Dump liquid 1 receiver only allowed when" & vbNewLine & "Valid phases = Vapor-Liquid-Liquid, Vapor-Liquid-LiquidCondenser, Vapor-Liquid-FreeWater or Vapor-Liquid-FreeWaterCondenser on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
-        Info.Add("lblDumpl2Receiver", New InfoItem("Dump liquid 2 receiver only allowed when" & vbNewLine & "Valid phases = Vapor-Liquid-Liquid, Vapor-Liquid-LiquidCondenser, Vapor-Liquid-FreeWater or Vapor-Liquid-FreeWaterCondenser on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
+        Info.Add("lbldumpl1receiver", New InfoItem("Dump liquid 1 receiver only allowed when" & vbNewLine & "Valid phases = Vapor-Liquid-Liquid, Vapor-Liquid-LiquidCondenser, Vapor-Liquid-FreeWater or Vapor-Liquid-FreeWaterCondenser on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
+        Info.Add("lbldumpl2receiver", New InfoItem("Dump liquid 2 receiver only allowed when" & vbNewLine & "Valid phases = Vapor-Liquid-Liquid, Vapor-Liquid-LiquidCondenser, Vapor-Liquid-FreeWater or Vapor-Liquid-FreeWaterCondenser on Setup form", System.Windows.Forms.ErrorIconAlignment.TopRight))
 
     End Sub
 

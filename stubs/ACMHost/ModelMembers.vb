@@ -154,17 +154,29 @@ Namespace AspenCustomModelerLibrary
         Public Function [C2Liquid1Recv](ByVal ParamArray keys As Object()) As Object
             Return Member("C2Liquid1Recv", keys)
         End Function
+        Public Function [C2Liquid1Recv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("C2Liquid1Recv_calc", keys)
+        End Function
         Public Function [C2Liquid2Recv](ByVal ParamArray keys As Object()) As Object
             Return Member("C2Liquid2Recv", keys)
         End Function
+        Public Function [C2Liquid2Recv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("C2Liquid2Recv_calc", keys)
+        End Function
         Public Function [C2LiquidRecv](ByVal ParamArray keys As Object()) As Object
             Return Member("C2LiquidRecv", keys)
+        End Function
+        Public Function [C2LiquidRecv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("C2LiquidRecv_calc", keys)
         End Function
         Public Function [C2VapDist](ByVal ParamArray keys As Object()) As Object
             Return Member("C2VapDist", keys)
         End Function
         Public Function [C2VaporRecv](ByVal ParamArray keys As Object()) As Object
             Return Member("C2VaporRecv", keys)
+        End Function
+        Public Function [C2VaporRecv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("C2VaporRecv_calc", keys)
         End Function
         Public Function [C3](ByVal ParamArray keys As Object()) As Object
             Return Member("C3", keys)
@@ -537,6 +549,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [Eff](ByVal ParamArray keys As Object()) As Object
             Return Member("Eff", keys)
+        End Function
+        Public Function [Effc](ByVal ParamArray keys As Object()) As Object
+            Return Member("Effc", keys)
         End Function
         Public Function [EfficienciesValid](ByVal ParamArray keys As Object()) As Object
             Return Member("EfficienciesValid", keys)
@@ -1153,11 +1168,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [Liquid1Recv](ByVal ParamArray keys As Object()) As Object
             Return Member("Liquid1Recv", keys)
         End Function
+        Public Function [Liquid1Recv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("Liquid1Recv_calc", keys)
+        End Function
         Public Function [Liquid2Recv](ByVal ParamArray keys As Object()) As Object
             Return Member("Liquid2Recv", keys)
         End Function
+        Public Function [Liquid2Recv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("Liquid2Recv_calc", keys)
+        End Function
         Public Function [LiquidRecv](ByVal ParamArray keys As Object()) As Object
             Return Member("LiquidRecv", keys)
+        End Function
+        Public Function [LiquidRecv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("LiquidRecv_calc", keys)
         End Function
         Public Function [LLowCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("LLowCoils", keys)
@@ -1216,6 +1240,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [McInitial](ByVal ParamArray keys As Object()) As Object
             Return Member("McInitial", keys)
         End Function
+        Public Function [McSol](ByVal ParamArray keys As Object()) As Object
+            Return Member("McSol", keys)
+        End Function
         Public Function [McTotal](ByVal ParamArray keys As Object()) As Object
             Return Member("McTotal", keys)
         End Function
@@ -1246,8 +1273,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [Ml1](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml1", keys)
         End Function
+        Public Function [Ml1c](ByVal ParamArray keys As Object()) As Object
+            Return Member("Ml1c", keys)
+        End Function
         Public Function [Ml2](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml2", keys)
+        End Function
+        Public Function [Ml2c](ByVal ParamArray keys As Object()) As Object
+            Return Member("Ml2c", keys)
         End Function
         Public Function [Mlc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mlc", keys)
@@ -1273,6 +1306,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [MmcInitial](ByVal ParamArray keys As Object()) As Object
             Return Member("MmcInitial", keys)
         End Function
+        Public Function [MmcSol](ByVal ParamArray keys As Object()) As Object
+            Return Member("MmcSol", keys)
+        End Function
         Public Function [MmcTotal](ByVal ParamArray keys As Object()) As Object
             Return Member("MmcTotal", keys)
         End Function
@@ -1291,8 +1327,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [Mml1](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml1", keys)
         End Function
+        Public Function [Mml1c](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mml1c", keys)
+        End Function
         Public Function [Mml2](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml2", keys)
+        End Function
+        Public Function [Mml2c](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mml2c", keys)
         End Function
         Public Function [Mmlc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mmlc", keys)
@@ -1302,6 +1344,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [MmlR](ByVal ParamArray keys As Object()) As Object
             Return Member("MmlR", keys)
+        End Function
+        Public Function [MmSol](ByVal ParamArray keys As Object()) As Object
+            Return Member("MmSol", keys)
         End Function
         Public Function [Mmv](ByVal ParamArray keys As Object()) As Object
             Return Member("Mmv", keys)
@@ -1317,6 +1362,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [ModifiedSinceLastFit](ByVal ParamArray keys As Object()) As Object
             Return Member("ModifiedSinceLastFit", keys)
+        End Function
+        Public Function [MSol](ByVal ParamArray keys As Object()) As Object
+            Return Member("MSol", keys)
         End Function
         Public Function [MucCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MucCoolCoils", keys)
@@ -2223,6 +2271,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [VaporRecv](ByVal ParamArray keys As Object()) As Object
             Return Member("VaporRecv", keys)
         End Function
+        Public Function [VaporRecv_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("VaporRecv_calc", keys)
+        End Function
         Public Function [VarComp](ByVal ParamArray keys As Object()) As Object
             Return Member("VarComp", keys)
         End Function
@@ -2400,6 +2451,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ZmR](ByVal ParamArray keys As Object()) As Object
             Return Member("ZmR", keys)
         End Function
+        Public Function [zms](ByVal ParamArray keys As Object()) As Object
+            Return Member("zms", keys)
+        End Function
         Public Function [ZmTotal](ByVal ParamArray keys As Object()) As Object
             Return Member("ZmTotal", keys)
         End Function
@@ -2408,6 +2462,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [ZR](ByVal ParamArray keys As Object()) As Object
             Return Member("ZR", keys)
+        End Function
+        Public Function [zs](ByVal ParamArray keys As Object()) As Object
+            Return Member("zs", keys)
         End Function
         Public Function [ZTotal](ByVal ParamArray keys As Object()) As Object
             Return Member("ZTotal", keys)

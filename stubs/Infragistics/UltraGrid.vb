@@ -394,6 +394,10 @@ Namespace Infragistics.Win.UltraWinGrid
             RowHeadersVisible = mLayout.Override.RowSelectors <> DefaultableBoolean.False
             Select Case mLayout.AutoFitStyle
                 Case AutoFitStyle.ResizeAllColumns
+                    ' Mono's DataGridView refuses Fill while a frozen column inherits the grid's mode: fixed columns keep their width.
+                    For Each fc As DataGridViewColumn In MyBase.Columns
+                        If fc.Frozen AndAlso fc.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet Then fc.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+                    Next
                     AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
                 Case Else
                     AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
@@ -418,7 +422,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 If dc.Visible = col.Hidden Then dc.Visible = Not col.Hidden
                 dc.HeaderText = If(col.Header.Caption, col.Key)
                 If col.MinWidth > 0 Then dc.MinimumWidth = Math.Max(2, col.MinWidth)
-                If AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill Then
+                If AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill AndAlso dc.InheritedAutoSizeMode = DataGridViewAutoSizeColumnMode.Fill Then
                     dc.FillWeight = Math.Max(1, col.StoredWidth)
                 ElseIf dc.AutoSizeMode <> DataGridViewAutoSizeColumnMode.Fill Then
                     dc.Width = Math.Max(dc.MinimumWidth, col.StoredWidth)
