@@ -100,9 +100,9 @@ Partial Friend Class ctlPotResults
         Else
             tabPotResults.TabPages.Remove(tpgMain)
         End If
-        If Not (ht.JacketHeating.value Or ht.JacketCooling.value) Then tabPotResults.TabPages.Remove(tpgJacket)
-        If Not (ht.CoilsHeating.value Or ht.CoilsCooling.value) Then tabPotResults.TabPages.Remove(tpgCoils)
-        If Not (ht.ExtHXHeating.value Or ht.ExtHXCooling.value) Then tabPotResults.TabPages.Remove(tpgExtHX)
+        If Not (CBool(ht.JacketHeating.value) Or CBool(ht.JacketCooling.value)) Then tabPotResults.TabPages.Remove(tpgJacket)
+        If Not (CBool(ht.CoilsHeating.value) Or CBool(ht.CoilsCooling.value)) Then tabPotResults.TabPages.Remove(tpgCoils)
+        If Not (CBool(ht.ExtHXHeating.value) Or CBool(ht.ExtHXCooling.value)) Then tabPotResults.TabPages.Remove(tpgExtHX)
     End Sub
 
     Private Sub RestoreRemovedTabPages()

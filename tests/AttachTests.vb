@@ -1,17 +1,342 @@
 Imports AspenCustomModelerLibrary
+Imports BatchSep
 
 ' Issue 11: attaching the control to a block, run mode, host events, component list, tree and help.
+' The other host's branch of the attach (selected by the host's name literal) is not tested: the
+' test would have to name that product.
 Public Class AttachTests
 
+    ' Job 1: standalone attach on the default block.
     <Fact>
     Public Sub StandaloneAttachBuildsTheTreeAndShowsConfiguration()
         Using s As New Session()
+            Dim b As Object = s.Block
             Assert.Empty(s.Messages)
+            Assert.IsType(Of ACMEventHandler)(Assert.Single(s.Host.EventSinks))
             Assert.NotNull(s.Node("Species"))
             Assert.Null(s.Node("Solver Options"))
-            Dim page = s.Open("Configuration")
-            Assert.True(page.Visible)
+            Assert.NotNull(s.Node("Solver options"))
+            Assert.Null(s.Node("External Charge Streams"))
+            Assert.NotNull(s.Node("Plots"))
+            Dim setup As ctlSetup = CType(s.Node("Configuration").Tag, ctlSetup)
+            Assert.True(setup.Visible)
+            Assert.True(setup.rbBatchDistillationColumn.Checked)
+            Assert.True(s.Control.cmbRunMode.Visible)
+            Assert.Equal({"Simulation", "Optimization"}, s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            For Each page As ctlABSForm In s.Control.UserControls.Values
+                If page.ACMValidAtt IsNot Nothing Then Assert.Equal(page.Valid, CBool(b.resolve(page.ACMValidAtt).Value))
+            Next
+            Assert.True(CBool(b.SpeciesValid.Value))
+            Assert.False(CBool(b.PotGeometryValid.Value))
+            Assert.Equal(s.Node("Pot Geometry").ImageIndex, 1)
+            For Each page As ctlABSForm In s.Control.Results.Values
+                Assert.Equal(CInt(enumIcons.FormNoResultsPresent), page.TreeNode.ImageIndex)
+            Next
         End Using
     End Sub
+
+    ' Job 1: the block's own choices: external streams, configuration, results present, data at time > 0.
+    <Fact>
+    Public Sub AttachFollowsTheBlocksSettingsAndLocksInputsWhenDataExists()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.UseExternalStreams.Value = True
+                                   b.Configuration.Value = "Pot"
+                                   b.NewSim.Value = False
+                                   b.ReInit.Value = False
+                                   h.Simulation.Time = 1.5
+                               End Sub)
+            Assert.Empty(s.Messages)
+            Assert.NotNull(s.Node("External Charge Streams"))
+            Assert.True(CType(s.Node("Configuration").Tag, ctlSetup).rbTank.Checked)
+            Assert.Contains("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            For Each page As ctlABSForm In s.Control.Results.Values
+                Assert.Equal(CInt(enumIcons.FormResultsOK), page.TreeNode.ImageIndex)
+            Next
+            Assert.False(s.Control.cmbRunMode.Enabled)
+            Assert.False(CType(s.Node("Configuration").Tag, ctlABSForm).IsEnabled)
+        End Using
+    End Sub
+
+    ' Job 1: a block not in Normal InitMode is refused: the control disposes itself, attaches no sink, says nothing.
+    <Fact>
+    Public Sub AttachRefusesABlockNotInNormalInitMode()
+        Using s As New Session(Sub(h, blk) CObj(blk).InitMode.Value = "Initialization")
+            Assert.True(s.Control.IsDisposed)
+            Assert.Empty(s.Host.EventSinks)
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Job 2: the run mode combo writes the block, the simulator mode follows and nodes are hidden.
+    <Fact>
+    Public Sub RunModeComboSetsTheRunModeAndHidesNodes()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Configuration.Value = "Pot"
+                                   b.ReInit.Value = False
+                               End Sub)
+            Dim b As Object = s.Block
+            Assert.Null(s.Node("OverHead"))
+            Assert.NotNull(s.Node("Operating Steps"))
+
+            SelectRunMode(s, "Fitting")
+            Assert.Equal("Fitting", CStr(b.ABSRunMode.Value))
+            Assert.True(CBool(b.ReInit.Value))
+            Assert.Equal("Estimation", s.Host.Simulation.RunMode)
+            Assert.NotNull(s.Node("Experiments"))
+            Assert.NotNull(s.Node("Fitting Cases"))
+            Assert.Null(s.Node("Operating Steps"))
+            Assert.Null(s.Node("Pot Results"))
+            Assert.Null(s.Node("Initial Conditions"))
+
+            SelectRunMode(s, "Simulation")
+            Assert.Equal("Simulation", CStr(b.ABSRunMode.Value))
+            Assert.Equal("Dynamic", s.Host.Simulation.RunMode)
+            Assert.NotNull(s.Node("Operating Steps"))
+            Assert.NotNull(s.Node("Pot Results"))
+            Assert.Null(s.Node("OverHead"))
+
+            ' The host's own run mode change moves the combo and the block with it.
+            s.Host.Simulation.RunMode = "Optimization"
+            s.Pump()
+            Assert.Equal("Optimization", CStr(s.Control.cmbRunMode.SelectedItem))
+            Assert.Equal("Optimization", CStr(b.ABSRunMode.Value))
+
+            ' A configuration other than Pot offers no Fitting; the column shows its own nodes.
+            b.Configuration.Value = "Batch distillation column"
+            s.Host.Simulation.RaiseUserChangedVariable("B1.Configuration")
+            s.Pump()
+            Assert.DoesNotContain("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            Assert.NotNull(s.Node("OverHead"))
+            Assert.Null(s.Node("Experiments"))
+        End Using
+    End Sub
+
+    ' Job 3: a user change in the host reaches the open page; ReInit moves the results icons; a
+    ' units-set change reloads the open page; changes the handler must ignore are ignored.
+    <Fact>
+    Public Sub HostVariableChangesReachTheOpenPage()
+        Using s As New Session(Sub(h, blk) CObj(blk).NewSim.Value = False)
+            Dim b As Object = s.Block
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+
+            b.Pot.D.Value = 2.5
+            s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D")
+            s.Pump()
+            Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
+
+            ' Time-profile (_OP) changes are not passed on.
+            b.Pot.D.Value = 3.5
+            s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D_OP(1)")
+            s.Pump()
+            Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
+
+            ' A units-set change reloads the open page from the block.
+            s.Host.Simulation.RaiseUomSetChanged("Metric")
+            s.Pump()
+            Assert.Equal(3.5, CDbl(page.txtPotDiameter.Text))
+
+            b.ReInit.Value = False
+            s.Host.Simulation.RaiseUserChangedVariable("B1.ReInit")
+            s.Pump()
+            Assert.Equal(CInt(enumIcons.FormResultsOK), s.Node("Pot Results").ImageIndex)
+            b.ReInit.Value = True
+            s.Host.Simulation.RaiseUserChangedVariable("B1.ReInit")
+            s.Pump()
+            Assert.Equal(CInt(enumIcons.FormInputChanged), s.Node("Pot Results").ImageIndex)
+
+            ' Outside Normal InitMode the host's changes are ignored.
+            b.InitMode.Value = "Initialization"
+            b.Pot.D.Value = 4.5
+            s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D")
+            s.Pump()
+            Assert.Equal(3.5, CDbl(page.txtPotDiameter.Text))
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Job 3: a step locks the inputs; rewind unlocks them and reloads the open page.
+    <Fact>
+    Public Sub RunLocksTheInputsAndRewindUnlocksThem()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+            s.Host.Simulation.Step()
+            s.Pump()
+            Assert.Equal(0.1, s.Host.Simulation.Time, 6)
+            Assert.False(s.Control.cmbRunMode.Enabled)
+            Assert.False(page.IsEnabled)
+            Assert.False(page.tpgPotGeometry.Enabled)
+
+            b.Pot.D.Value = 1.75
+            s.Host.Simulation.Rewind()
+            s.Pump()
+            Assert.True(s.Control.cmbRunMode.Enabled)
+            Assert.True(page.IsEnabled)
+            Assert.True(page.tpgPotGeometry.Enabled)
+            Assert.Equal(1.75, CDbl(page.txtPotDiameter.Text))
+        End Using
+    End Sub
+
+    ' Job 3: results follow each step when the Advanced page asks for it, otherwise only at the pause.
+    <Fact>
+    Public Sub StepCompleteUpdatesResultsOnlyWhenAsked()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            Dim results As ctlPotResults = CType(s.Open("Pot Results"), ctlPotResults)
+            b.Pot.T.Value("C") = 61.5
+            RunFor(s, 0.3)
+            Assert.Equal(61.5, CDbl(results.grdSummary(1, 1).Value))
+            s.Host.Simulation.Pause()
+            s.Pump()
+
+            Dim advanced As ctlAdvanced = CType(s.Open("Advanced"), ctlAdvanced)
+            advanced.chkUpdateResults.Checked = False
+            s.Pump()
+            Assert.False(CBool(b.UpdateResultsAfterStep.Value))
+            s.Open("Pot Results")
+            b.Pot.T.Value("C") = 72.25
+            RunFor(s, 0.3)
+            Assert.Equal(61.5, CDbl(results.grdSummary(1, 1).Value))
+            s.Host.Simulation.Pause()
+            s.Pump()
+            Assert.Equal(72.25, CDbl(results.grdSummary(1, 1).Value))
+        End Using
+    End Sub
+
+    ' Job 3: the block's user events: initialisation locks and unlocks, batch ends refresh results,
+    ' a restart at time zero rewinds; an unknown event changes nothing.
+    <Fact>
+    Public Sub UserEventsLockRefreshAndRewind()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            Dim sim = s.Host.Simulation
+            Dim results As ctlPotResults = CType(s.Open("Pot Results"), ctlPotResults)
+
+            sim.RaiseUserEvent("BSInitStarted")
+            s.Pump()
+            Assert.False(s.Control.cmbRunMode.Enabled)
+            sim.RaiseUserEvent("BSInitCompletedNotOK")
+            s.Pump()
+            Assert.True(s.Control.cmbRunMode.Enabled)
+
+            b.Pot.T.Value("C") = 45.0
+            sim.RaiseUserEvent("NoSuchEvent")
+            s.Pump()
+            Assert.NotEqual(45.0, CDbl(results.grdSummary(1, 1).Value))
+            sim.RaiseUserEvent("BSBatchEnd")
+            s.Pump()
+            Assert.Equal(45.0, CDbl(results.grdSummary(1, 1).Value))
+            b.Pot.T.Value("C") = 55.0
+            sim.RaiseUserEvent("BSUpdateResults")
+            s.Pump()
+            Assert.Equal(55.0, CDbl(results.grdSummary(1, 1).Value))
+
+            sim.RaiseUserEvent("BSInitStarted")
+            sim.RaiseUserEvent("BSInitCompletedOK")
+            s.Pump()
+            b.BatchNumber.Value = 1
+            sim.RaiseUserEvent("BSRestart")
+            s.Pump()
+            Assert.True(s.Control.cmbRunMode.Enabled)
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Job 4: the timer sees the component list change and re-initialises Species and the open page;
+    ' an empty list is left alone; a property method change re-initialises Species only.
+    <Fact>
+    Public Sub ComponentListChangeReinitialisesSpeciesAndTheOpenPage()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            Dim props = s.Host.Simulation.Flowsheet.Properties
+            Dim species As ctlSpecies = CType(s.Node("Species").Tag, ctlSpecies)
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+            b.Pot.D.Value = 1.25
+            props.SetComponents({"WATER", "METHANOL", "ETHANOL", "ACETONE"})
+            Assert.True(WaitFor(s, Function() RigRows(species) = 4, 8000))
+            Assert.True(WaitFor(s, Function() page.txtPotDiameter.Text = CStr(1.25), 1000))
+            Assert.Equal(4, CInt(props.ComponentList("Rigorous").Components.Count))
+
+            props.SetComponents(New String() {})
+            WaitFor(s, Function() False, 3500)
+            Assert.Equal(4, RigRows(species))
+
+            props.SetComponents({"WATER", "METHANOL", "ETHANOL", "ACETONE"})
+            props.ComponentList("Default").Option("OPSET") = "NRTL"
+            b.Pot.D.Value = 2.0
+            Assert.True(WaitFor(s, Function() species.txtRigOpSet.Text = "NRTL", 8000))
+            Assert.Equal(1.25, CDbl(page.txtPotDiameter.Text))
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Job 5: selecting a node shows and reloads its page; a field's description shows in the help
+    ' box; F1 asks the host for the page's help topic.
+    <Fact>
+    Public Sub TreeSelectionShowsThePageAndHelp()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            b.Pot.D.Value = 0.8
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+            Assert.True(page.Visible)
+            Assert.False(s.Node("Configuration").Tag.Visible)
+            Assert.True(s.Node("Pot Geometry").NodeFont.Bold)
+            Assert.Equal(0.8, CDbl(page.txtPotDiameter.Text))
+
+            b.Pot.D.Value = 0.9
+            s.Open("Configuration")
+            Assert.False(page.Visible)
+            s.Open("Pot Geometry")
+            Assert.Equal(0.9, CDbl(page.txtPotDiameter.Text))
+
+            Dim help As RichTextBox = CType(s.Control.Controls.Find("rtbHelpText", True)(0), RichTextBox)
+            page.txtPotDiameter.Focus()
+            s.Pump()
+            Assert.Equal(CStr(b.Pot.D.Description), help.Text)
+
+            ' A value that is not a number is refused: the block keeps its value.
+            s.Type(page.txtPotDiameter, "abc")
+            Assert.Equal(0.9, CDbl(b.Pot.D.Value))
+
+            page.txtPotDiameter.Focus()
+            s.Pump()
+            SendKeys.SendWait("{F1}")
+            s.Pump()
+            Dim call1 = Assert.Single(s.Host.Calls, Function(c) c.Target = "ShowContextHelp")
+            Assert.Equal({"ABS", "109"}, call1.Arguments.Select(Function(a) CStr(a)))
+        End Using
+    End Sub
+
+    Private Shared Sub SelectRunMode(ByVal s As Session, ByVal mode As String)
+        s.Control.cmbRunMode.SelectedItem = mode
+        ' The host tells its sinks of the change (standalone pages learn of it only this way:
+        ' Utilities.ACMValueChanged passes a change on to the pages only when embedded).
+        s.Host.Simulation.RaiseUserChangedVariable("B1.ABSRunMode")
+        s.Pump()
+    End Sub
+
+    ''' <summary>Runs the host's simulation until it has moved on by <paramref name="hours"/>.</summary>
+    Private Shared Sub RunFor(ByVal s As Session, ByVal hours As Double)
+        Dim target As Double = s.Host.Simulation.Time + hours - 0.000001
+        s.Host.Simulation.Run()
+        Assert.True(WaitFor(s, Function() s.Host.Simulation.Time >= target, 5000))
+    End Sub
+
+    Private Shared Function WaitFor(ByVal s As Session, ByVal done As Func(Of Boolean), ByVal ms As Integer) As Boolean
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        Do
+            s.Pump()
+            If done() Then Return True
+            Threading.Thread.Sleep(20)
+        Loop While Date.Now < until
+        Return done()
+    End Function
+
+    Private Shared Function RigRows(ByVal species As ctlSpecies) As Integer
+        Dim table As DataTable = TryCast(species.grdRigComps.DataSource, DataTable)
+        Return If(table Is Nothing, 0, table.Rows.Count)
+    End Function
 
 End Class

@@ -91,14 +91,29 @@ Namespace AspenCustomModelerLibrary
         Public Function [aReCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("aReCoolCoils", keys)
         End Function
+        Public Function [aReCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("aReCoolExtHX", keys)
+        End Function
         Public Function [aReCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("aReCoolJacket", keys)
+        End Function
+        Public Function [aReHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("aReHeatCoils", keys)
+        End Function
+        Public Function [aReHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("aReHeatExtHX", keys)
+        End Function
+        Public Function [aReHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("aReHeatJacket", keys)
         End Function
         Public Function [aRePot](ByVal ParamArray keys As Object()) As Object
             Return Member("aRePot", keys)
         End Function
         Public Function [AvailableVars](ByVal ParamArray keys As Object()) As Object
             Return Member("AvailableVars", keys)
+        End Function
+        Public Function [AvailableVarsSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("AvailableVarsSet", keys)
         End Function
         Public Function [BaseParameter](ByVal ParamArray keys As Object()) As Object
             Return Member("BaseParameter", keys)
@@ -121,8 +136,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [bPrCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrCoolCoils", keys)
         End Function
+        Public Function [bPrCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("bPrCoolExtHX", keys)
+        End Function
         Public Function [bPrCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrCoolJacket", keys)
+        End Function
+        Public Function [bPrHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("bPrHeatCoils", keys)
+        End Function
+        Public Function [bPrHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("bPrHeatExtHX", keys)
+        End Function
+        Public Function [bPrHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("bPrHeatJacket", keys)
         End Function
         Public Function [bPrPot](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrPot", keys)
@@ -250,6 +277,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ChargeValidPhases](ByVal ParamArray keys As Object()) As Object
             Return Member("ChargeValidPhases", keys)
         End Function
+        Public Function [ClsParam](ByVal ParamArray keys As Object()) As Object
+            Return Member("ClsParam", keys)
+        End Function
         Public Function [Cm](ByVal ParamArray keys As Object()) As Object
             Return Member("Cm", keys)
         End Function
@@ -352,6 +382,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [Converged](ByVal ParamArray keys As Object()) As Object
             Return Member("Converged", keys)
         End Function
+        Public Function [Correlation](ByVal ParamArray keys As Object()) As Object
+            Return Member("Correlation", keys)
+        End Function
         Public Function [Cp](ByVal ParamArray keys As Object()) As Object
             Return Member("Cp", keys)
         End Function
@@ -366,6 +399,15 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [CpMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("CpMedCoolJacket", keys)
+        End Function
+        Public Function [CpMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("CpMedHeatCoils", keys)
+        End Function
+        Public Function [CpMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("CpMedHeatExtHX", keys)
+        End Function
+        Public Function [CpMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("CpMedHeatJacket", keys)
         End Function
         Public Function [Cr](ByVal ParamArray keys As Object()) As Object
             Return Member("Cr", keys)
@@ -436,8 +478,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [DHydCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydCoolCoils", keys)
         End Function
+        Public Function [DHydCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("DHydCoolExtHX", keys)
+        End Function
         Public Function [DHydCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydCoolJacket", keys)
+        End Function
+        Public Function [DHydHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("DHydHeatCoils", keys)
+        End Function
+        Public Function [DHydHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("DHydHeatExtHX", keys)
+        End Function
+        Public Function [DHydHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("DHydHeatJacket", keys)
         End Function
         Public Function [Diameter](ByVal ParamArray keys As Object()) As Object
             Return Member("Diameter", keys)
@@ -466,8 +520,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [DNussCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussCoolCoils", keys)
         End Function
+        Public Function [DNussCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNussCoolExtHX", keys)
+        End Function
         Public Function [DNussCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussCoolJacket", keys)
+        End Function
+        Public Function [DNussHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNussHeatCoils", keys)
+        End Function
+        Public Function [DNussHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNussHeatExtHX", keys)
+        End Function
+        Public Function [DNussHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNussHeatJacket", keys)
         End Function
         Public Function [DNussPot](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussPot", keys)
@@ -532,6 +598,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [DummyCustomVar](ByVal ParamArray keys As Object()) As Object
             Return Member("DummyCustomVar", keys)
         End Function
+        Public Function [DummyDose](ByVal ParamArray keys As Object()) As Object
+            Return Member("DummyDose", keys)
+        End Function
         Public Function [Duration](ByVal ParamArray keys As Object()) As Object
             Return Member("Duration", keys)
         End Function
@@ -546,6 +615,18 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [DutyCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DutyCoolJacket", keys)
+        End Function
+        Public Function [DutyHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("DutyHeatCoils", keys)
+        End Function
+        Public Function [DutyHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("DutyHeatExtHX", keys)
+        End Function
+        Public Function [DutyHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("DutyHeatJacket", keys)
+        End Function
+        Public Function [DutyValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("DutyValues", keys)
         End Function
         Public Function [Eff](ByVal ParamArray keys As Object()) As Object
             Return Member("Eff", keys)
@@ -577,6 +658,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [EstimatedVal](ByVal ParamArray keys As Object()) As Object
             Return Member("EstimatedVal", keys)
         End Function
+        Public Function [EstimatedVarsSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("EstimatedVarsSet", keys)
+        End Function
         Public Function [Estimation_Solver](ByVal ParamArray keys As Object()) As Object
             Return Member("Estimation_Solver", keys)
         End Function
@@ -591,6 +675,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [ExperimentDesc](ByVal ParamArray keys As Object()) As Object
             Return Member("ExperimentDesc", keys)
+        End Function
+        Public Function [ExperimentResults](ByVal ParamArray keys As Object()) As Object
+            Return Member("ExperimentResults", keys)
         End Function
         Public Function [Experiments](ByVal ParamArray keys As Object()) As Object
             Return Member("Experiments", keys)
@@ -652,17 +739,47 @@ Namespace AspenCustomModelerLibrary
         Public Function [False](ByVal ParamArray keys As Object()) As Object
             Return Member("False", keys)
         End Function
+        Public Function [FBoilupCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupCoolCoils", keys)
+        End Function
+        Public Function [FBoilupCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupCoolExtHX", keys)
+        End Function
+        Public Function [FBoilupCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupCoolJacket", keys)
+        End Function
+        Public Function [FBoilupHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupHeatCoils", keys)
+        End Function
+        Public Function [FBoilupHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupHeatExtHX", keys)
+        End Function
+        Public Function [FBoilupHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FBoilupHeatJacket", keys)
+        End Function
         Public Function [FCool](ByVal ParamArray keys As Object()) As Object
             Return Member("FCool", keys)
         End Function
         Public Function [fCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("fCoolCoils", keys)
         End Function
+        Public Function [fCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("fCoolExtHX", keys)
+        End Function
         Public Function [fCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("fCoolJacket", keys)
         End Function
         Public Function [fD](ByVal ParamArray keys As Object()) As Object
             Return Member("fD", keys)
+        End Function
+        Public Function [fHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("fHeatCoils", keys)
+        End Function
+        Public Function [fHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("fHeatExtHX", keys)
+        End Function
+        Public Function [fHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("fHeatJacket", keys)
         End Function
         Public Function [FilmHTCOptCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FilmHTCOptCoolCoils", keys)
@@ -709,8 +826,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [Fl1out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fl1out", keys)
         End Function
+        Public Function [Fl1out_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fl1out_OP", keys)
+        End Function
         Public Function [Fl2out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fl2out", keys)
+        End Function
+        Public Function [Fl2out_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fl2out_OP", keys)
         End Function
         Public Function [FldClcMth](ByVal ParamArray keys As Object()) As Object
             Return Member("FldClcMth", keys)
@@ -718,14 +841,41 @@ Namespace AspenCustomModelerLibrary
         Public Function [Flood_Calc](ByVal ParamArray keys As Object()) As Object
             Return Member("Flood_Calc", keys)
         End Function
+        Public Function [FloodFrac](ByVal ParamArray keys As Object()) As Object
+            Return Member("FloodFrac", keys)
+        End Function
+        Public Function [FloodFrac_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("FloodFrac_OP", keys)
+        End Function
         Public Function [Flout](ByVal ParamArray keys As Object()) As Object
             Return Member("Flout", keys)
+        End Function
+        Public Function [Flout_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Flout_OP", keys)
         End Function
         Public Function [FlowBasis](ByVal ParamArray keys As Object()) As Object
             Return Member("FlowBasis", keys)
         End Function
         Public Function [Fm](ByVal ParamArray keys As Object()) As Object
             Return Member("Fm", keys)
+        End Function
+        Public Function [FmBoilupCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupCoolCoils", keys)
+        End Function
+        Public Function [FmBoilupCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupCoolExtHX", keys)
+        End Function
+        Public Function [FmBoilupCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupCoolJacket", keys)
+        End Function
+        Public Function [FmBoilupHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupHeatCoils", keys)
+        End Function
+        Public Function [FmBoilupHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupHeatExtHX", keys)
+        End Function
+        Public Function [FmBoilupHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmBoilupHeatJacket", keys)
         End Function
         Public Function [FMExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("FMExtHX", keys)
@@ -739,11 +889,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [Fml1out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fml1out", keys)
         End Function
+        Public Function [Fml1out_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fml1out_OP", keys)
+        End Function
         Public Function [Fml2out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fml2out", keys)
         End Function
+        Public Function [Fml2out_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fml2out_OP", keys)
+        End Function
         Public Function [Fmlout](ByVal ParamArray keys As Object()) As Object
             Return Member("Fmlout", keys)
+        End Function
+        Public Function [Fmlout_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fmlout_OP", keys)
         End Function
         Public Function [FmMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedCoolCoils", keys)
@@ -760,11 +919,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [FmMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedCoolJacket", keys)
         End Function
+        Public Function [FmMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmMedHeatCoils", keys)
+        End Function
         Public Function [FmMedHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedHeatCoils_calc", keys)
         End Function
+        Public Function [FmMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmMedHeatExtHX", keys)
+        End Function
         Public Function [FmMedHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedHeatExtHX_calc", keys)
+        End Function
+        Public Function [FmMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmMedHeatJacket", keys)
         End Function
         Public Function [FmR](ByVal ParamArray keys As Object()) As Object
             Return Member("FmR", keys)
@@ -787,11 +955,29 @@ Namespace AspenCustomModelerLibrary
         Public Function [FmRReflux2](ByVal ParamArray keys As Object()) As Object
             Return Member("FmRReflux2", keys)
         End Function
+        Public Function [FmSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamCoolCoils", keys)
+        End Function
+        Public Function [FmSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamCoolExtHX", keys)
+        End Function
+        Public Function [FmSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamCoolJacket", keys)
+        End Function
+        Public Function [FmSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamHeatCoils", keys)
+        End Function
         Public Function [FmSteamHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("FmSteamHeatCoils_calc", keys)
         End Function
+        Public Function [FmSteamHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamHeatExtHX", keys)
+        End Function
         Public Function [FmSteamHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("FmSteamHeatExtHX_calc", keys)
+        End Function
+        Public Function [FmSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamHeatJacket", keys)
         End Function
         Public Function [Fmv_out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fmv_out", keys)
@@ -799,11 +985,32 @@ Namespace AspenCustomModelerLibrary
         Public Function [Fmvout](ByVal ParamArray keys As Object()) As Object
             Return Member("Fmvout", keys)
         End Function
+        Public Function [Fmvout_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fmvout_OP", keys)
+        End Function
         Public Function [FoamFac](ByVal ParamArray keys As Object()) As Object
             Return Member("FoamFac", keys)
         End Function
         Public Function [fPot](ByVal ParamArray keys As Object()) As Object
             Return Member("fPot", keys)
+        End Function
+        Public Function [FracVapCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapCoolCoils", keys)
+        End Function
+        Public Function [FracVapCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapCoolExtHX", keys)
+        End Function
+        Public Function [FracVapCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapCoolJacket", keys)
+        End Function
+        Public Function [FracVapHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapHeatCoils", keys)
+        End Function
+        Public Function [FracVapHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapHeatExtHX", keys)
+        End Function
+        Public Function [FracVapHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("FracVapHeatJacket", keys)
         End Function
         Public Function [FRDist](ByVal ParamArray keys As Object()) As Object
             Return Member("FRDist", keys)
@@ -831,6 +1038,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [Fvout](ByVal ParamArray keys As Object()) As Object
             Return Member("Fvout", keys)
+        End Function
+        Public Function [Fvout_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Fvout_OP", keys)
         End Function
         Public Function [Gain](ByVal ParamArray keys As Object()) As Object
             Return Member("Gain", keys)
@@ -874,8 +1084,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [HFilmFixCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixCoolCoils", keys)
         End Function
+        Public Function [HFilmFixCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("HFilmFixCoolExtHX", keys)
+        End Function
         Public Function [HFilmFixCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixCoolJacket", keys)
+        End Function
+        Public Function [HFilmFixHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("HFilmFixHeatCoils", keys)
+        End Function
+        Public Function [HFilmFixHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("HFilmFixHeatExtHX", keys)
+        End Function
+        Public Function [HFilmFixHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("HFilmFixHeatJacket", keys)
         End Function
         Public Function [HFilmFixPot](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixPot", keys)
@@ -1051,6 +1273,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [IsDose](ByVal ParamArray keys As Object()) As Object
             Return Member("IsDose", keys)
         End Function
+        Public Function [IsExternalStream](ByVal ParamArray keys As Object()) As Object
+            Return Member("IsExternalStream", keys)
+        End Function
         Public Function [IsReactorVar](ByVal ParamArray keys As Object()) As Object
             Return Member("IsReactorVar", keys)
         End Function
@@ -1105,8 +1330,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [KMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedCoolCoils", keys)
         End Function
+        Public Function [KMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("KMedCoolExtHX", keys)
+        End Function
         Public Function [KMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedCoolJacket", keys)
+        End Function
+        Public Function [KMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("KMedHeatCoils", keys)
+        End Function
+        Public Function [KMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("KMedHeatExtHX", keys)
+        End Function
+        Public Function [KMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("KMedHeatJacket", keys)
         End Function
         Public Function [KMethod](ByVal ParamArray keys As Object()) As Object
             Return Member("KMethod", keys)
@@ -1216,17 +1453,44 @@ Namespace AspenCustomModelerLibrary
         Public Function [Mass](ByVal ParamArray keys As Object()) As Object
             Return Member("Mass", keys)
         End Function
+        Public Function [MassConcValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassConcValues", keys)
+        End Function
+        Public Function [MassDosage](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassDosage", keys)
+        End Function
+        Public Function [MassFlowValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassFlowValues", keys)
+        End Function
+        Public Function [MassFracValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassFracValues", keys)
+        End Function
+        Public Function [MassHoldupValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassHoldupValues", keys)
+        End Function
         Public Function [Material](ByVal ParamArray keys As Object()) As Object
             Return Member("Material", keys)
         End Function
         Public Function [MaxDuration](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxDuration", keys)
         End Function
+        Public Function [MaxDutyCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("MaxDutyCoolCoils", keys)
+        End Function
+        Public Function [MaxDutyCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("MaxDutyCoolExtHX", keys)
+        End Function
+        Public Function [MaxDutyCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("MaxDutyCoolJacket", keys)
+        End Function
         Public Function [MaxDutyHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxDutyHeatCoils", keys)
         End Function
         Public Function [MaxDutyHeatExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxDutyHeatExtHX", keys)
+        End Function
+        Public Function [MaxDutyHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("MaxDutyHeatJacket", keys)
         End Function
         Public Function [MaxNumberOfBatches](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxNumberOfBatches", keys)
@@ -1249,14 +1513,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [MCumCharge](ByVal ParamArray keys As Object()) As Object
             Return Member("MCumCharge", keys)
         End Function
+        Public Function [Measurement](ByVal ParamArray keys As Object()) As Object
+            Return Member("Measurement", keys)
+        End Function
         Public Function [MeasurementDescriptionSet](ByVal ParamArray keys As Object()) As Object
             Return Member("MeasurementDescriptionSet", keys)
+        End Function
+        Public Function [MeasurementName](ByVal ParamArray keys As Object()) As Object
+            Return Member("MeasurementName", keys)
         End Function
         Public Function [Measurements](ByVal ParamArray keys As Object()) As Object
             Return Member("Measurements", keys)
         End Function
-        Public Function [MeasurementSet](ByVal ParamArray keys As Object()) As Object
-            Return Member("MeasurementSet", keys)
+        Public Function [measurementset](ByVal ParamArray keys As Object()) As Object
+            Return Member("measurementset", keys)
         End Function
         Public Function [MeasurementType](ByVal ParamArray keys As Object()) As Object
             Return Member("MeasurementType", keys)
@@ -1273,14 +1543,23 @@ Namespace AspenCustomModelerLibrary
         Public Function [Ml1](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml1", keys)
         End Function
+        Public Function [Ml1_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Ml1_OP", keys)
+        End Function
         Public Function [Ml1c](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml1c", keys)
         End Function
         Public Function [Ml2](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml2", keys)
         End Function
+        Public Function [Ml2_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Ml2_OP", keys)
+        End Function
         Public Function [Ml2c](ByVal ParamArray keys As Object()) As Object
             Return Member("Ml2c", keys)
+        End Function
+        Public Function [Ml_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Ml_OP", keys)
         End Function
         Public Function [Mlc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mlc", keys)
@@ -1290,6 +1569,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [MlR](ByVal ParamArray keys As Object()) As Object
             Return Member("MlR", keys)
+        End Function
+        Public Function [MlStages](ByVal ParamArray keys As Object()) As Object
+            Return Member("MlStages", keys)
         End Function
         Public Function [Mm](ByVal ParamArray keys As Object()) As Object
             Return Member("Mm", keys)
@@ -1327,14 +1609,23 @@ Namespace AspenCustomModelerLibrary
         Public Function [Mml1](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml1", keys)
         End Function
+        Public Function [Mml1_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mml1_OP", keys)
+        End Function
         Public Function [Mml1c](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml1c", keys)
         End Function
         Public Function [Mml2](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml2", keys)
         End Function
+        Public Function [Mml2_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mml2_OP", keys)
+        End Function
         Public Function [Mml2c](ByVal ParamArray keys As Object()) As Object
             Return Member("Mml2c", keys)
+        End Function
+        Public Function [Mml_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mml_OP", keys)
         End Function
         Public Function [Mmlc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mmlc", keys)
@@ -1345,11 +1636,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [MmlR](ByVal ParamArray keys As Object()) As Object
             Return Member("MmlR", keys)
         End Function
+        Public Function [MmlStages](ByVal ParamArray keys As Object()) As Object
+            Return Member("MmlStages", keys)
+        End Function
         Public Function [MmSol](ByVal ParamArray keys As Object()) As Object
             Return Member("MmSol", keys)
         End Function
+        Public Function [MmTotal](ByVal ParamArray keys As Object()) As Object
+            Return Member("MmTotal", keys)
+        End Function
         Public Function [Mmv](ByVal ParamArray keys As Object()) As Object
             Return Member("Mmv", keys)
+        End Function
+        Public Function [Mmv_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mmv_OP", keys)
         End Function
         Public Function [Mmvc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mmvc", keys)
@@ -1357,35 +1657,86 @@ Namespace AspenCustomModelerLibrary
         Public Function [MmvcStages](ByVal ParamArray keys As Object()) As Object
             Return Member("MmvcStages", keys)
         End Function
+        Public Function [MmvStages](ByVal ParamArray keys As Object()) As Object
+            Return Member("MmvStages", keys)
+        End Function
         Public Function [ModelDetail](ByVal ParamArray keys As Object()) As Object
             Return Member("ModelDetail", keys)
         End Function
         Public Function [ModifiedSinceLastFit](ByVal ParamArray keys As Object()) As Object
             Return Member("ModifiedSinceLastFit", keys)
         End Function
+        Public Function [MolarConcValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MolarConcValues", keys)
+        End Function
+        Public Function [MolarHoldupValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MolarHoldupValues", keys)
+        End Function
+        Public Function [MoleDosage](ByVal ParamArray keys As Object()) As Object
+            Return Member("MoleDosage", keys)
+        End Function
+        Public Function [MoleFlowValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MoleFlowValues", keys)
+        End Function
+        Public Function [MoleFracValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("MoleFracValues", keys)
+        End Function
         Public Function [MSol](ByVal ParamArray keys As Object()) As Object
             Return Member("MSol", keys)
+        End Function
+        Public Function [MTotal](ByVal ParamArray keys As Object()) As Object
+            Return Member("MTotal", keys)
         End Function
         Public Function [MucCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MucCoolCoils", keys)
         End Function
+        Public Function [MucCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("MucCoolExtHX", keys)
+        End Function
         Public Function [MucCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("MucCoolJacket", keys)
+        End Function
+        Public Function [MucHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("MucHeatCoils", keys)
+        End Function
+        Public Function [MucHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("MucHeatExtHX", keys)
+        End Function
+        Public Function [MucHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("MucHeatJacket", keys)
         End Function
         Public Function [MucPot](ByVal ParamArray keys As Object()) As Object
             Return Member("MucPot", keys)
         End Function
+        Public Function [mul](ByVal ParamArray keys As Object()) As Object
+            Return Member("mul", keys)
+        End Function
+        Public Function [mul_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("mul_OP", keys)
+        End Function
         Public Function [Multiplier](ByVal ParamArray keys As Object()) As Object
             Return Member("Multiplier", keys)
         End Function
+        Public Function [muv](ByVal ParamArray keys As Object()) As Object
+            Return Member("muv", keys)
+        End Function
+        Public Function [muv_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("muv_OP", keys)
+        End Function
         Public Function [Mv](ByVal ParamArray keys As Object()) As Object
             Return Member("Mv", keys)
+        End Function
+        Public Function [Mv_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Mv_OP", keys)
         End Function
         Public Function [Mvc](ByVal ParamArray keys As Object()) As Object
             Return Member("Mvc", keys)
         End Function
         Public Function [MvcStages](ByVal ParamArray keys As Object()) As Object
             Return Member("MvcStages", keys)
+        End Function
+        Public Function [MvStages](ByVal ParamArray keys As Object()) As Object
+            Return Member("MvStages", keys)
         End Function
         Public Function [NAdsTerm](ByVal ParamArray keys As Object()) As Object
             Return Member("NAdsTerm", keys)
@@ -1471,6 +1822,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [NStageAct](ByVal ParamArray keys As Object()) As Object
             Return Member("NStageAct", keys)
         End Function
+        Public Function [NSubCls](ByVal ParamArray keys As Object()) As Object
+            Return Member("NSubCls", keys)
+        End Function
         Public Function [NumberOfBatches](ByVal ParamArray keys As Object()) As Object
             Return Member("NumberOfBatches", keys)
         End Function
@@ -1540,6 +1894,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [P_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("P_calc", keys)
         End Function
+        Public Function [P_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("P_OP", keys)
+        End Function
         Public Function [P_vent](ByVal ParamArray keys As Object()) As Object
             Return Member("P_vent", keys)
         End Function
@@ -1606,6 +1963,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [PhaseEquilibrium](ByVal ParamArray keys As Object()) As Object
             Return Member("PhaseEquilibrium", keys)
         End Function
+        Public Function [PhaseEquilibriumModified](ByVal ParamArray keys As Object()) As Object
+            Return Member("PhaseEquilibriumModified", keys)
+        End Function
         Public Function [PhaseType](ByVal ParamArray keys As Object()) As Object
             Return Member("PhaseType", keys)
         End Function
@@ -1651,6 +2011,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [PressureHoldupsValid](ByVal ParamArray keys As Object()) As Object
             Return Member("PressureHoldupsValid", keys)
         End Function
+        Public Function [PressureValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("PressureValues", keys)
+        End Function
         Public Function [PresUnit](ByVal ParamArray keys As Object()) As Object
             Return Member("PresUnit", keys)
         End Function
@@ -1678,14 +2041,41 @@ Namespace AspenCustomModelerLibrary
         Public Function [PropOptCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("PropOptCoolJacket", keys)
         End Function
+        Public Function [PropOptHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("PropOptHeatCoils", keys)
+        End Function
+        Public Function [PropOptHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("PropOptHeatExtHX", keys)
+        End Function
+        Public Function [PropOptHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("PropOptHeatJacket", keys)
+        End Function
         Public Function [PropOption](ByVal ParamArray keys As Object()) As Object
             Return Member("PropOption", keys)
+        End Function
+        Public Function [PSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamCoolCoils", keys)
+        End Function
+        Public Function [PSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamCoolExtHX", keys)
+        End Function
+        Public Function [PSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamCoolJacket", keys)
+        End Function
+        Public Function [PSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamHeatCoils", keys)
         End Function
         Public Function [PSteamHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("PSteamHeatCoils_calc", keys)
         End Function
+        Public Function [PSteamHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamHeatExtHX", keys)
+        End Function
         Public Function [PSteamHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("PSteamHeatExtHX_calc", keys)
+        End Function
+        Public Function [PSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamHeatJacket", keys)
         End Function
         Public Function [PV](ByVal ParamArray keys As Object()) As Object
             Return Member("PV", keys)
@@ -1738,6 +2128,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [QNet](ByVal ParamArray keys As Object()) As Object
             Return Member("QNet", keys)
         End Function
+        Public Function [QNet_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("QNet_OP", keys)
+        End Function
         Public Function [QR](ByVal ParamArray keys As Object()) As Object
             Return Member("QR", keys)
         End Function
@@ -1746,6 +2139,12 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [RampTime](ByVal ParamArray keys As Object()) As Object
             Return Member("RampTime", keys)
+        End Function
+        Public Function [rate](ByVal ParamArray keys As Object()) As Object
+            Return Member("rate", keys)
+        End Function
+        Public Function [rate_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("rate_op", keys)
         End Function
         Public Function [RateExpression](ByVal ParamArray keys As Object()) As Object
             Return Member("RateExpression", keys)
@@ -1779,6 +2178,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [ReactionModelsValid](ByVal ParamArray keys As Object()) As Object
             Return Member("ReactionModelsValid", keys)
+        End Function
+        Public Function [ReactionModified](ByVal ParamArray keys As Object()) As Object
+            Return Member("ReactionModified", keys)
         End Function
         Public Function [ReactionName](ByVal ParamArray keys As Object()) As Object
             Return Member("ReactionName", keys)
@@ -1848,11 +2250,35 @@ Namespace AspenCustomModelerLibrary
         Public Function [RevParamCalc](ByVal ParamArray keys As Object()) As Object
             Return Member("RevParamCalc", keys)
         End Function
+        Public Function [rhoml](ByVal ParamArray keys As Object()) As Object
+            Return Member("rhoml", keys)
+        End Function
+        Public Function [rhoml_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("rhoml_OP", keys)
+        End Function
         Public Function [RhomMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedCoolCoils", keys)
         End Function
+        Public Function [RhomMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("RhomMedCoolExtHX", keys)
+        End Function
         Public Function [RhomMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedCoolJacket", keys)
+        End Function
+        Public Function [RhomMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("RhomMedHeatCoils", keys)
+        End Function
+        Public Function [RhomMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("RhomMedHeatExtHX", keys)
+        End Function
+        Public Function [RhomMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("RhomMedHeatJacket", keys)
+        End Function
+        Public Function [rhomv](ByVal ParamArray keys As Object()) As Object
+            Return Member("rhomv", keys)
+        End Function
+        Public Function [rhomv_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("rhomv_OP", keys)
         End Function
         Public Function [Rigorous](ByVal ParamArray keys As Object()) As Object
             Return Member("Rigorous", keys)
@@ -1919,6 +2345,12 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [SetupValid](ByVal ParamArray keys As Object()) As Object
             Return Member("SetupValid", keys)
+        End Function
+        Public Function [sigma](ByVal ParamArray keys As Object()) As Object
+            Return Member("sigma", keys)
+        End Function
+        Public Function [sigma_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("sigma_OP", keys)
         End Function
         Public Function [SimOption](ByVal ParamArray keys As Object()) As Object
             Return Member("SimOption", keys)
@@ -2010,6 +2442,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [T_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("T_calc", keys)
         End Function
+        Public Function [T_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("T_OP", keys)
+        End Function
         Public Function [TAmb](ByVal ParamArray keys As Object()) As Object
             Return Member("TAmb", keys)
         End Function
@@ -2031,6 +2466,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [Temp_exp](ByVal ParamArray keys As Object()) As Object
             Return Member("Temp_exp", keys)
         End Function
+        Public Function [TemperatureValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("TemperatureValues", keys)
+        End Function
         Public Function [ThermalFluidCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ThermalFluidCoolCoils", keys)
         End Function
@@ -2039,6 +2477,15 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [ThermalFluidCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("ThermalFluidCoolJacket", keys)
+        End Function
+        Public Function [ThermalFluidHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("ThermalFluidHeatCoils", keys)
+        End Function
+        Public Function [ThermalFluidHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("ThermalFluidHeatExtHX", keys)
+        End Function
+        Public Function [ThermalFluidHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("ThermalFluidHeatJacket", keys)
         End Function
         Public Function [ThermalFluidPropCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ThermalFluidPropCoolCoils", keys)
@@ -2064,6 +2511,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ThVesselWall](ByVal ParamArray keys As Object()) As Object
             Return Member("ThVesselWall", keys)
         End Function
+        Public Function [Times](ByVal ParamArray keys As Object()) As Object
+            Return Member("Times", keys)
+        End Function
         Public Function [TimeValue](ByVal ParamArray keys As Object()) As Object
             Return Member("TimeValue", keys)
         End Function
@@ -2088,11 +2538,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [TMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedCoolJacket", keys)
         End Function
+        Public Function [TMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedHeatCoils", keys)
+        End Function
         Public Function [TMedHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedHeatCoils_calc", keys)
         End Function
+        Public Function [TMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedHeatExtHX", keys)
+        End Function
         Public Function [TMedHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedHeatExtHX_calc", keys)
+        End Function
+        Public Function [TMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedHeatJacket", keys)
         End Function
         Public Function [TMedInCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInCoolCoils", keys)
@@ -2109,11 +2568,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [TMedInCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInCoolJacket", keys)
         End Function
+        Public Function [TMedInHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedInHeatCoils", keys)
+        End Function
         Public Function [TMedInHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInHeatCoils_calc", keys)
         End Function
+        Public Function [TMedInHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedInHeatExtHX", keys)
+        End Function
         Public Function [TMedInHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInHeatExtHX_calc", keys)
+        End Function
+        Public Function [TMedInHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedInHeatJacket", keys)
         End Function
         Public Function [TMedOutCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedOutCoolCoils", keys)
@@ -2178,11 +2646,29 @@ Namespace AspenCustomModelerLibrary
         Public Function [True](ByVal ParamArray keys As Object()) As Object
             Return Member("True", keys)
         End Function
+        Public Function [TSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamCoolCoils", keys)
+        End Function
+        Public Function [TSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamCoolExtHX", keys)
+        End Function
+        Public Function [TSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamCoolJacket", keys)
+        End Function
+        Public Function [TSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamHeatCoils", keys)
+        End Function
         Public Function [TSteamHeatCoils_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TSteamHeatCoils_calc", keys)
         End Function
+        Public Function [TSteamHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamHeatExtHX", keys)
+        End Function
         Public Function [TSteamHeatExtHX_calc](ByVal ParamArray keys As Object()) As Object
             Return Member("TSteamHeatExtHX_calc", keys)
+        End Function
+        Public Function [TSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamHeatJacket", keys)
         End Function
         Public Function [TSub](ByVal ParamArray keys As Object()) As Object
             Return Member("TSub", keys)
@@ -2205,8 +2691,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [UEnv](ByVal ParamArray keys As Object()) As Object
             Return Member("UEnv", keys)
         End Function
+        Public Function [UHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("UHeatCoils", keys)
+        End Function
         Public Function [UHeatExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("UHeatExtHX", keys)
+        End Function
+        Public Function [UHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("UHeatJacket", keys)
         End Function
         Public Function [Unit](ByVal ParamArray keys As Object()) As Object
             Return Member("Unit", keys)
@@ -2334,8 +2826,20 @@ Namespace AspenCustomModelerLibrary
         Public Function [ViscMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedCoolCoils", keys)
         End Function
+        Public Function [ViscMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("ViscMedCoolExtHX", keys)
+        End Function
         Public Function [ViscMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedCoolJacket", keys)
+        End Function
+        Public Function [ViscMedHeatCoils](ByVal ParamArray keys As Object()) As Object
+            Return Member("ViscMedHeatCoils", keys)
+        End Function
+        Public Function [ViscMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
+            Return Member("ViscMedHeatExtHX", keys)
+        End Function
+        Public Function [ViscMedHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("ViscMedHeatJacket", keys)
         End Function
         Public Function [Vl](ByVal ParamArray keys As Object()) As Object
             Return Member("Vl", keys)
@@ -2343,8 +2847,17 @@ Namespace AspenCustomModelerLibrary
         Public Function [Vl1](ByVal ParamArray keys As Object()) As Object
             Return Member("Vl1", keys)
         End Function
+        Public Function [Vl1_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Vl1_OP", keys)
+        End Function
         Public Function [Vl2](ByVal ParamArray keys As Object()) As Object
             Return Member("Vl2", keys)
+        End Function
+        Public Function [Vl2_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Vl2_OP", keys)
+        End Function
+        Public Function [Vl_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Vl_OP", keys)
         End Function
         Public Function [VlR](ByVal ParamArray keys As Object()) As Object
             Return Member("VlR", keys)
@@ -2376,11 +2889,23 @@ Namespace AspenCustomModelerLibrary
         Public Function [VoidFracAct](ByVal ParamArray keys As Object()) As Object
             Return Member("VoidFracAct", keys)
         End Function
+        Public Function [VolumeDosage](ByVal ParamArray keys As Object()) As Object
+            Return Member("VolumeDosage", keys)
+        End Function
+        Public Function [VolumeFlowValues](ByVal ParamArray keys As Object()) As Object
+            Return Member("VolumeFlowValues", keys)
+        End Function
         Public Function [VReactor](ByVal ParamArray keys As Object()) As Object
             Return Member("VReactor", keys)
         End Function
         Public Function [vsll](ByVal ParamArray keys As Object()) As Object
             Return Member("vsll", keys)
+        End Function
+        Public Function [Vv](ByVal ParamArray keys As Object()) As Object
+            Return Member("Vv", keys)
+        End Function
+        Public Function [Vv_OP](ByVal ParamArray keys As Object()) As Object
+            Return Member("Vv_OP", keys)
         End Function
         Public Function [WaterID](ByVal ParamArray keys As Object()) As Object
             Return Member("WaterID", keys)
@@ -2391,8 +2916,17 @@ Namespace AspenCustomModelerLibrary
         Public Function [x1](ByVal ParamArray keys As Object()) As Object
             Return Member("x1", keys)
         End Function
+        Public Function [x1_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("x1_op", keys)
+        End Function
         Public Function [x2](ByVal ParamArray keys As Object()) As Object
             Return Member("x2", keys)
+        End Function
+        Public Function [x2_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("x2_op", keys)
+        End Function
+        Public Function [x_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("x_op", keys)
         End Function
         Public Function [xm](ByVal ParamArray keys As Object()) As Object
             Return Member("xm", keys)
@@ -2400,8 +2934,17 @@ Namespace AspenCustomModelerLibrary
         Public Function [xm1](ByVal ParamArray keys As Object()) As Object
             Return Member("xm1", keys)
         End Function
+        Public Function [xm1_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("xm1_op", keys)
+        End Function
         Public Function [xm2](ByVal ParamArray keys As Object()) As Object
             Return Member("xm2", keys)
+        End Function
+        Public Function [xm2_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("xm2_op", keys)
+        End Function
+        Public Function [xm_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("xm_op", keys)
         End Function
         Public Function [xmStages](ByVal ParamArray keys As Object()) As Object
             Return Member("xmStages", keys)
@@ -2412,8 +2955,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [y](ByVal ParamArray keys As Object()) As Object
             Return Member("y", keys)
         End Function
+        Public Function [y_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("y_op", keys)
+        End Function
         Public Function [ym](ByVal ParamArray keys As Object()) As Object
             Return Member("ym", keys)
+        End Function
+        Public Function [ym_op](ByVal ParamArray keys As Object()) As Object
+            Return Member("ym_op", keys)
         End Function
         Public Function [ymStages](ByVal ParamArray keys As Object()) As Object
             Return Member("ymStages", keys)

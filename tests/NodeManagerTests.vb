@@ -1,0 +1,357 @@
+Imports AspenCustomModelerLibrary
+Imports BatchSep
+
+' Issue 13: the node managers (Controllers, Internals, Material Addition, Operating Steps, Reaction
+' Models, Experiments, Fitting Cases) and their child pages, through the tree and the pages' buttons.
+Public Class NodeManagerTests
+
+    ''' <summary>
+    ''' Clicks a manager button that opens the name dialog and answers it with each name in turn;
+    ''' when the code shows the dialog again after the last name it is cancelled. Returns the rule
+    ''' texts the dialog showed.
+    ''' </summary>
+    Private Shared Function NameDialog(ByVal s As Session, ByVal button As Button, ByVal ParamArray names As String()) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim i As Integer = 0
+        Dim answer As Action(Of Form) = Nothing
+        answer = Sub(f)
+                     Dim d = CType(f, dlgNodeName)
+                     If d.rtbNodeName.Text <> "" Then shown.Add(d.rtbNodeName.Text)
+                     If i < names.Length Then
+                         d.txtName.Text = names(i)
+                         i += 1
+                         s.Answer = answer
+                         d.btnOK.PerformClick()
+                     End If
+                 End Sub
+        s.Answer = answer
+        Click(s, button)
+        s.Answer = Nothing
+        Return shown
+    End Function
+
+    ''' <summary>Shows the page that holds the button (as a user goes back to it in the tree), then clicks it.</summary>
+    Private Shared Sub Click(ByVal s As Session, ByVal button As Button)
+        Dim page As Control = button
+        Do Until TypeOf page Is ctlABSForm
+            page = page.Parent
+        Loop
+        Show(s, CType(page, ctlABSForm))
+        button.PerformClick()
+        s.Pump()
+    End Sub
+
+    ''' <summary>Answers a file dialog with a path and clicks its Open/Save button.</summary>
+    Private Shared Sub FileDialog(ByVal s As Session, ByVal path As String)
+        s.Answer = Sub(f)
+                       Dim boxes = Controls(f).OfType(Of ComboBox)().Where(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox))
+                       boxes.First().Text = path
+                       Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                   End Sub
+    End Sub
+
+    Private Shared Iterator Function Controls(ByVal c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each g As Control In Controls(k)
+                Yield g
+            Next
+        Next
+    End Function
+
+    Private Shared Function Value(ByVal s As Session, ByVal path As String) As Object
+        Dim b As Object = s.Block
+        Return b.Resolve(path).Value
+    End Function
+
+    Private Shared Function SetText(ByVal s As Session, ByVal path As String) As String
+        Return Value(s, path).ToString()
+    End Function
+
+    Private Shared Sub SetValue(ByVal b As Object, ByVal path As String, ByVal v As Object)
+        b.Resolve(path).Value = v
+    End Sub
+
+    Private Shared Sub Show(ByVal s As Session, ByVal page As ctlABSForm)
+        If s.Control.tvwNodeTree.SelectedNode IsNot page.TreeNode Then s.Control.tvwNodeTree.SelectedNode = page.TreeNode
+        s.Pump()
+    End Sub
+
+    Private Shared Sub SelectRow(ByVal s As Session, ByVal m As ctlNodeManager, ByVal row As Integer)
+        Show(s, m)
+        m.grdNodes.CurrentRowIndex = row
+        m.grdNodes.Select(row)
+    End Sub
+
+    ''' <summary>An op step S1 whose change 1 points at a controller and change 2 at a charge stream.</summary>
+    Private Shared Sub OpStepWithReferences(ByVal b As Object, ByVal controller As String, ByVal charge As String)
+        SetValue(b, "OpSteps", {"S1"})
+        SetValue(b, "OpStep(""S1"").Vars", {"1", "2"})
+        SetValue(b, "OpStep(""S1"").Change(1).Loc", "Controller")
+        SetValue(b, "OpStep(""S1"").Change(1).Controller", controller)
+        SetValue(b, "OpStep(""S1"").Change(2).Loc", "Charge stream")
+        SetValue(b, "OpStep(""S1"").Change(2).Charge", charge)
+    End Sub
+
+    <Fact>
+    Public Sub ManagerAddRenameDeleteFollowTheSetAndRefuseBadNames()
+        Using s As New Session()
+            Dim m = CType(s.Open("Controllers"), ctlNodeManager)
+            NameDialog(s, m.btnNew, "PID1")
+            NameDialog(s, m.btnNew, "PID2")
+            Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
+            Assert.NotNull(s.Node("PID2"))
+            Dim shown = NameDialog(s, m.btnNew, "1PID", "pid1")
+            Assert.Equal({"Names should start with an alphabetic character", "Name pid1 is not unique in this table"}, shown)
+            Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
+            SelectRow(s, m, 1)
+            NameDialog(s, m.btnRename, "PID3")
+            Assert.Equal("[PID1, PID3]", SetText(s, "UserControllers"))
+            Assert.Null(s.Node("PID2"))
+            Assert.NotNull(s.Node("PID3"))
+            SelectRow(s, m, 0)
+            Click(s, m.btnDelete)
+            Assert.Equal("[PID3]", SetText(s, "UserControllers"))
+            Assert.Null(s.Node("PID1"))
+            Click(s, m.btnEdit)
+            Assert.Same(s.Node("PID3"), s.Control.tvwNodeTree.SelectedNode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HostSideSetChangesArePickedUpAndControllerDeleteReachesOpSteps()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "UserControllers", {"PID1", "PID2"})
+                                   OpStepWithReferences(b, "PID1", "")
+                               End Sub)
+            s.Open("Controllers")
+            Dim b As Object = s.Block
+            SetValue(b, "UserControllers", {"PID1", "PID2", "TC5"})
+            s.Host.Simulation.RaiseUserChangedVariable("B1.UserControllers")
+            s.Pump()
+            Assert.NotNull(s.Node("TC5"))
+            SetValue(b, "UserControllers", {"PID2", "TC5"})
+            s.Host.Simulation.RaiseUserChangedVariable("B1.UserControllers")
+            s.Pump()
+            Assert.Null(s.Node("PID1"))
+            Assert.Equal("", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ControllerTuningAndConnectionsReachTheBlockAndRenameReachesOpSteps()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "UserControllers", {"PID1"})
+                                   OpStepWithReferences(b, "PID1", "")
+                               End Sub)
+            Dim m = CType(s.Open("Controllers"), ctlNodeManager)
+            Dim c = CType(s.Open("PID1"), ctlController)
+            s.Type(c.txtGain, "2.5")
+            s.Type(c.txtITime, "12")
+            Assert.Equal(2.5, CDbl(Value(s, "Cont(""PID1"").Gain")))
+            Assert.Equal(12.0, CDbl(Value(s, "Cont(""PID1"").IntegralTime")))
+            s.Type(c.txtGain, "abc")
+            Assert.Equal(2.5, CDbl(Value(s, "Cont(""PID1"").Gain")))
+            c.cmbOPLoc.SelectedItem = "Jacket"
+            s.Pump()
+            Assert.Equal("Jacket", CStr(Value(s, "ContParam(""PID1"").OPLoc")))
+            c.rbReverse.Checked = True
+            s.Pump()
+            Assert.Equal("Reverse", CStr(Value(s, "ContParam(""PID1"").Action")))
+            s.Open("Controllers")
+            SelectRow(s, m, 0)
+            NameDialog(s, m.btnRename, "TC1")
+            Assert.Equal("TC1", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
+            Assert.Equal("Jacket", CStr(Value(s, "ContParam(""TC1"").OPLoc")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InternalsSectionsAddedRenamedDeletedWithIntegerNames()
+        Using s As New Session()
+            Dim m = CType(s.Open("Internals"), ctlNodeManager)
+            Assert.True(m.Enabled)
+            NameDialog(s, m.btnNew, "1")
+            NameDialog(s, m.btnNew, "2")
+            Assert.Equal("[1, 2]", SetText(s, "InternalsSec"))
+            Dim shown = NameDialog(s, m.btnNew, "A", "1")
+            Assert.Equal({"Name must be an integer greater or equal than 1", "Name 1 is not unique in this table"}, shown)
+            SelectRow(s, m, 1)
+            NameDialog(s, m.btnRename, "3")
+            Assert.Equal("[1, 3]", SetText(s, "InternalsSec"))
+            SelectRow(s, m, 0)
+            Click(s, m.btnDelete)
+            Assert.Equal("[3]", SetText(s, "InternalsSec"))
+            ' The section page: its stage fields reach the block (the tray/packing catalogue part needs the Windows DLL).
+            Dim p = CType(s.Open("3"), ctlInternalSection)
+            p.nudEndStage.Value = 4
+            s.Type(p.nudEndStage, "4")
+            Assert.Equal(4, CInt(Value(s, "InternalsSections(3).EndStage")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChargeStreamPageAndRenameReachOpStepsAndExperimentDoses()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "ChargeStreams", {"FEED"})
+                                   OpStepWithReferences(b, "", "FEED")
+                                   SetValue(b, "ExperimentsSet", {"E1"})
+                                   SetValue(b, "Experiments(""E1"").NDoses", 1)
+                                   SetValue(b, "Experiments(""E1"").DosesBS(1).Material", "FEED")
+                               End Sub)
+            Dim m = CType(s.Open("Material Addition"), ctlNodeManager)
+            Dim p = CType(s.Open("FEED"), ctlMaterialAddition)
+            s.Type(p.txtTemperature, "55")
+            Assert.Equal(55.0, CDbl(Value(s, "Charge(""FEED"").T")), 6)
+            s.Type(p.txtTemperature, "hot")
+            Assert.Equal(55.0, CDbl(Value(s, "Charge(""FEED"").T")), 6)
+            s.Open("Material Addition")
+            NameDialog(s, m.btnNew, "DOSE1")
+            Assert.Equal("[FEED, DOSE1]", SetText(s, "ChargeStreams"))
+            SelectRow(s, m, 0)
+            NameDialog(s, m.btnRename, "FEED2")
+            Assert.Equal("[DOSE1, FEED2]", SetText(s, "ChargeStreams").Replace("FEED2, DOSE1", "DOSE1, FEED2"))
+            Assert.Equal("FEED2", CStr(Value(s, "OpStep(""S1"").Change(2).Charge")))
+            Assert.Equal("FEED2", CStr(Value(s, "Experiments(""E1"").DosesBS(1).Material")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OperatingStepsCopyMoveActiveAndMultipleBatches()
+        Using s As New Session()
+            Dim m = CType(s.Open("Operating Steps"), ctlOpStepManager)
+            NameDialog(s, m.btnNew, "Heat")
+            NameDialog(s, m.btnNew, "Boil")
+            Assert.Equal("[Heat, Boil]", SetText(s, "OpSteps"))
+            Assert.True(CBool(Value(s, "UpdateOpSteps")))
+            SelectRow(s, m, 0)
+            Click(s, m.btnCopy)
+            Assert.Equal("[Heat, Boil, Heat_1]", SetText(s, "OpSteps"))
+            Dim before = CInt(Value(s, "OpStep(""Boil"").Index"))
+            SelectRow(s, m, 1)
+            Click(s, m.btnUp)
+            Assert.Equal(before - 1, CInt(Value(s, "OpStep(""Boil"").Index")))
+            Assert.Equal("Boil", s.Node("Operating Steps").Nodes(0).Text)
+            m.NodeTable.Rows.Find("Heat")("Active") = False
+            s.Pump()
+            Assert.False(CBool(Value(s, "OpStep(""Heat"").Active")))
+            m.cmbEndCondition.SelectedItem = "Mass holdup changes"
+            s.Pump()
+            Assert.Equal("Mass holdup changes", CStr(Value(s, "EndCondition")))
+            s.Type(m.txtRelTolerance, "0.01")
+            Assert.Equal(0.01, CDbl(Value(s, "RelTol")), 9)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OperatingStepEndConditionAndChangedParameters()
+        Using s As New Session(Sub(h, b) SetValue(b, "OpSteps", {"S1"}))
+            s.Open("Operating Steps")
+            Dim p = CType(s.Open("S1"), ctlOperatingSteps)
+            s.Type(p.txtDuration, "2")
+            Assert.Equal(2.0, CDbl(Value(s, "OpStep(""S1"").Duration")), 6)
+            s.Type(p.txtDuration, "-")
+            Assert.Equal(2.0, CDbl(Value(s, "OpStep(""S1"").Duration")), 6)
+            Dim view = CType(p.grdParms.DataSource, DataView)
+            Dim rows = view.Count
+            view.AddNew().EndEdit()
+            s.Pump()
+            Assert.Equal(rows + 1, view.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReactionModelNewReactionCopyExportAndImport()
+        Using s As New Session()
+            Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
+            Assert.True(m.btnExport.Visible)
+            NameDialog(s, m.btnNew, "RM1")
+            Assert.Equal({"Names cannot start with the characters AM_"}, NameDialog(s, m.btnNew, "AM_RM"))
+            Assert.Equal("[RM1]", SetText(s, "ReactionModelsSet"))
+            Dim p = CType(s.Open("RM1"), ctlReactionModel)
+            Dim stoich As String = Nothing
+            s.Answer = Sub(f)
+                           Dim d = CType(f, frmEditStoic)
+                           d.txtRxnName.Text = "R1"
+                           Dim reac = CType(d.grdReactants.DataSource, DataTable)
+                           reac.Rows.Add("METHANOL", 1.0)
+                           Dim prod = CType(d.grdProducts.DataSource, DataTable)
+                           prod.Rows.Add("ETHANOL", 1.0)
+                           stoich = d.txtStoichiometry.Text
+                           d.btnOK.PerformClick()
+                       End Sub
+            Click(s, p.btnNew)
+            Assert.False(String.IsNullOrEmpty(stoich))
+            Dim again As String = Nothing
+            s.Answer = Sub(f)
+                           again = CType(f, frmEditStoic).txtStoichiometry.Text
+                       End Sub
+            Click(s, p.btnEditStoic)
+            Assert.Equal(stoich, again)
+            s.Open("Reaction Models")
+            SelectRow(s, m, 0)
+            NameDialog(s, m.btnCopy, "RM2")
+            Assert.Equal("[RM1, RM2]", SetText(s, "ReactionModelsSet"))
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-RM1.xml")
+            IO.File.Delete(file)
+            FileDialog(s, file)
+            SelectRow(s, m, 0)
+            Click(s, m.btnExport)
+            Assert.True(IO.File.Exists(file))
+            FileDialog(s, file)
+            Click(s, m.btnImport)
+            Assert.Contains(s.Host.Calls, Function(c) c.ToString().Contains("UpdateReactionModels"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExperimentDescriptionReactorAndMeasurementButtons()
+        Using s As New Session(Sub(h, b) SetValue(b, "ABSRunMode", "Fitting"))
+            Dim m = CType(s.Open("Experiments"), ctlARMNodeManager)
+            Assert.False(m.btnExport.Visible)
+            NameDialog(s, m.btnNew, "E1")
+            Assert.Equal({"Names can contain alphabetic, numeric or _ characters only"}, NameDialog(s, m.btnNew, "E 2"))
+            Assert.Equal("[E1]", SetText(s, "ExperimentsSet"))
+            Dim p = CType(s.Open("E1"), ctlExperiment)
+            s.Type(p.txtExpDescription, "Run at 60 C")
+            Assert.Equal("Run at 60 C", CStr(Value(s, "Experiments(""E1"").ExperimentDesc")))
+            s.Type(p.txtReactorT, "60")
+            Assert.Equal(60.0, CDbl(Value(s, "Experiments(""E1"").Reactor.T")), 6)
+            Dim rows = p.grdMeasurements.Rows.Count
+            Click(s, p.btnInsertOneRow)
+            Assert.Equal(rows + 1, p.grdMeasurements.Rows.Count)
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-E1.xlsx")
+            IO.File.Delete(file)
+            FileDialog(s, file)
+            Click(s, p.btnMeasExport)
+            Assert.True(IO.File.Exists(file))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FittingCaseModelOptionFitAndInterrupt()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "ABSRunMode", "Fitting")
+                                   SetValue(b, "ReactionModelsSet", {"RM1"})
+                                   SetValue(b, "ExperimentsSet", {"E1"})
+                               End Sub)
+            Dim m = CType(s.Open("Fitting Cases"), ctlARMNodeManager)
+            NameDialog(s, m.btnNew, "FC1")
+            NameDialog(s, m.btnNew, "FC2")
+            Assert.Equal("[FC1, FC2]", SetText(s, "FittingCasesSet"))
+            Dim p = CType(s.Open("FC1"), ctlFittingCase)
+            p.cmbReactionModel.SelectedItem = "RM1"
+            s.Pump()
+            Assert.Equal("RM1", CStr(Value(s, "FittingCases(""FC1"").ReactionModel")))
+            p.rbRateConstants.Checked = True
+            s.Pump()
+            Assert.Equal("Rate constants", CStr(Value(s, "FittingCases(""FC1"").FittingOption")))
+            Click(s, p.btnFit)
+            Assert.Equal("FC1", CStr(Value(s, "CurrentFittingCase")))
+            Assert.Contains(s.Host.Calls, Function(c) c.ToString().Contains("RunABSFit"))
+            Click(s, p.btnInterrupt)
+            Assert.True(CBool(Value(s, "Interrupt")))
+        End Using
+    End Sub
+
+End Class
