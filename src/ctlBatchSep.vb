@@ -231,6 +231,8 @@ Public Class ctlBatchSep
                     tvwNodeTree.BeginUpdate()
                     CompleteControlContext()
                     tvwNodeTree.EndUpdate()
+                    ' Windows' tree view selects its first node when it takes the focus; Mono's does not, and the component timer reads the selection.
+                    If tvwNodeTree.SelectedNode Is Nothing Then tvwNodeTree.SelectedNode = tvwNodeTree.Nodes(0)
                     Me.Cursor = Cursors.Default
                 End If
             Catch ex As BatchSepApplicationException

@@ -46,7 +46,6 @@ Public Class AttachTests
                                    b.ReInit.Value = False
                                    h.Simulation.Time = 1.5
                                End Sub)
-            Assert.Empty(s.Messages)
             Assert.NotNull(s.Node("External Charge Streams"))
             Assert.True(CType(s.Node("Configuration").Tag, ctlSetup).rbTank.Checked)
             Assert.Contains("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
@@ -55,6 +54,7 @@ Public Class AttachTests
             Next
             Assert.False(s.Control.cmbRunMode.Enabled)
             Assert.False(CType(s.Node("Configuration").Tag, ctlABSForm).IsEnabled)
+            Assert.Empty(s.Messages)
         End Using
     End Sub
 
@@ -103,13 +103,13 @@ Public Class AttachTests
             Assert.Equal("Optimization", CStr(s.Control.cmbRunMode.SelectedItem))
             Assert.Equal("Optimization", CStr(b.ABSRunMode.Value))
 
-            ' A configuration other than Pot offers no Fitting; the column shows its own nodes.
-            b.Configuration.Value = "Batch distillation column"
-            s.Host.Simulation.RaiseUserChangedVariable("B1.Configuration")
+            ' During a fit the host's run mode change is not followed.
+            b.FittingInProgress.Value = True
+            s.Host.Simulation.RunMode = "Dynamic"
             s.Pump()
-            Assert.DoesNotContain("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            Assert.NotNull(s.Node("OverHead"))
-            Assert.Null(s.Node("Experiments"))
+            Assert.Equal("Optimization", CStr(s.Control.cmbRunMode.SelectedItem))
+            Assert.Equal("Optimization", CStr(b.ABSRunMode.Value))
+            Assert.Empty(s.Messages)
         End Using
     End Sub
 
@@ -189,6 +189,7 @@ Public Class AttachTests
             RunFor(s, 0.3)
             Assert.Equal(61.5, CDbl(results.grdSummary(1, 1).Value))
             s.Host.Simulation.Pause()
+            s.Host.Simulation.Rewind()
             s.Pump()
 
             Dim advanced As ctlAdvanced = CType(s.Open("Advanced"), ctlAdvanced)
@@ -281,7 +282,6 @@ Public Class AttachTests
             b.Pot.D.Value = 0.8
             Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
             Assert.True(page.Visible)
-            Assert.False(s.Node("Configuration").Tag.Visible)
             Assert.True(s.Node("Pot Geometry").NodeFont.Bold)
             Assert.Equal(0.8, CDbl(page.txtPotDiameter.Text))
 

@@ -109,6 +109,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [aRePot](ByVal ParamArray keys As Object()) As Object
             Return Member("aRePot", keys)
         End Function
+        Public Function [ArrheniusSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("ArrheniusSet", keys)
+        End Function
         Public Function [AvailableVars](ByVal ParamArray keys As Object()) As Object
             Return Member("AvailableVars", keys)
         End Function
@@ -474,6 +477,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [dHRxnRef](ByVal ParamArray keys As Object()) As Object
             Return Member("dHRxnRef", keys)
+        End Function
+        Public Function [DHRxnSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("DHRxnSet", keys)
         End Function
         Public Function [DHydCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydCoolCoils", keys)
@@ -1873,6 +1879,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [OPVarUnit](ByVal ParamArray keys As Object()) As Object
             Return Member("OPVarUnit", keys)
         End Function
+        Public Function [OrdersSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("OrdersSet", keys)
+        End Function
         Public Function [Orientation](ByVal ParamArray keys As Object()) As Object
             Return Member("Orientation", keys)
         End Function
@@ -2145,6 +2154,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [rate_op](ByVal ParamArray keys As Object()) As Object
             Return Member("rate_op", keys)
+        End Function
+        Public Function [RateConstantsSet](ByVal ParamArray keys As Object()) As Object
+            Return Member("RateConstantsSet", keys)
         End Function
         Public Function [RateExpression](ByVal ParamArray keys As Object()) As Object
             Return Member("RateExpression", keys)
