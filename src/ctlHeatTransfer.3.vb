@@ -15,7 +15,7 @@ Partial Friend Class ctlHeatTransfer
     ColTable = grd.Table
     ' The column Tag must hold an ARMGridColInfo, otherwise CType throws InvalidCastException.
     ColInfo = CType(Column.Tag, ARMGridColInfo)
-    ColInfo.Route = Route & "." & ColInfo.Tag
+    ColInfo.Route = Route
     If grd.HasUnitsRow Then
       ' An empty table gets a first row with an empty Index, and Rows(0) is later taken to be the
       ' units row. This holds only because it is added before any data row.
@@ -132,7 +132,7 @@ Partial Friend Class ctlHeatTransfer
     Column = grd.Grid.DisplayLayout.Bands(0).Columns(key)
     ColTable = grd.Table
     ColInfo = CType(Column.Tag, ARMGridColInfo)
-    ColInfo.Route = Route & "." & ColInfo.Tag
+    ColInfo.Route = Route
     If grd.HasUnitsRow Then
       ' An empty table gets a first row with an empty Index, and Rows(0) is later taken to be the
       ' units row. This holds only because it is added before any data row.
@@ -240,7 +240,7 @@ Partial Friend Class ctlHeatTransfer
       Column = grd.Grid.DisplayLayout.Bands(0).Columns(key)
       ColTable = grd.Table
       ColInfo = CType(Column.Tag, ARMGridColInfo)
-      ColInfo.Route = Route & "." & ColInfo.Tag
+      ColInfo.Route = Route
       If grd.HasUnitsRow Then
         If ColTable.Rows.Count = 0 Then
           Row = ColTable.NewRow

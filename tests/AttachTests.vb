@@ -47,6 +47,8 @@ Public Class AttachTests
                                    h.Simulation.Time = 1.5
                                End Sub)
             Assert.NotNull(s.Node("External Charge Streams"))
+            Dim st = CType(s.Node("Configuration").Tag, ctlSetup)
+            Console.WriteLine("DBG " & CStr(CObj(s.Block).Configuration.Value) & " tank=" & st.rbTank.Checked & " col=" & st.rbBatchDistillationColumn.Checked & " ovh=" & st.rbTankOverheadCondenser.Checked & " msgs=" & String.Join("|", s.Messages))
             Assert.True(CType(s.Node("Configuration").Tag, ctlSetup).rbTank.Checked)
             Assert.Contains("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
             For Each page As ctlABSForm In s.Control.Results.Values

@@ -2469,6 +2469,18 @@ Namespace AspenCustomModelerLibrary
         Public Function [TCoolOut](ByVal ParamArray keys As Object()) As Object
             Return Member("TCoolOut", keys)
         End Function
+        Public Function [TDCClr](ByVal ParamArray keys As Object()) As Object
+            Return Member("TDCClr", keys)
+        End Function
+        Public Function [TDCSH](ByVal ParamArray keys As Object()) As Object
+            Return Member("TDCSH", keys)
+        End Function
+        Public Function [TDCWB](ByVal ParamArray keys As Object()) As Object
+            Return Member("TDCWB", keys)
+        End Function
+        Public Function [TDCWT](ByVal ParamArray keys As Object()) As Object
+            Return Member("TDCWT", keys)
+        End Function
         Public Function [TearHoldups](ByVal ParamArray keys As Object()) As Object
             Return Member("TearHoldups", keys)
         End Function
