@@ -53,17 +53,16 @@ Partial Friend Class ctlExperiment
 
                 If strColName = "measurement" Then
                     strColNameFull = "Measurement"
-                    ' An expression is passed, so the ByRef index receives a copy and c2 is
-                    ' adjusted by the caller instead.
-                    RemoveFromTempDataTable(dtTemp, strColNameFull, c2 - 1)
-                    c2 = c2 - 1
+                    ' c2 steps back only when a column is removed before it; stepping back
+                    ' otherwise would examine this column again without end.
+                    If dtTemp.Columns.Contains(strColNameFull) Then c2 = c2 - 1
+                    RemoveFromTempDataTable(dtTemp, strColNameFull, c2)
                 End If
 
                 If strColName = "time" Then
                     strColNameFull = "Time"
-                    RemoveFromTempDataTable(dtTemp, strColNameFull, c2 - 1)
-
-                    c2 = c2 - 1
+                    If dtTemp.Columns.Contains(strColNameFull) Then c2 = c2 - 1
+                    RemoveFromTempDataTable(dtTemp, strColNameFull, c2)
                 End If
 
                 If strColName = "newmeasurement" Then

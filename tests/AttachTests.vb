@@ -47,8 +47,6 @@ Public Class AttachTests
                                    h.Simulation.Time = 1.5
                                End Sub)
             Assert.NotNull(s.Node("External Charge Streams"))
-            Dim st = CType(s.Node("Configuration").Tag, ctlSetup)
-            Console.WriteLine("DBG " & CStr(CObj(s.Block).Configuration.Value) & " tank=" & st.rbTank.Checked & " col=" & st.rbBatchDistillationColumn.Checked & " ovh=" & st.rbTankOverheadCondenser.Checked & " msgs=" & String.Join("|", s.Messages))
             Assert.True(CType(s.Node("Configuration").Tag, ctlSetup).rbTank.Checked)
             Assert.Contains("Fitting", s.Control.cmbRunMode.Items.Cast(Of Object).Select(Function(o) CStr(o)))
             For Each page As ctlABSForm In s.Control.Results.Values
@@ -187,6 +185,8 @@ Public Class AttachTests
         Using s As New Session()
             Dim b As Object = s.Block
             Dim results As ctlPotResults = CType(s.Open("Pot Results"), ctlPotResults)
+            ' The component timer's first tick (3 s after attach) re-initialises the open page: let it pass.
+            WaitFor(s, Function() False, 3300)
             b.Pot.T.Value("C") = 61.5
             RunFor(s, 0.3)
             Assert.Equal(61.5, CDbl(results.grdSummary(1, 1).Value))
@@ -302,13 +302,29 @@ Public Class AttachTests
             s.Type(page.txtPotDiameter, "abc")
             Assert.Equal(0.9, CDbl(b.Pot.D.Value))
 
-            page.txtPotDiameter.Focus()
-            s.Pump()
-            SendKeys.SendWait("{F1}")
-            s.Pump()
+            PressF1(s, page.txtPotDiameter)
             Dim call1 = Assert.Single(s.Host.Calls, Function(c) c.Target = "ShowContextHelp")
             Assert.Equal({"ABS", "109"}, call1.Arguments.Select(Function(a) CStr(a)))
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' F1 on a field as Windows delivers it: the help request goes to the field, then to each
+    ''' parent in turn until one handles it (here: until the host is asked for help). Keys sent
+    ''' with SendKeys don't arrive under Xvfb, and Mono's OnHelpRequested does not pass the
+    ''' request on to the parent.
+    ''' </summary>
+    Private Shared Sub PressF1(ByVal s As Session, ByVal field As Control)
+        field.Focus()
+        s.Pump()
+        Dim onHelp = GetType(Control).GetMethod("OnHelpRequested", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim calls As Integer = s.Host.Calls.Count
+        Dim c As Control = field
+        While c IsNot Nothing AndAlso s.Host.Calls.Count = calls
+            onHelp.Invoke(c, New Object() {New HelpEventArgs(Control.MousePosition)})
+            c = c.Parent
+        End While
+        s.Pump()
     End Sub
 
     Private Shared Sub SelectRunMode(ByVal s As Session, ByVal mode As String)

@@ -1,0 +1,657 @@
+Imports BatchSep
+
+' Issue 12: the input pages Species, Configuration, Pot Geometry, OverHead and Heat Transfer with
+' its device pages. Each test loads a value set in the block, makes user edits that must reach the
+' block and the tree, and one harmless mistake the page checks.
+Public Class InputPageTests
+
+    Private Const Invalid As Integer = 1
+
+    Private Shared Function Pot(ByVal h As Object, ByVal blk As Object) As Object
+        blk.Configuration.Value = "Pot"
+        Return blk
+    End Function
+
+    Private Shared Sub Pick(ByVal s As Session, ByVal c As ComboBox, ByVal item As String)
+        c.Focus()
+        c.SelectedItem = item
+        s.Pump()
+        Assert.Equal(item, CStr(c.SelectedItem))
+    End Sub
+
+    Private Shared Sub Tick(ByVal s As Session, ByVal c As CheckBox, ByVal state As Boolean)
+        c.Focus()
+        c.Checked = state
+        s.Pump()
+    End Sub
+
+    ''' <summary>Types into a grid cell as a user does: the cell's editor, then leaving it.</summary>
+    Private Shared Sub EditCell(ByVal s As Session, ByVal g As ctlARMGridInf, ByVal row As Integer, ByVal key As Object, ByVal text As String)
+        Dim dgv As DataGridView = g.Grid
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(row).Cells(key)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = text
+        dgv.EndEdit()
+        s.Pump()
+    End Sub
+
+    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
+    Private Shared Sub PickCell(ByVal s As Session, ByVal g As ctlARMGridInf, ByVal row As Integer, ByVal key As String, ByVal text As String)
+        Dim dgv As DataGridView = g.Grid
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(row).Cells(key)
+        dgv.BeginEdit(True)
+        s.Pump()
+        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
+        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
+        s.Pump()
+    End Sub
+
+    Private Shared Function RowOf(ByVal g As ctlARMGridInf, ByVal name As String) As Integer
+        Dim dgv As DataGridView = g.Grid
+        For i As Integer = 0 To dgv.RowCount - 1
+            If CStr(dgv.Rows(i).Cells(0).Value) = name Then Return i
+        Next
+        Return -1
+    End Function
+
+    Private Shared Function Names(ByVal items As Object) As String()
+        Return CType(items, IEnumerable).Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
+    End Function
+
+    ' Species job 1: the property option radios write Prop.PropOption and show the matching panel;
+    ' Simple under a column configuration is refused after the warning.
+    <Fact>
+    Public Sub SpeciesPropertyOptionSwitchesPanelsAndRefusesSimpleForAColumn()
+        Using s As New Session(Sub(h, blk) Pot(h, blk))
+            Dim b As Object = s.Block
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Assert.True(page.rbRigorous.Checked)
+            page.rbSimple.PerformClick()
+            s.Pump()
+            Assert.Equal("Simple", CStr(b.Prop.PropOption.Value))
+            Assert.True(page.pnlSectionSimpleProps.Visible)
+            Assert.Equal({"WATER", "METHANOL", "ETHANOL"}, Names(b.Application.Simulation.Flowsheet.Properties.ComponentList("Simple").Components))
+            page.rbRigorous.PerformClick()
+            s.Pump()
+            Assert.Equal("Rigorous", CStr(b.Prop.PropOption.Value))
+            Assert.True(page.pnlSectionRigProps.Visible)
+            Assert.Empty(s.Messages)
+
+            b.Configuration.Value = "Batch distillation column"
+            page.rbSimple.PerformClick()
+            s.Pump()
+            Assert.StartsWith("Simple property option is not supported for Configuration = Batch distillation column", Assert.Single(s.Messages))
+            Assert.True(page.rbRigorous.Checked)
+            Assert.Equal("Rigorous", CStr(b.Prop.PropOption.Value))
+            Assert.True(CBool(b.SpeciesValid.Value))
+        End Using
+    End Sub
+
+    ' Species job 4: Rigorous follows Default, a Simple list edited earlier is kept, the OPSET shows;
+    ' a single component makes the page invalid.
+    <Fact>
+    Public Sub SpeciesKeepsTheComponentListsInStep()
+        Using s As New Session(Sub(h, blk) h.Simulation.Flowsheet.Properties.AddComponentList("Simple").Components = {"WATER", "ETHANOL"})
+            Dim props = s.Host.Simulation.Flowsheet.Properties
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Assert.Equal({"WATER", "METHANOL", "ETHANOL"}, Names(props.ComponentList("Rigorous").Components))
+            Assert.Equal({"WATER", "ETHANOL"}, Names(props.ComponentList("Simple").Components))
+            Assert.Equal(3, CType(page.grdRigComps.DataSource, DataTable).Rows.Count)
+            Assert.Equal("IDEAL", page.txtRigOpSet.Text)
+            Assert.Equal("", page.ErrProvider.GetError(page.grpRigComps))
+        End Using
+        Using s As New Session(Nothing, {"WATER"})
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Assert.Equal("At least 2 components must be defined in Aspen Properties", page.ErrProvider.GetError(page.grpRigComps))
+            Assert.False(CBool(CObj(s.Block).SpeciesValid.Value))
+            Assert.Equal(Invalid, s.Node("Species").ImageIndex)
+        End Using
+    End Sub
+
+    ' Species job 5: the simple properties grid reads and writes the block's component data.
+    <Fact>
+    Public Sub SpeciesSimplePropertiesGridReadsAndWritesTheBlock()
+        Using s As New Session(Sub(h, blk)
+                                   Pot(h, blk).Prop.PropOption.Value = "Simple"
+                                   CObj(blk).Prop.Components("WATER").MW.Value = 18.02
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Dim g = page.grdSimpleProps
+            Assert.Equal(18.02, CDbl(g.Grid.Rows(RowOf(g, "WATER")).Cells("Molecular Wt.").Value))
+            EditCell(s, g, RowOf(g, "METHANOL"), "Molecular Wt.", "32.04")
+            EditCell(s, g, RowOf(g, "ETHANOL"), "Molecular Wt.", "46.07")
+            Assert.Equal(32.04, CDbl(b.Prop.Components("METHANOL").MW.Value), 4)
+            Assert.Equal(46.07, CDbl(b.Prop.Components("ETHANOL").MW.Value), 4)
+            ' Not a number: the block keeps its value.
+            EditCell(s, g, RowOf(g, "WATER"), "Molecular Wt.", "abc")
+            Assert.Equal(18.02, CDbl(b.Prop.Components("WATER").MW.Value), 4)
+            Assert.True(CBool(b.SpeciesValid.Value))
+        End Using
+    End Sub
+
+    ' Species job 5 (precipitation): a solid component needs its solubility row; the row the user
+    ' adds reaches the precipitating set and the solid's name.
+    <Fact>
+    Public Sub SpeciesPrecipitationGridNeedsARowForEachSolid()
+        Using s As New Session(Sub(h, blk)
+                                   Pot(h, blk).Prop.PropOption.Value = "Simple"
+                                   CObj(blk).Prop.Components("ETHANOL").PrimaryPhase.Value = "Solid"
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Assert.Equal("Solubility data should be provided for each solid component", page.ErrProvider.GetError(page.grpPrecipitation))
+            Assert.False(CBool(b.SpeciesValid.Value))
+            Assert.Equal(Invalid, s.Node("Species").ImageIndex)
+
+            Dim g = page.grdPrecipitation
+            PickCell(s, g, g.Grid.RowCount - 1, "Dissolved component", "WATER")
+            PickCell(s, g, RowOf(g, "WATER"), "Precipitated solid", "ETHANOL")
+            EditCell(s, g, RowOf(g, "WATER"), "A", "1.5")
+            Assert.Equal({"WATER"}, Names(b.Prop.PrecipitatingComps.Value))
+            Assert.Equal("ETHANOL", CStr(b.Prop.PrecipitatedSolid("WATER").Value))
+            Assert.Equal(1.5, CDbl(b.Prop.Components("WATER").KpA.Value), 6)
+            Assert.Equal("", page.ErrProvider.GetError(page.grpPrecipitation))
+            Assert.True(CBool(b.SpeciesValid.Value))
+        End Using
+    End Sub
+
+    ' Species job 6: copy with headers puts the rigorous component grid on the clipboard.
+    <Fact>
+    Public Sub SpeciesCopiesTheComponentGrid()
+        Using s As New Session()
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            Clipboard.Clear()
+            page.CopyWithHeadersTSMI.PerformClick()
+            s.Pump()
+            Dim text As String = Clipboard.GetText()
+            Assert.Contains("Component name", text)
+            Assert.Contains("METHANOL", text)
+            Assert.Contains("ETHANOL", text)
+        End Using
+    End Sub
+
+    ' Configuration job 1: the radios switch the block's configuration and re-arm the guard.
+    <Fact>
+    Public Sub ConfigurationSwitchWritesTheBlock()
+        Using s As New Session(Sub(h, blk) CObj(blk).Configuration.Value = "Pot + overhead condenser")
+            Dim b As Object = s.Block
+            Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            Assert.True(page.rbTankOverheadCondenser.Checked)
+            Assert.False(page.chkReactions.Enabled)
+            page.rbTank.PerformClick()
+            s.Pump()
+            Assert.Equal("Pot", CStr(b.Configuration.Value))
+            Assert.Equal("", CStr(b.NewConfiguration.Value).Trim())
+            page.rbBatchDistillationColumn.PerformClick()
+            s.Pump()
+            Assert.Equal("Batch distillation column", CStr(b.Configuration.Value))
+            Assert.True(page.chkReactions.Enabled)
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Configuration jobs 2 and 6: reactions present, the column reaction model, location and
+    ' solid catalyst; unticking clears the model.
+    <Fact>
+    Public Sub ConfigurationReactionsNeedAModelAndNoCatalystInAllStages()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.UseReactions.Value = True
+                                   b.ReactionModelsSet.Value = b.NewStringSet()
+                                   b.ReactionModelsSet.Value.AddValues("R1")
+                                   b.ReactionModelsSet.Value.AddValues("R2")
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            Assert.True(page.chkReactions.Checked)
+            Assert.Equal("Reaction Model must be specified when Reactions are present", page.ErrProvider.GetError(page.grpReactions))
+            Assert.False(CBool(b.SetupValid.Value))
+            Assert.Equal(Invalid, s.Node("Configuration").ImageIndex)
+
+            Pick(s, page.cmbColumnReactionModel, "R2")
+            Assert.Equal("R2", CStr(b.ReactionModel.Value))
+            page.rbInPotOnly.PerformClick()
+            s.Pump()
+            Assert.Equal("Pot only", CStr(b.ReactionMode.Value))
+            Tick(s, page.chkSolidCatalystPresent, True)
+            Assert.True(CBool(b.Pot.CatPresent.Value))
+            s.Type(page.txtCatalystMass, "12.5")
+            Assert.Equal(12.5, CDbl(b.Pot.CatWt.Value), 6)
+            Assert.True(CBool(b.SetupValid.Value))
+
+            page.rbInAllStages.PerformClick()
+            s.Pump()
+            Assert.Equal("Solid catalyst is not allowed when when reaction occur in all stages", page.ErrProvider.GetError(page.grpReactions))
+            Assert.False(CBool(b.SetupValid.Value))
+
+            Tick(s, page.chkReactions, False)
+            Assert.False(CBool(b.UseReactions.Value))
+            Assert.Equal("", CStr(b.ReactionModel.Value))
+            Assert.Contains("UpdateStageReactionModel", s.Block.ParameterChanges)
+            Assert.Contains(s.Host.Calls, Function(c) c.Target = "InvokeLibraryScript" AndAlso c.Arguments.Contains("DeleteRxnModelReference"))
+        End Using
+    End Sub
+
+    ' Configuration job 3: simulate an experiment (which must be named) or run the operating steps.
+    <Fact>
+    Public Sub ConfigurationSimulateExperimentNeedsAnExperiment()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = Pot(h, blk)
+                                   b.Pot.ModelDetail.Value = "Shortcut"
+                                   b.SimOption.Value = "Operating steps"
+                                   b.ExperimentsSet.Value = b.NewStringSet()
+                                   b.ExperimentsSet.Value.AddValues("E1")
+                                   b.ExperimentsSet.Value.AddValues("E2")
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            Assert.True(page.rbExecuteOperatingSteps.Checked)
+            page.rbSimulateExperiment.PerformClick()
+            s.Pump()
+            Assert.Equal("Experiment", CStr(b.SimOption.Value))
+            Assert.Equal("Experiment must be specified", page.ErrProvider.GetError(page.cmbSimulateExperiment))
+            Assert.False(CBool(b.SetupValid.Value))
+            Pick(s, page.cmbSimulateExperiment, "E2")
+            Assert.Equal("E2", CStr(b.CurrentExperiment.Value))
+            Assert.Equal("", page.ErrProvider.GetError(page.cmbSimulateExperiment))
+            Assert.True(CBool(b.SetupValid.Value))
+            page.rbExecuteOperatingSteps.PerformClick()
+            s.Pump()
+            Assert.Equal("Operating steps", CStr(b.SimOption.Value))
+        End Using
+    End Sub
+
+    ' Configuration job 4: stages, model detail and the thermal spec; a field left empty keeps the block.
+    <Fact>
+    Public Sub ConfigurationStagesModelDetailAndThermalSpec()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.NStage.Value = 12
+                                   b.Pot.TR.Value = 70.0
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            Assert.Equal(12D, page.nudNumberOfStages.Value)
+            page.nudNumberOfStages.Focus()
+            page.nudNumberOfStages.Value = 15
+            s.Control.tvwNodeTree.Focus()
+            s.Pump()
+            Assert.Equal(15, CInt(b.NStage.Value))
+
+            page.rbShortcut.PerformClick()
+            s.Pump()
+            Assert.Equal("Shortcut", CStr(b.Pot.ModelDetail.Value))
+            page.rbSpecifyTemperature.PerformClick()
+            s.Pump()
+            Assert.Equal("Temperature", CStr(b.Pot.ThermalSpec.Value))
+            Assert.True(page.txtSpecifyTemperature.Enabled)
+            Assert.False(page.txtSpecifyDuty.Enabled)
+            Assert.Equal(70.0, CDbl(page.txtSpecifyTemperature.Text))
+            s.Type(page.txtSpecifyTemperature, "85")
+            Assert.Equal(85.0, CDbl(b.Pot.TR.Value("C")), 6)
+            s.Type(page.txtSpecifyTemperature, "")
+            Assert.Equal(85.0, CDbl(b.Pot.TR.Value("C")), 6)
+            Assert.Equal("85", page.txtSpecifyTemperature.Text)
+
+            ' Fitting needs the shortcut model.
+            b.ABSRunMode.Value = "Fitting"
+            page.rbDetailed.PerformClick()
+            s.Pump()
+            Assert.Equal("Model Detail must be Shortcut when Run Mode=Fitting ", page.ErrProvider.GetError(page.grpModelDetail))
+            Assert.False(CBool(b.SetupValid.Value))
+        End Using
+    End Sub
+
+    ' Configuration job 5: valid phases, key components, mass transfer and venting.
+    <Fact>
+    Public Sub ConfigurationPhasesTabKeyComponentsMassTransferAndVenting()
+        Using s As New Session(Sub(h, blk) CObj(blk).Pot.P_vent.Value = 1.1)
+            Dim b As Object = s.Block
+            Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            Pick(s, page.cmbValidPhases1, "Vapor-Liquid-FreeWater")
+            Assert.Equal("Vapor-Liquid-FreeWater", CStr(b.ValidPhases.Value))
+            Assert.Equal("WATER", CStr(b.Global.WaterID.Value))
+
+            Pick(s, page.cmbValidPhases1, "Vapor-Liquid-Liquid")
+            Assert.Equal("No key component specified", page.ErrProvider.GetError(page.gpbKeyComp))
+            Assert.False(CBool(b.SetupValid.Value))
+            page.lstAllComponents.SelectedItem = "METHANOL"
+            page.btnAdd1Component.PerformClick()
+            s.Pump()
+            Assert.Equal({"METHANOL"}, Names(b.KeyComps.Value))
+            Assert.Equal("", page.ErrProvider.GetError(page.gpbKeyComp))
+            Assert.True(CBool(b.SetupValid.Value))
+
+            page.rbModelMassTransfer.PerformClick()
+            s.Pump()
+            Assert.Equal("No", CStr(b.Pot.PhaseEquilibrium.Value))
+            s.Type(page.txtKLAgas, "0.25")
+            Assert.Equal(0.25, CDbl(b.Pot.KLA.Value), 6)
+
+            Tick(s, page.chkVentVapor, True)
+            Assert.True(CBool(b.Pot.Vent_Vapor.Value))
+            Assert.Equal(1.1, CDbl(page.txtVent.Text))
+            s.Type(page.txtVent, "1.3")
+            Assert.Equal(1.3, CDbl(b.Pot.P_vent.Value("bar")), 6)
+            s.Type(page.txtVent, "x")
+            Assert.Equal(1.3, CDbl(b.Pot.P_vent.Value("bar")), 6)
+        End Using
+    End Sub
+
+    ' Pot Geometry jobs 1-3: orientation, heads, the spec's third dimension computed into the
+    ' block, vessel ID; a volume too small for the heads is refused.
+    <Fact>
+    Public Sub PotGeometryComputesTheThirdDimension()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Pot.Orientation.Value = "Vertical"
+                                   b.Pot.TopHead.Value = "Hemispherical"
+                                   b.Pot.BottomHead.Value = "Hemispherical"
+                                   b.Pot.GeometrySpec.Value = "DV"
+                                   b.Pot.V.Value = 10.0
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+            Assert.Equal("Vertical", CStr(page.cmbPotOrientation.SelectedItem))
+            Assert.True(page.rbDV.Checked)
+            Assert.False(page.txtPotHeight.Enabled)
+            Assert.Equal("Invalid diameter for pot, 0", page.ErrProvider.GetError(page.lblPotDiameter))
+            Assert.Equal(Invalid, s.Node("Pot Geometry").ImageIndex)
+
+            s.Type(page.txtPotDiameter, "2")
+            Dim heads As Double = 2 * Math.PI * 8 / 12
+            Assert.Equal(2.0, CDbl(b.Pot.D.Value), 6)
+            Assert.Equal((10.0 - heads) / Math.PI, CDbl(b.Pot.L.Value), 6)
+            Assert.True(CBool(b.PotGeometryValid.Value))
+            Assert.Equal(0, s.Node("Pot Geometry").ImageIndex)
+
+            page.rbDL.PerformClick()
+            s.Pump()
+            Assert.Equal("LD", CStr(b.Pot.GeometrySpec.Value))
+            s.Type(page.txtPotHeight, "3")
+            Assert.Equal(3.0 * Math.PI + heads, CDbl(b.Pot.V.Value), 6)
+
+            Pick(s, page.cmbPotOrientation, "Horizontal")
+            Assert.Equal("Horizontal", CStr(b.Pot.Orientation.Value))
+            Pick(s, page.cmbPotTopHeadType, "Conical")
+            Assert.Equal("Conical", CStr(b.Pot.TopHead.Value))
+            Assert.Equal("Conical", CStr(b.Pot.BottomHead.Value))
+
+            s.Type(page.txtVesselID, "V-101")
+            Assert.Equal("V-101", CStr(b.Pot.VesselID.Value))
+
+            ' Diameter + volume with a volume smaller than the heads: negative height, block kept.
+            Pick(s, page.cmbPotTopHeadType, "Hemispherical")
+            page.rbDV.PerformClick()
+            s.Pump()
+            Dim before As Double = CDbl(b.Pot.L.Value)
+            s.Type(page.txtPotVolume, "1")
+            Assert.StartsWith("Invalid height for pot -", page.ErrProvider.GetError(page.lblPotHeight))
+            Assert.Equal(before, CDbl(b.Pot.L.Value))
+            Assert.False(CBool(b.PotGeometryValid.Value))
+            Assert.Equal(Invalid, s.Node("Pot Geometry").ImageIndex)
+        End Using
+    End Sub
+
+    ' Pot Geometry jobs 4 and 5: a vessel exported to a library file is imported back; an export
+    ' without a vessel ID is refused.
+    <Fact>
+    Public Sub PotGeometryExportsAndImportsAVessel()
+        Dim libFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "t12a-" & Guid.NewGuid().ToString("N") & ".vsll")
+        Try
+            Using s As New Session(Sub(h, blk)
+                                       Dim b As Object = blk
+                                       b.Pot.VesselLibraryPath.Value = libFile
+                                       b.Pot.GeometrySpec.Value = "LD"
+                                       b.Pot.TopHead.Value = "Hemispherical"
+                                       b.Pot.D.Value = 2.0
+                                       b.Pot.L.Value = 3.0
+                                       b.Pot.VesselID.Value = "V-101"
+                                   End Sub)
+                Dim b As Object = s.Block
+                Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+
+                s.Answer = Sub(f)
+                               Dim d As dlgExportVessel = CType(f, dlgExportVessel)
+                               d.txtVesselID.Text = ""
+                               d.btnOK.PerformClick()
+                           End Sub
+                page.btnExportVessel.PerformClick()
+                s.Pump()
+                Assert.Equal({"Vessel ID must be specified."}, s.Messages)
+
+                s.Answer = Sub(f)
+                               Dim d As dlgExportVessel = CType(f, dlgExportVessel)
+                               Assert.Equal("V-101", d.txtVesselID.Text)
+                               Assert.Equal(libFile, d.txtVesselLibrary.Text)
+                               d.btnOK.PerformClick()
+                           End Sub
+                page.btnExportVessel.PerformClick()
+                s.Pump()
+                Assert.Single(s.Messages)
+                Assert.Contains("VesselID=""V-101""", IO.File.ReadAllText(libFile))
+
+                b.Pot.D.Value = 5.0
+                b.Pot.L.Value = 7.0
+                b.Pot.TopHead.Value = "Conical"
+                b.Pot.VesselID.Value = ""
+                s.Answer = Sub(f)
+                               Dim d As dlgImportVessel = CType(f, dlgImportVessel)
+                               d.cmbVesselID.SelectedItem = "V-101"
+                               d.btnOK.PerformClick()
+                           End Sub
+                page.btnImportVessel.PerformClick()
+                s.Pump()
+                Assert.Equal(2.0, CDbl(b.Pot.D.Value), 6)
+                Assert.Equal(3.0, CDbl(b.Pot.L.Value), 6)
+                Assert.Equal("Hemispherical", CStr(b.Pot.TopHead.Value))
+                Assert.Equal("V-101", CStr(b.Pot.VesselID.Value))
+                Assert.Equal(2.0, CDbl(page.txtPotDiameter.Text))
+                Assert.Equal("V-101", page.txtVesselID.Text)
+                Assert.Single(s.Messages)
+            End Using
+        Finally
+            IO.File.Delete(libFile)
+        End Try
+    End Sub
+
+    ' OverHead jobs 1 and 2: condenser type and partial spec against an empty initial charge, and
+    ' the second condenser tab that follows the type.
+    <Fact>
+    Public Sub OverheadCondenserSpecsAndSecondCondenser()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InitialCond.Value = "Empty"
+                                   b.Condenser.PartialSpec.Value = "Vapor fraction"
+                                   b.Condenser.T.Value = 40.0
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlOverhead = CType(s.Open("OverHead"), ctlOverhead)
+            Assert.Equal(40.0, CDbl(page.txtTemperature.Text))
+            Assert.Equal("Partial spec = Temperature or Coolant temperature when Initial condition = Empty", page.ErrProvider.GetError(page.cmbPartialCondenserSpec))
+            Assert.False(CBool(b.OverHeadValid.Value))
+            Assert.Equal(Invalid, s.Node("OverHead").ImageIndex)
+
+            Pick(s, page.cmbPartialCondenserSpec, "Temperature")
+            Assert.Equal("Temperature", CStr(b.Condenser.PartialSpec.Value))
+            s.Type(page.txtTemperature, "35")
+            Assert.Equal(35.0, CDbl(b.Condenser.T.Value("C")), 6)
+            s.Type(page.txtTemperature, "")
+            Assert.Equal(35.0, CDbl(b.Condenser.T.Value("C")), 6)
+
+            Pick(s, page.cmbCondenserType, "Total")
+            Assert.Equal("Total", CStr(b.Condenser.CondenserType.Value))
+            Assert.Equal("Condenser type = Partial when Initial condition = Empty", page.ErrProvider.GetError(page.cmbCondenserType))
+            Pick(s, page.cmbCondenserType, "Partial, with 2nd condenser")
+            Assert.True(page.tpgCondenser2.Enabled)
+            Pick(s, page.cmbPartialCondenserSpec2, "Temperature")
+            s.Type(page.txtTemperature2, "20")
+            Assert.Equal(20.0, CDbl(b.Condenser2(1).T.Value("C")), 6)
+            Assert.True(CBool(b.OverHeadValid.Value))
+            Assert.Equal(0, s.Node("OverHead").ImageIndex)
+        End Using
+    End Sub
+
+    ' OverHead jobs 3-5: reflux spec with its value fields, the reflux drum and the level controllers.
+    <Fact>
+    Public Sub OverheadRefluxSpecDrumAndLevelControllers()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InitialCond.Value = "Total reflux"
+                                   b.Split.RefluxRatio.Value = 2.5
+                                   b.PressureHoldups.Value = "Calculated"
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlOverhead = CType(s.Open("OverHead"), ctlOverhead)
+            Assert.Equal("Reflux specification not selected", page.ErrProvider.GetError(page.cmbRefluxSpec))
+            Assert.False(CBool(b.OverHeadValid.Value))
+
+            Pick(s, page.cmbRefluxSpec, "Reflux ratio")
+            Assert.Equal("Reflux ratio", CStr(b.Split.SpecType.Value))
+            Assert.Equal(2.5, CDbl(page.txtLiquid1.Text))
+            s.Type(page.txtLiquid1, "3")
+            Assert.Equal(3.0, CDbl(b.Split.RefluxRatio.Value), 6)
+            Assert.True(CBool(b.OverHeadValid.Value))
+            Pick(s, page.cmbRefluxSpec, "Distillate mass flow rate")
+            s.Type(page.txtLiquid1, "120")
+            Assert.Equal(120.0, CDbl(b.Split.FmRDist.Value("kg/hr")), 6)
+
+            Tick(s, page.chkRefluxDrumRequired, True)
+            Assert.Equal("Yes", CStr(b.RefluxDrum.Value))
+            Assert.True(page.txtDiameter.Enabled)
+            s.Type(page.txtDiameter, "0.8")
+            Assert.Equal(0.8, CDbl(b.Drum(1).Diameter.Value), 6)
+            s.Type(page.txtSetPointL1, "0.4")
+            s.Type(page.txtGainL1, "2")
+            Assert.Equal(0.4, CDbl(b.Cont("DrumLevel").SP.Value), 6)
+            Assert.Equal(2.0, CDbl(b.Cont("DrumLevel").Gain.Value), 6)
+            s.Type(page.txtGainL1, "")
+            Assert.Equal(2.0, CDbl(b.Cont("DrumLevel").Gain.Value), 6)
+        End Using
+    End Sub
+
+    ' Heat Transfer job 1 and geometry: ticking a device adds its page, unticking removes it and
+    ' makes its validity flag True; jacket heights are checked against each other.
+    <Fact>
+    Public Sub HeatTransferDevicesAddAndRemoveTheirPages()
+        Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.ExtHXHeating.Value = True)
+            Dim b As Object = s.Block
+            Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            Assert.True(page.chkExtHXHeat.Checked)
+            Assert.NotNull(s.Node("External Exchanger Heating"))
+
+            Tick(s, page.chkJacketHeat, True)
+            Tick(s, page.chkCoilCool, True)
+            Assert.True(CBool(b.Pot.HeatTransfer.JacketHeating.Value))
+            Assert.True(CBool(b.Pot.HeatTransfer.CoilsCooling.Value))
+            Assert.Same(s.Node("Heat Transfer"), s.Node("Jacket Heating").Parent)
+            Assert.NotNull(s.Node("Coils Cooling"))
+            Assert.IsType(Of ctlPotHT)(s.Node("Jacket Heating").Tag)
+
+            s.Type(page.txtJacketBottomHeight, "0.2")
+            s.Type(page.txtJacketTopHeight, "1.5")
+            Assert.Equal(0.2, CDbl(b.Pot.HeatTransfer.LLowJacket.Value), 6)
+            Assert.Equal(1.5, CDbl(b.Pot.HeatTransfer.LHighJacket.Value), 6)
+            Assert.Equal("", page.ErrProvider.GetError(page.lblJacketTop))
+            s.Type(page.txtJacketBottomHeight, "2")
+            Assert.Equal("Jacket bottom height must be below the jacket top height", page.ErrProvider.GetError(page.lblJacketTop))
+            Assert.False(CBool(b.HeatTransferValid.Value))
+            Assert.Equal(Invalid, s.Node("Heat Transfer").ImageIndex)
+
+            b.JacketHeatingValid.Value = False
+            Tick(s, page.chkJacketHeat, False)
+            Assert.False(CBool(b.Pot.HeatTransfer.JacketHeating.Value))
+            Assert.Null(s.Node("Jacket Heating"))
+            Assert.True(CBool(b.JacketHeatingValid.Value))
+            Assert.NotNull(s.Node("Coils Cooling"))
+        End Using
+    End Sub
+
+    ' Heat Transfer jobs 4-6: heat loss and heat capacity of the pot, and the column's side duties grid.
+    <Fact>
+    Public Sub HeatTransferHeatLossHeatCapacityAndSideDuties()
+        Using s As New Session(Sub(h, blk) CObj(blk).TAmb.Value = 20.0)
+            Dim b As Object = s.Block
+            Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            Assert.Equal(20.0, CDbl(page.txtAmbient.Text))
+            Tick(s, page.chkHeatLoss, True)
+            Assert.True(CBool(b.HeatLoss.Value))
+            s.Type(page.txtAmbient, "25")
+            s.Type(page.txtPotU, "0.5")
+            Assert.Equal(25.0, CDbl(b.TAmb.Value("C")), 6)
+            Assert.Equal(0.5, CDbl(b.Pot.HeatTransfer.UEnv.Value), 6)
+
+            Tick(s, page.chkHeatCapacities, True)
+            Assert.True(CBool(b.HeatCap.Value))
+            s.Type(page.txtPotMass, "500")
+            s.Type(page.txtPotHeatCapacity, "0.45")
+            Assert.Equal(500.0, CDbl(b.Pot.Mass.Value("kg")), 6)
+            Assert.Equal(0.45, CDbl(b.Pot.Cp.Value), 6)
+            s.Type(page.txtPotMass, "")
+            Assert.Equal(500.0, CDbl(b.Pot.Mass.Value("kg")), 6)
+
+            Assert.True(page.grdSideDuty.Visible)
+            Dim g = page.grdSideDuty
+            EditCell(s, g, g.Grid.RowCount - 1, 0, "3")
+            Assert.True(g.Table.Rows.Count > 0)
+            Assert.True(CBool(b.HeatTransferValid.Value))
+        End Using
+    End Sub
+
+    ' Heat Transfer job 7: the process-side film coefficient, fixed or by correlation.
+    <Fact>
+    Public Sub HeatTransferFilmCoefficientFixedOrCalculated()
+        Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation")
+            Dim b As Object = s.Block
+            Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            Assert.True(page.rbCalculateFilmHeatTransferCoefficient.Checked)
+            Assert.False(page.txtFixedFilmHeatTransferCoefficient.Enabled)
+            s.Type(page.txtAgitatorDiameter, "0.6")
+            Assert.Equal(0.6, CDbl(b.Pot.HeatTransfer.AgitatorDia.Value), 6)
+
+            page.rbFixedFilmHeatTransferCoefficient.PerformClick()
+            s.Pump()
+            Assert.Equal("Fixed", CStr(b.Pot.HeatTransfer.FilmHTCOptPot.Value))
+            Assert.True(page.txtFixedFilmHeatTransferCoefficient.Enabled)
+            s.Type(page.txtFixedFilmHeatTransferCoefficient, "1200")
+            Assert.Equal(1200.0, CDbl(b.Pot.HeatTransfer.HFilmFixPot.Value), 6)
+            s.Type(page.txtFixedFilmHeatTransferCoefficient, "abc")
+            Assert.Equal(1200.0, CDbl(b.Pot.HeatTransfer.HFilmFixPot.Value), 6)
+        End Using
+    End Sub
+
+    ' Heat Transfer device page: the thermal fluid is chosen from the library and its properties
+    ' are written to the block; none chosen makes the device page invalid.
+    <Fact>
+    Public Sub HeatingDevicePageTakesItsThermalFluidFromTheLibrary()
+        Using s As New Session(Sub(h, blk)
+                                   Dim ht As Object = CObj(blk).Pot.HeatTransfer
+                                   ht.JacketHeating.Value = True
+                                   ht.JacketHeatOpt.Value = "Specified medium temperature"
+                                   ht.UOptHeatJacket.Value = "Film"
+                                   ht.FilmHTCOptHeatJacket.Value = "Sieder-Tate correlation"
+                                   ht.PropOptHeatJacket.Value = "Use thermal fluid library"
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlPotHT = CType(s.Open("Jacket Heating"), ctlPotHT)
+            Assert.Equal({"WATER", "ETHYLENE-GLYCOL", "MINERAL-OIL"}, page.cmbSelectThermalFluid.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
+            Assert.Equal("No thermal fluid selected", page.ErrProvider.GetError(page.cmbSelectThermalFluid))
+            Assert.False(CBool(b.JacketHeatingValid.Value))
+            Assert.Equal(Invalid, s.Node("Jacket Heating").ImageIndex)
+
+            Pick(s, page.cmbSelectThermalFluid, "ETHYLENE-GLYCOL")
+            Assert.Equal("ETHYLENE-GLYCOL", CStr(b.Pot.HeatTransfer.ThermalFluidHeatJacket.Value))
+            Assert.Equal(62.068, CDbl(b.Pot.HeatTransfer.ThermalFluidPropHeatJacket.MW.Value), 6)
+            Pick(s, page.cmbSelectThermalFluid, "WATER")
+            Assert.Equal(18.015, CDbl(b.Pot.HeatTransfer.ThermalFluidPropHeatJacket.MW.Value), 6)
+            Assert.Equal("", page.ErrProvider.GetError(page.cmbSelectThermalFluid))
+            Assert.True(CBool(b.JacketHeatingValid.Value))
+            Assert.Equal(0, s.Node("Jacket Heating").ImageIndex)
+        End Using
+    End Sub
+
+End Class
