@@ -28,7 +28,7 @@ Public Class AttachTests
             Next
             Assert.True(CBool(b.SpeciesValid.Value))
             Assert.False(CBool(b.PotGeometryValid.Value))
-            Assert.Equal(s.Node("Pot Geometry").ImageIndex, 1)
+            Assert.Equal(1, s.Node("Pot Geometry").ImageIndex)
             For Each page As ctlABSForm In s.Control.Results.Values
                 Assert.Equal(CInt(enumIcons.FormNoResultsPresent), page.TreeNode.ImageIndex)
             Next

@@ -23,7 +23,7 @@ Friend NotInheritable Class Session
         Watcher.Start()
         Control = New ctlBatchSep()
         Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\\BelneLia\\AMSystem\\" + Control.InternalVersion + "\\dir")
-            key.SetValue("bin", IO.Path.GetDirectoryName(GetType(ctlBatchSep).Assembly.Location))
+            key.SetValue("bin", IO.Path.GetDirectoryName(New Uri(GetType(ctlBatchSep).Assembly.CodeBase).LocalPath))
         End Using
         Control.Dock = DockStyle.Fill
         Window.Controls.Add(Control)
