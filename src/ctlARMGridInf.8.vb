@@ -18,6 +18,15 @@ Partial Public Class ctlARMGridInf
     End Function
 
     ''' <summary>
+    ''' The table column that holds a row's index: IndexColumnName, or the table's key column where
+    ''' a page keys its rows by another column (e.g. Component).
+    ''' </summary>
+    Private Function KeyName() As String
+        If mTable.Columns.Contains(Me.IndexColumnName) OrElse mTable.PrimaryKey.Length = 0 Then Return Me.IndexColumnName
+        Return mTable.PrimaryKey(0).ColumnName
+    End Function
+
+    ''' <summary>
     ''' The model route of a tagged column for the row with the given index: {0} in the column's
     ''' route takes the index. Pages set Route to the parent route (e.g. "HoldupSections({0})"), and
     ''' the column's tag names the variable under it, unless Route already ends with the tag.
@@ -32,7 +41,7 @@ Partial Public Class ctlARMGridInf
     ''' variable; Nothing for the index column and for columns without a route.
     ''' </summary>
     Private Function RoutedColumnInfo(ByVal col As DataColumn) As ARMGridColInfo
-        If col.ColumnName = Me.IndexColumnName Then Return Nothing
+        If col.ColumnName = KeyName() Then Return Nothing
         For Each gcol As UltraGridColumn In grdGrid.DisplayLayout.Bands(0).Columns
             If gcol.Key = col.ColumnName Then
                 Dim info As ARMGridColInfo = TryCast(gcol.Tag, ARMGridColInfo)
@@ -48,7 +57,7 @@ Partial Public Class ctlARMGridInf
     ''' index; columns with units read them in the units shown in the units row.
     ''' </summary>
     Private Sub UpdateNewRowFromACM(ByVal theRow As DataRow)
-        Dim index As Object = theRow.Item(Me.IndexColumnName)
+        Dim index As Object = theRow.Item(KeyName())
         For Each col As DataColumn In mTable.Columns
             Dim info As ARMGridColInfo = RoutedColumnInfo(col)
             If info IsNot Nothing AndAlso theRow.IsNull(col) Then
@@ -62,7 +71,7 @@ Partial Public Class ctlARMGridInf
     ''' to or found in the table.
     ''' </summary>
     Public Sub UpdateRowFromACM(ByVal theRow As DataRow)
-        Dim index As Object = theRow.Item(Me.IndexColumnName)
+        Dim index As Object = theRow.Item(KeyName())
         Dim wasInitialising As Boolean = Me.IsInitialising
         Me.IsInitialising = True
         Try
@@ -116,8 +125,8 @@ Partial Public Class ctlARMGridInf
             Me.IsInitialising = True
             Try
                 For Each r As DataRow In StageRows()
-                    If Not r.IsNull(Me.IndexColumnName) AndAlso r(Me.IndexColumnName).ToString <> "" Then
-                        r(col) = ReadModelValue(info, ColumnRoute(info, r(Me.IndexColumnName)), col.ColumnName)
+                    If Not r.IsNull(KeyName()) AndAlso r(KeyName()).ToString <> "" Then
+                        r(col) = ReadModelValue(info, ColumnRoute(info, r(KeyName())), col.ColumnName)
                     End If
                 Next
             Finally
@@ -126,8 +135,8 @@ Partial Public Class ctlARMGridInf
             Exit Sub
         End If
         If theRow.IsNull(col) OrElse theRow(col).ToString.Trim = "" Then Exit Sub
-        If theRow.IsNull(Me.IndexColumnName) OrElse theRow(Me.IndexColumnName).ToString = "" Then Exit Sub
-        Dim var As Object = ControlContext.resolve(ColumnRoute(info, theRow.Item(Me.IndexColumnName)))
+        If theRow.IsNull(KeyName()) OrElse theRow(KeyName()).ToString = "" Then Exit Sub
+        Dim var As Object = ControlContext.resolve(ColumnRoute(info, theRow.Item(KeyName())))
         Select Case Type.GetTypeCode(info.DataType)
             Case TypeCode.Single, TypeCode.Double
                 If info.HasUnits Then

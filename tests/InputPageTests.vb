@@ -116,7 +116,7 @@ Public Class InputPageTests
     Public Sub SpeciesSimplePropertiesGridReadsAndWritesTheBlock()
         Using s As New Session(Sub(h, blk)
                                    Pot(h, blk).Prop.PropOption.Value = "Simple"
-                                   CObj(blk).Prop.Components("WATER").MW.Value = 18.02
+                                   CObj(blk).Resolve("Prop.Components(""WATER"").MW").Value = 18.02
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
@@ -124,11 +124,11 @@ Public Class InputPageTests
             Assert.Equal(18.02, CDbl(g.Grid.Rows(RowOf(g, "WATER")).Cells("Molecular Wt.").Value))
             EditCell(s, g, RowOf(g, "METHANOL"), "Molecular Wt.", "32.04")
             EditCell(s, g, RowOf(g, "ETHANOL"), "Molecular Wt.", "46.07")
-            Assert.Equal(32.04, CDbl(b.Prop.Components("METHANOL").MW.Value), 4)
-            Assert.Equal(46.07, CDbl(b.Prop.Components("ETHANOL").MW.Value), 4)
+            Assert.Equal(32.04, CDbl(b.Resolve("Prop.Components(""METHANOL"").MW").Value), 4)
+            Assert.Equal(46.07, CDbl(b.Resolve("Prop.Components(""ETHANOL"").MW").Value), 4)
             ' Not a number: the block keeps its value.
             EditCell(s, g, RowOf(g, "WATER"), "Molecular Wt.", "abc")
-            Assert.Equal(18.02, CDbl(b.Prop.Components("WATER").MW.Value), 4)
+            Assert.Equal(18.02, CDbl(b.Resolve("Prop.Components(""WATER"").MW").Value), 4)
             Assert.True(CBool(b.SpeciesValid.Value))
         End Using
     End Sub
@@ -139,7 +139,7 @@ Public Class InputPageTests
     Public Sub SpeciesPrecipitationGridNeedsARowForEachSolid()
         Using s As New Session(Sub(h, blk)
                                    Pot(h, blk).Prop.PropOption.Value = "Simple"
-                                   CObj(blk).Prop.Components("ETHANOL").PrimaryPhase.Value = "Solid"
+                                   CObj(blk).Resolve("Prop.Components(""ETHANOL"").PrimaryPhase").Value = "Solid"
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
@@ -152,8 +152,8 @@ Public Class InputPageTests
             PickCell(s, g, RowOf(g, "WATER"), "Precipitated solid", "ETHANOL")
             EditCell(s, g, RowOf(g, "WATER"), "A", "1.5")
             Assert.Equal({"WATER"}, Names(b.Prop.PrecipitatingComps.Value))
-            Assert.Equal("ETHANOL", CStr(b.Prop.PrecipitatedSolid("WATER").Value))
-            Assert.Equal(1.5, CDbl(b.Prop.Components("WATER").KpA.Value), 6)
+            Assert.Equal("ETHANOL", CStr(b.Resolve("Prop.PrecipitatedSolid(""WATER"")").Value))
+            Assert.Equal(1.5, CDbl(b.Resolve("Prop.Components(""WATER"").KpA").Value), 6)
             Assert.Equal("", page.ErrProvider.GetError(page.grpPrecipitation))
             Assert.True(CBool(b.SpeciesValid.Value))
         End Using

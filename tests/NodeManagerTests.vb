@@ -10,7 +10,7 @@ Public Class NodeManagerTests
     ''' when the code shows the dialog again after the last name it is cancelled. Returns the rule
     ''' texts the dialog showed.
     ''' </summary>
-    Private Shared Function NameDialog(ByVal s As Session, ByVal button As Button, ByVal ParamArray names As String()) As List(Of String)
+    Private Shared Function NameDialog(ByVal s As Session, ByVal page As ctlABSForm, ByVal button As Button, ByVal ParamArray names As String()) As List(Of String)
         Dim shown As New List(Of String)
         Dim i As Integer = 0
         Dim answer As Action(Of Form) = Nothing
@@ -22,21 +22,19 @@ Public Class NodeManagerTests
                          i += 1
                          s.Answer = answer
                          d.btnOK.PerformClick()
+                     Else
+                         d.btnCancel.PerformClick()
                      End If
                  End Sub
         s.Answer = answer
-        Click(s, button)
+        Click(s, page, button)
         s.Answer = Nothing
         Return shown
     End Function
 
     ''' <summary>Shows the page that holds the button (as a user goes back to it in the tree), then clicks it.</summary>
-    Private Shared Sub Click(ByVal s As Session, ByVal button As Button)
-        Dim page As Control = button
-        Do Until TypeOf page Is ctlABSForm
-            page = page.Parent
-        Loop
-        Show(s, CType(page, ctlABSForm))
+    Private Shared Sub Click(ByVal s As Session, ByVal page As ctlABSForm, ByVal button As Button)
+        Show(s, page)
         button.PerformClick()
         s.Pump()
     End Sub
@@ -97,23 +95,23 @@ Public Class NodeManagerTests
     Public Sub ManagerAddRenameDeleteFollowTheSetAndRefuseBadNames()
         Using s As New Session()
             Dim m = CType(s.Open("Controllers"), ctlNodeManager)
-            NameDialog(s, m.btnNew, "PID1")
-            NameDialog(s, m.btnNew, "PID2")
+            NameDialog(s, m, m.btnNew, "PID1")
+            NameDialog(s, m, m.btnNew, "PID2")
             Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
             Assert.NotNull(s.Node("PID2"))
-            Dim shown = NameDialog(s, m.btnNew, "1PID", "pid1")
+            Dim shown = NameDialog(s, m, m.btnNew, "1PID", "pid1")
             Assert.Equal({"Names should start with an alphabetic character", "Name pid1 is not unique in this table"}, shown)
             Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
             SelectRow(s, m, 1)
-            NameDialog(s, m.btnRename, "PID3")
+            NameDialog(s, m, m.btnRename, "PID3")
             Assert.Equal("[PID1, PID3]", SetText(s, "UserControllers"))
             Assert.Null(s.Node("PID2"))
             Assert.NotNull(s.Node("PID3"))
             SelectRow(s, m, 0)
-            Click(s, m.btnDelete)
+            Click(s, m, m.btnDelete)
             Assert.Equal("[PID3]", SetText(s, "UserControllers"))
             Assert.Null(s.Node("PID1"))
-            Click(s, m.btnEdit)
+            Click(s, m, m.btnEdit)
             Assert.Same(s.Node("PID3"), s.Control.tvwNodeTree.SelectedNode)
         End Using
     End Sub
@@ -160,7 +158,7 @@ Public Class NodeManagerTests
             Assert.Equal("Reverse", CStr(Value(s, "ContParam(""PID1"").Action")))
             s.Open("Controllers")
             SelectRow(s, m, 0)
-            NameDialog(s, m.btnRename, "TC1")
+            NameDialog(s, m, m.btnRename, "TC1")
             Assert.Equal("TC1", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
             Assert.Equal("Jacket", CStr(Value(s, "ContParam(""TC1"").OPLoc")))
         End Using
@@ -171,16 +169,16 @@ Public Class NodeManagerTests
         Using s As New Session()
             Dim m = CType(s.Open("Internals"), ctlNodeManager)
             Assert.True(m.Enabled)
-            NameDialog(s, m.btnNew, "1")
-            NameDialog(s, m.btnNew, "2")
+            NameDialog(s, m, m.btnNew, "1")
+            NameDialog(s, m, m.btnNew, "2")
             Assert.Equal("[1, 2]", SetText(s, "InternalsSec"))
-            Dim shown = NameDialog(s, m.btnNew, "A", "1")
+            Dim shown = NameDialog(s, m, m.btnNew, "A", "1")
             Assert.Equal({"Name must be an integer greater or equal than 1", "Name 1 is not unique in this table"}, shown)
             SelectRow(s, m, 1)
-            NameDialog(s, m.btnRename, "3")
+            NameDialog(s, m, m.btnRename, "3")
             Assert.Equal("[1, 3]", SetText(s, "InternalsSec"))
             SelectRow(s, m, 0)
-            Click(s, m.btnDelete)
+            Click(s, m, m.btnDelete)
             Assert.Equal("[3]", SetText(s, "InternalsSec"))
             ' The section page: its stage fields reach the block (the tray/packing catalogue part needs the Windows DLL).
             Dim p = CType(s.Open("3"), ctlInternalSection)
@@ -206,10 +204,10 @@ Public Class NodeManagerTests
             s.Type(p.txtTemperature, "hot")
             Assert.Equal(55.0, CDbl(Value(s, "Charge(""FEED"").T")), 6)
             s.Open("Material Addition")
-            NameDialog(s, m.btnNew, "DOSE1")
+            NameDialog(s, m, m.btnNew, "DOSE1")
             Assert.Equal("[FEED, DOSE1]", SetText(s, "ChargeStreams"))
             SelectRow(s, m, 0)
-            NameDialog(s, m.btnRename, "FEED2")
+            NameDialog(s, m, m.btnRename, "FEED2")
             Assert.Equal("[DOSE1, FEED2]", SetText(s, "ChargeStreams").Replace("FEED2, DOSE1", "DOSE1, FEED2"))
             Assert.Equal("FEED2", CStr(Value(s, "OpStep(""S1"").Change(2).Charge")))
             Assert.Equal("FEED2", CStr(Value(s, "Experiments(""E1"").DosesBS(1).Material")))
@@ -220,16 +218,16 @@ Public Class NodeManagerTests
     Public Sub OperatingStepsCopyMoveActiveAndMultipleBatches()
         Using s As New Session()
             Dim m = CType(s.Open("Operating Steps"), ctlOpStepManager)
-            NameDialog(s, m.btnNew, "Heat")
-            NameDialog(s, m.btnNew, "Boil")
+            NameDialog(s, m, m.btnNew, "Heat")
+            NameDialog(s, m, m.btnNew, "Boil")
             Assert.Equal("[Heat, Boil]", SetText(s, "OpSteps"))
             Assert.True(CBool(Value(s, "UpdateOpSteps")))
             SelectRow(s, m, 0)
-            Click(s, m.btnCopy)
+            Click(s, m, m.btnCopy)
             Assert.Equal("[Heat, Boil, Heat_1]", SetText(s, "OpSteps"))
             Dim before = CInt(Value(s, "OpStep(""Boil"").Index"))
             SelectRow(s, m, 1)
-            Click(s, m.btnUp)
+            Click(s, m, m.btnUp)
             Assert.Equal(before - 1, CInt(Value(s, "OpStep(""Boil"").Index")))
             Assert.Equal("Boil", s.Node("Operating Steps").Nodes(0).Text)
             m.NodeTable.Rows.Find("Heat")("Active") = False
@@ -265,8 +263,8 @@ Public Class NodeManagerTests
         Using s As New Session()
             Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
             Assert.True(m.btnExport.Visible)
-            NameDialog(s, m.btnNew, "RM1")
-            Assert.Equal({"Names cannot start with the characters AM_"}, NameDialog(s, m.btnNew, "AM_RM"))
+            NameDialog(s, m, m.btnNew, "RM1")
+            Assert.Equal({"Names cannot start with the characters AM_"}, NameDialog(s, m, m.btnNew, "AM_RM"))
             Assert.Equal("[RM1]", SetText(s, "ReactionModelsSet"))
             Dim p = CType(s.Open("RM1"), ctlReactionModel)
             Dim stoich As String = Nothing
@@ -280,26 +278,26 @@ Public Class NodeManagerTests
                            stoich = d.txtStoichiometry.Text
                            d.btnOK.PerformClick()
                        End Sub
-            Click(s, p.btnNew)
+            Click(s, p, p.btnNew)
             Assert.False(String.IsNullOrEmpty(stoich))
             Dim again As String = Nothing
             s.Answer = Sub(f)
                            again = CType(f, frmEditStoic).txtStoichiometry.Text
                        End Sub
-            Click(s, p.btnEditStoic)
+            Click(s, p, p.btnEditStoic)
             Assert.Equal(stoich, again)
             s.Open("Reaction Models")
             SelectRow(s, m, 0)
-            NameDialog(s, m.btnCopy, "RM2")
+            NameDialog(s, m, m.btnCopy, "RM2")
             Assert.Equal("[RM1, RM2]", SetText(s, "ReactionModelsSet"))
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-RM1.xml")
             IO.File.Delete(file)
             FileDialog(s, file)
             SelectRow(s, m, 0)
-            Click(s, m.btnExport)
+            Click(s, m, m.btnExport)
             Assert.True(IO.File.Exists(file))
             FileDialog(s, file)
-            Click(s, m.btnImport)
+            Click(s, m, m.btnImport)
             Assert.Contains(s.Host.Calls, Function(c) c.ToString().Contains("UpdateReactionModels"))
         End Using
     End Sub
@@ -309,8 +307,8 @@ Public Class NodeManagerTests
         Using s As New Session(Sub(h, b) SetValue(b, "ABSRunMode", "Fitting"))
             Dim m = CType(s.Open("Experiments"), ctlARMNodeManager)
             Assert.False(m.btnExport.Visible)
-            NameDialog(s, m.btnNew, "E1")
-            Assert.Equal({"Names can contain alphabetic, numeric or _ characters only"}, NameDialog(s, m.btnNew, "E 2"))
+            NameDialog(s, m, m.btnNew, "E1")
+            Assert.Equal({"Names can contain alphabetic, numeric or _ characters only"}, NameDialog(s, m, m.btnNew, "E 2"))
             Assert.Equal("[E1]", SetText(s, "ExperimentsSet"))
             Dim p = CType(s.Open("E1"), ctlExperiment)
             s.Type(p.txtExpDescription, "Run at 60 C")
@@ -318,12 +316,12 @@ Public Class NodeManagerTests
             s.Type(p.txtReactorT, "60")
             Assert.Equal(60.0, CDbl(Value(s, "Experiments(""E1"").Reactor.T")), 6)
             Dim rows = p.grdMeasurements.Rows.Count
-            Click(s, p.btnInsertOneRow)
+            Click(s, p, p.btnInsertOneRow)
             Assert.Equal(rows + 1, p.grdMeasurements.Rows.Count)
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-E1.xlsx")
             IO.File.Delete(file)
             FileDialog(s, file)
-            Click(s, p.btnMeasExport)
+            Click(s, p, p.btnMeasExport)
             Assert.True(IO.File.Exists(file))
         End Using
     End Sub
@@ -336,8 +334,8 @@ Public Class NodeManagerTests
                                    SetValue(b, "ExperimentsSet", {"E1"})
                                End Sub)
             Dim m = CType(s.Open("Fitting Cases"), ctlARMNodeManager)
-            NameDialog(s, m.btnNew, "FC1")
-            NameDialog(s, m.btnNew, "FC2")
+            NameDialog(s, m, m.btnNew, "FC1")
+            NameDialog(s, m, m.btnNew, "FC2")
             Assert.Equal("[FC1, FC2]", SetText(s, "FittingCasesSet"))
             Dim p = CType(s.Open("FC1"), ctlFittingCase)
             p.cmbReactionModel.SelectedItem = "RM1"
@@ -346,10 +344,10 @@ Public Class NodeManagerTests
             p.rbRateConstants.Checked = True
             s.Pump()
             Assert.Equal("Rate constants", CStr(Value(s, "FittingCases(""FC1"").FittingOption")))
-            Click(s, p.btnFit)
+            Click(s, p, p.btnFit)
             Assert.Equal("FC1", CStr(Value(s, "CurrentFittingCase")))
             Assert.Contains(s.Host.Calls, Function(c) c.ToString().Contains("RunABSFit"))
-            Click(s, p.btnInterrupt)
+            Click(s, p, p.btnInterrupt)
             Assert.True(CBool(Value(s, "Interrupt")))
         End Using
     End Sub

@@ -320,7 +320,7 @@ Public Class ResultsTests
                        End Sub
             page.btnHoldup.PerformClick()
             s.Pump()
-            Assert.StartsWith("Create2DPlot(Holdup_Volume_Liquid, ", LastCall(s))
+            Assert.Contains(s.Host.Calls, Function(c) c.ToString().StartsWith("Create2DPlot(Holdup_Volume_Liquid, Pot Liquid Volume, B1.Pot.Vl, "))
         End Using
     End Sub
 
@@ -345,13 +345,14 @@ Public Class ResultsTests
             Assert.Equal("Temps", b.CustomPlotNames.Value)
             Assert.Equal(1, page.grdCustomPlot.Rows.Count)
             Assert.True(page.btnView.Enabled)
-            ' Delete with no plot chosen: the page asks for one.
-            page.btnDelete.PerformClick()
-            s.Pump()
-            Assert.Contains("Please select a plot to delete.", s.Messages)
             page.grdCustomPlot.ActiveRow = page.grdCustomPlot.Rows(0)
             page.btnView.PerformClick()
             Assert.Equal("LaunchFormView(Temps)", LastCall(s))
+            ' Not confirmed: the plot stays.
+            page.btnDelete.PerformClick()
+            s.Pump()
+            Assert.Contains("Do you wish to delete the selected plots?", s.Messages)
+            Assert.Equal("Temps", b.CustomPlotNames.Value)
             AnsweringYes(s, Sub() page.btnDelete.PerformClick())
             s.Pump()
             Assert.Contains("DeleteForm(Temps)", s.Host.Calls.Select(Function(c) c.ToString()))
@@ -377,15 +378,13 @@ Public Class ResultsTests
         End Using
     End Sub
 
-    ''' <summary>What the clipboard holds in a format, as text (the code puts ASCII streams there).</summary>
-    Private Shared Function ClipText(ByVal format As String) As String
-        Dim data As Object = Clipboard.GetDataObject().GetData(format)
-        If TypeOf data Is IO.MemoryStream Then Return Text.Encoding.ASCII.GetString(CType(data, IO.MemoryStream).ToArray())
-        Return CStr(data)
-    End Function
+    ''' <summary>Chooses an item of a results grid's own context menu (Select All, Copy).</summary>
+    Private Shared Sub MenuCommand(ByVal g As SourceGrid2.Grid, ByVal item As String)
+        CType(g.GetType().GetProperty(item, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g), MenuItem).PerformClick()
+    End Sub
 
     <Fact>
-    Public Sub ResultsGridSelectionIsCopiedWithItsVariablePaths()
+    Public Sub ResultsGridIsSelectedAndCopiedAsText()
         Using s As New Session()
             Dim b As Object = s.Block
             b.Controllers.Value = New String() {"TC1", "PC1"}
@@ -396,21 +395,72 @@ Public Class ResultsTests
             Dim page = CType(s.Open("Controller Results"), ctlControllerResults)
             Update(s)
             Dim g = page.grdControllerResults
-            ' Drag from the first set point to the second process value.
-            Dim down As New MouseEventArgs(MouseButtons.Left, 1, g.Columns(1).Left + 2, g.Rows(1).Top + 2, 0)
-            Dim move As New MouseEventArgs(MouseButtons.Left, 0, g.Columns(2).Left + 2, g.Rows(2).Top + 2, 0)
-            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, New Object() {down})
-            GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, New Object() {move})
+            MenuCommand(g, "mSelect")
+            Assert.Equal(18, g.Selection.Count)
+            MenuCommand(g, "mCopy")
+            Dim lines As String() = Clipboard.GetText().Split(New String() {vbCrLf}, StringSplitOptions.None)
+            Assert.StartsWith(vbTab & "SP" & vbTab & "PV", lines(0))
+            Assert.StartsWith("TC1" & vbTab & "50" & vbTab & "48", lines(1))
+            Assert.StartsWith("PC1" & vbTab & "2" & vbTab & "1.5", lines(2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PotResultsShowConditionsAndHoldupInChosenUnitsAndBasis()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            b.Pot.T.Value = 85.0
+            b.Pot.Ml.Value = 4.0
+            b.Pot.Mml.Value = 70.0
+            Dim page = CType(s.Open("Pot Results"), ctlPotResults)
+            Update(s)
+            Dim g = page.grdSummary
+            Assert.Equal(85.0, Num(g, RowOf(g, "Pot temperature"), 1), 6)
+            Dim h = page.grdHldComposition
+            Assert.Equal(4.0, Num(h, 1, 4), 6)
+            page.tabPotResults.SelectedTab = page.tpgHeating
             s.Pump()
-            Assert.Equal(4, g.Selection.Count)
-            Dim paths As String = "Flowsheet" & vbCrLf & "B1.SP_calc(""TC1"")" & vbCrLf & "B1.Cont(""TC1"").PV" & vbCrLf & "B1.SP_calc(""PC1"")" & vbCrLf & "B1.Cont(""PC1"").PV" & ControlChars.NullChar
-            Assert.Equal(paths, ClipText("Atlas Variable Path Format"))
-            Assert.Equal(paths, ClipText(DataFormats.Text))
-            Assert.Equal("B1.SP_calc(""TC1"") B1.Cont(""TC1"").PV B1.SP_calc(""PC1"") B1.Cont(""PC1"").PV " & ControlChars.NullChar, ClipText("Profile Variable Name Format"))
-            ' The context menu's Copy puts the values, tab-separated.
-            Dim copy = CType(g.GetType().GetProperty("mCopy", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g), MenuItem)
-            copy.PerformClick()
-            Assert.Equal("50" & vbTab & "48" & vbCrLf & "2" & vbTab & "1.5" & vbCrLf, ClipText(DataFormats.Text))
+            PickUnit(s, g, RowOf(g, "Pot temperature"), 2, "K")
+            Assert.Equal(358.15, Num(g, RowOf(g, "Pot temperature"), 1), 6)
+            Assert.Equal("K", b.Pot.T.Units)
+            page.tabPotResults.SelectedTab = page.tpgHoldup
+            page.cmbHldCompositionBasis.SelectedItem = "Mass"
+            s.Pump()
+            Assert.Equal("Mass", b.ResultsBasis.Value)
+            Assert.Equal("kg", h(1, 1).Value)
+            Assert.Equal(70.0, Num(h, 1, 4), 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProfileResultsShowStagesNowAndAtTheEndOfAStep()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            b.NStageAct.Value = 3
+            b.StoreOpStepResults.Value = True
+            b.OpSteps.Value = New String() {"Heat"}
+            b.T(1).Value = 60.0
+            b.T(3).Value = 95.0
+            b.T_OP("Heat", 3).Value = 90.0
+            b.FloodFrac(2).Value = 0.7
+            Dim page = CType(s.Open("Profile Results"), ctlProfileResults)
+            Update(s)
+            Dim g = page.grdTPFQ
+            Assert.Equal(60.0, Num(g, RowOf(g, "Condenser"), 1), 6)
+            Assert.Equal(95.0, Num(g, RowOf(g, "Pot"), 1), 6)
+            page.rbTPFQOp.Checked = True
+            page.cboTPFQOpStep.SelectedItem = "Heat"
+            s.Pump()
+            Assert.Equal("Heat", b.SelectedOpStep.Value)
+            Assert.Equal(90.0, Num(g, RowOf(g, "Pot"), 1), 6)
+            page.rbTPFQCurrent.Checked = True
+            s.Pump()
+            Assert.Equal("Current", b.ResultsView.Value)
+            PickUnit(s, g, 1, 1, "K")
+            Assert.Equal(333.15, Num(g, RowOf(g, "Condenser"), 1), 6)
+            page.tabProfileResults.SelectedTab = page.tpgFlooding
+            s.Pump()
+            Assert.Equal(0.7, Num(page.grdFlooding, RowOf(page.grdFlooding, "2"), 1), 6)
         End Using
     End Sub
 

@@ -23,6 +23,7 @@ Namespace AspenCustomModelerLibrary
         Public Function AddBlock(ByVal name As String) As ModelObject
             Dim b As ModelObject = ModelObject.CreateRoot(mApp, ModelTemplates.Block, name, name)
             mBlocks.Add(b)
+            mApp.Notify(Sub(s) s.OnNewBlock(name))
             Return b
         End Function
 
@@ -39,7 +40,9 @@ Namespace AspenCustomModelerLibrary
         End Function
 
         Public Sub RemoveBlock(ByVal name As Object)
-            mBlocks.RemoveAll(Function(b) String.Equals(b.Name, CStr(name), StringComparison.OrdinalIgnoreCase))
+            If mBlocks.RemoveAll(Function(b) String.Equals(b.Name, CStr(name), StringComparison.OrdinalIgnoreCase)) > 0 Then
+                mApp.Notify(Sub(s) s.OnDeletedBlock(CStr(name)))
+            End If
         End Sub
 
         ''' <summary>A full path: a block name or "Reactions" first, then the path inside it.</summary>

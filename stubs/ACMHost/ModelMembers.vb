@@ -340,6 +340,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ComponentList](ByVal ParamArray keys As Object()) As Object
             Return Member("ComponentList", keys)
         End Function
+        Public Function [Components](ByVal ParamArray keys As Object()) As Object
+            Return Member("Components", keys)
+        End Function
         Public Function [Condenser](ByVal ParamArray keys As Object()) As Object
             Return Member("Condenser", keys)
         End Function
@@ -376,6 +379,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ContParam](ByVal ParamArray keys As Object()) As Object
             Return Member("ContParam", keys)
         End Function
+        Public Function [Controller](ByVal ParamArray keys As Object()) As Object
+            Return Member("Controller", keys)
+        End Function
         Public Function [Controllers](ByVal ParamArray keys As Object()) As Object
             Return Member("Controllers", keys)
         End Function
@@ -391,8 +397,32 @@ Namespace AspenCustomModelerLibrary
         Public Function [Cp](ByVal ParamArray keys As Object()) As Object
             Return Member("Cp", keys)
         End Function
+        Public Function [Cp_mass](ByVal ParamArray keys As Object()) As Object
+            Return Member("Cp_mass", keys)
+        End Function
         Public Function [CpCool](ByVal ParamArray keys As Object()) As Object
             Return Member("CpCool", keys)
+        End Function
+        Public Function [CPLDIP_A](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_A", keys)
+        End Function
+        Public Function [CPLDIP_B](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_B", keys)
+        End Function
+        Public Function [CPLDIP_C](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_C", keys)
+        End Function
+        Public Function [CPLDIP_D](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_D", keys)
+        End Function
+        Public Function [CPLDIP_E](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_E", keys)
+        End Function
+        Public Function [CPLDIP_Tlower](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_Tlower", keys)
+        End Function
+        Public Function [CPLDIP_Tupper](ByVal ParamArray keys As Object()) As Object
+            Return Member("CPLDIP_Tupper", keys)
         End Function
         Public Function [CpMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("CpMedCoolCoils", keys)
@@ -522,6 +552,27 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [DistRecvStream](ByVal ParamArray keys As Object()) As Object
             Return Member("DistRecvStream", keys)
+        End Function
+        Public Function [DNLDIP_A](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_A", keys)
+        End Function
+        Public Function [DNLDIP_B](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_B", keys)
+        End Function
+        Public Function [DNLDIP_C](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_C", keys)
+        End Function
+        Public Function [DNLDIP_D](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_D", keys)
+        End Function
+        Public Function [DNLDIP_E](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_E", keys)
+        End Function
+        Public Function [DNLDIP_Tlower](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_Tlower", keys)
+        End Function
+        Public Function [DNLDIP_Tupper](ByVal ParamArray keys As Object()) As Object
+            Return Member("DNLDIP_Tupper", keys)
         End Function
         Public Function [DNussCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussCoolCoils", keys)
@@ -1060,6 +1111,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [Global](ByVal ParamArray keys As Object()) As Object
             Return Member("Global", keys)
         End Function
+        Public Function [H](ByVal ParamArray keys As Object()) As Object
+            Return Member("H", keys)
+        End Function
         Public Function [HaveRefluxDumpRecv](ByVal ParamArray keys As Object()) As Object
             Return Member("HaveRefluxDumpRecv", keys)
         End Function
@@ -1149,6 +1203,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [HTCHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HTCHeatCoils", keys)
+        End Function
+        Public Function [HTMode](ByVal ParamArray keys As Object()) As Object
+            Return Member("HTMode", keys)
         End Function
         Public Function [HTModeCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HTModeCoils", keys)
@@ -1333,6 +1390,27 @@ Namespace AspenCustomModelerLibrary
         Public Function [KLA_solid](ByVal ParamArray keys As Object()) As Object
             Return Member("KLA_solid", keys)
         End Function
+        Public Function [KLDIP_A](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_A", keys)
+        End Function
+        Public Function [KLDIP_B](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_B", keys)
+        End Function
+        Public Function [KLDIP_C](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_C", keys)
+        End Function
+        Public Function [KLDIP_D](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_D", keys)
+        End Function
+        Public Function [KLDIP_E](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_E", keys)
+        End Function
+        Public Function [KLDIP_Tlower](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_Tlower", keys)
+        End Function
+        Public Function [KLDIP_Tupper](ByVal ParamArray keys As Object()) As Object
+            Return Member("KLDIP_Tupper", keys)
+        End Function
         Public Function [KMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedCoolCoils", keys)
         End Function
@@ -1353,6 +1431,18 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [KMethod](ByVal ParamArray keys As Object()) As Object
             Return Member("KMethod", keys)
+        End Function
+        Public Function [KpA](ByVal ParamArray keys As Object()) As Object
+            Return Member("KpA", keys)
+        End Function
+        Public Function [KpB](ByVal ParamArray keys As Object()) As Object
+            Return Member("KpB", keys)
+        End Function
+        Public Function [KpC](ByVal ParamArray keys As Object()) As Object
+            Return Member("KpC", keys)
+        End Function
+        Public Function [KpD](ByVal ParamArray keys As Object()) As Object
+            Return Member("KpD", keys)
         End Function
         Public Function [KVesselWall](ByVal ParamArray keys As Object()) As Object
             Return Member("KVesselWall", keys)
@@ -1720,6 +1810,27 @@ Namespace AspenCustomModelerLibrary
         Public Function [mul_OP](ByVal ParamArray keys As Object()) As Object
             Return Member("mul_OP", keys)
         End Function
+        Public Function [MULDIP_A](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_A", keys)
+        End Function
+        Public Function [MULDIP_B](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_B", keys)
+        End Function
+        Public Function [MULDIP_C](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_C", keys)
+        End Function
+        Public Function [MULDIP_D](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_D", keys)
+        End Function
+        Public Function [MULDIP_E](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_E", keys)
+        End Function
+        Public Function [MULDIP_Tlower](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_Tlower", keys)
+        End Function
+        Public Function [MULDIP_Tupper](ByVal ParamArray keys As Object()) As Object
+            Return Member("MULDIP_Tupper", keys)
+        End Function
         Public Function [Multiplier](ByVal ParamArray keys As Object()) As Object
             Return Member("Multiplier", keys)
         End Function
@@ -1744,6 +1855,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [MvStages](ByVal ParamArray keys As Object()) As Object
             Return Member("MvStages", keys)
         End Function
+        Public Function [MW](ByVal ParamArray keys As Object()) As Object
+            Return Member("MW", keys)
+        End Function
         Public Function [NAdsTerm](ByVal ParamArray keys As Object()) As Object
             Return Member("NAdsTerm", keys)
         End Function
@@ -1759,20 +1873,164 @@ Namespace AspenCustomModelerLibrary
         Public Function [NDoses](ByVal ParamArray keys As Object()) As Object
             Return Member("NDoses", keys)
         End Function
+        Public Function [NewBoilupMassFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewBoilupMassFlow", keys)
+        End Function
+        Public Function [NewBoilupMoleFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewBoilupMoleFlow", keys)
+        End Function
         Public Function [NewConfiguration](ByVal ParamArray keys As Object()) As Object
             Return Member("NewConfiguration", keys)
+        End Function
+        Public Function [NewCoolMassFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewCoolMassFlow", keys)
+        End Function
+        Public Function [NewDistMassFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDistMassFlow", keys)
+        End Function
+        Public Function [NewDistMoleFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDistMoleFlow", keys)
+        End Function
+        Public Function [NewDoseMass](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDoseMass", keys)
+        End Function
+        Public Function [NewDoseMole](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDoseMole", keys)
+        End Function
+        Public Function [NewDPCol](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDPCol", keys)
+        End Function
+        Public Function [NewDPStage](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDPStage", keys)
+        End Function
+        Public Function [NewDumptoReceiver](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewDumptoReceiver", keys)
+        End Function
+        Public Function [NewFracVap](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewFracVap", keys)
+        End Function
+        Public Function [NewHTMode](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewHTMode", keys)
+        End Function
+        Public Function [NewLevel](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewLevel", keys)
+        End Function
+        Public Function [NewLiquid1Rec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewLiquid1Rec", keys)
+        End Function
+        Public Function [NewLiquid2Rec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewLiquid2Rec", keys)
+        End Function
+        Public Function [NewLiquidRec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewLiquidRec", keys)
         End Function
         Public Function [NewMassFlow](ByVal ParamArray keys As Object()) As Object
             Return Member("NewMassFlow", keys)
         End Function
+        Public Function [NewMassFraction](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewMassFraction", keys)
+        End Function
+        Public Function [NewMassHoldup](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewMassHoldup", keys)
+        End Function
+        Public Function [NewMode](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewMode", keys)
+        End Function
         Public Function [NewMoleFlow](ByVal ParamArray keys As Object()) As Object
             Return Member("NewMoleFlow", keys)
+        End Function
+        Public Function [NewMoleFraction](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewMoleFraction", keys)
+        End Function
+        Public Function [NewMoleHoldup](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewMoleHoldup", keys)
+        End Function
+        Public Function [NewOutput](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewOutput", keys)
+        End Function
+        Public Function [NewPotDuty](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotDuty", keys)
+        End Function
+        Public Function [NewPotFmMed](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotFmMed", keys)
+        End Function
+        Public Function [NewPotFmSteam](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotFmSteam", keys)
+        End Function
+        Public Function [NewPotHTC](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotHTC", keys)
+        End Function
+        Public Function [NewPotPSteam](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotPSteam", keys)
+        End Function
+        Public Function [NewPotTemperature](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotTemperature", keys)
+        End Function
+        Public Function [NewPotTMed](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotTMed", keys)
+        End Function
+        Public Function [NewPotTMedIn](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotTMedIn", keys)
+        End Function
+        Public Function [NewPotTSteam](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPotTSteam", keys)
+        End Function
+        Public Function [NewPressure](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewPressure", keys)
+        End Function
+        Public Function [NewRefDumpL1Rec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefDumpL1Rec", keys)
+        End Function
+        Public Function [NewRefDumpL2Rec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefDumpL2Rec", keys)
+        End Function
+        Public Function [NewRefDumpLRec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefDumpLRec", keys)
+        End Function
+        Public Function [NewRefluxMassFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefluxMassFlow", keys)
+        End Function
+        Public Function [NewRefluxMoleFlow](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefluxMoleFlow", keys)
+        End Function
+        Public Function [NewRefluxRatio](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewRefluxRatio", keys)
+        End Function
+        Public Function [NewSetPoint](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewSetPoint", keys)
         End Function
         Public Function [NewSim](ByVal ParamArray keys As Object()) As Object
             Return Member("NewSim", keys)
         End Function
+        Public Function [NewStageDuty](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewStageDuty", keys)
+        End Function
+        Public Function [NewSubcooledT](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewSubcooledT", keys)
+        End Function
+        Public Function [NewSubcooling](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewSubcooling", keys)
+        End Function
+        Public Function [NewTDiff](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewTDiff", keys)
+        End Function
+        Public Function [NewTemperature](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewTemperature", keys)
+        End Function
+        Public Function [NewVaporFraction](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewVaporFraction", keys)
+        End Function
+        Public Function [NewVaporRec](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewVaporRec", keys)
+        End Function
+        Public Function [NewVentPressure](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewVentPressure", keys)
+        End Function
         Public Function [NewVolumeFlow](ByVal ParamArray keys As Object()) As Object
             Return Member("NewVolumeFlow", keys)
+        End Function
+        Public Function [NewVolumeHoldup](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewVolumeHoldup", keys)
         End Function
         Public Function [NL2S_ABSFUNCTOL](ByVal ParamArray keys As Object()) As Object
             Return Member("NL2S_ABSFUNCTOL", keys)
@@ -2032,6 +2290,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [PrimaryChargeStream](ByVal ParamArray keys As Object()) As Object
             Return Member("PrimaryChargeStream", keys)
         End Function
+        Public Function [PrimaryPhase](ByVal ParamArray keys As Object()) As Object
+            Return Member("PrimaryPhase", keys)
+        End Function
         Public Function [Products](ByVal ParamArray keys As Object()) As Object
             Return Member("Products", keys)
         End Function
@@ -2203,6 +2464,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [Reactor](ByVal ParamArray keys As Object()) As Object
             Return Member("Reactor", keys)
         End Function
+        Public Function [Receiver](ByVal ParamArray keys As Object()) As Object
+            Return Member("Receiver", keys)
+        End Function
         Public Function [ReceiversValid](ByVal ParamArray keys As Object()) As Object
             Return Member("ReceiversValid", keys)
         End Function
@@ -2261,6 +2525,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [RevParamCalc](ByVal ParamArray keys As Object()) As Object
             Return Member("RevParamCalc", keys)
+        End Function
+        Public Function [Rhom](ByVal ParamArray keys As Object()) As Object
+            Return Member("Rhom", keys)
         End Function
         Public Function [rhoml](ByVal ParamArray keys As Object()) As Object
             Return Member("rhoml", keys)
@@ -2532,6 +2799,12 @@ Namespace AspenCustomModelerLibrary
         Public Function [ThermalSpec](ByVal ParamArray keys As Object()) As Object
             Return Member("ThermalSpec", keys)
         End Function
+        Public Function [THRSWT_CPL](ByVal ParamArray keys As Object()) As Object
+            Return Member("THRSWT_CPL", keys)
+        End Function
+        Public Function [THRSWT_RHOL](ByVal ParamArray keys As Object()) As Object
+            Return Member("THRSWT_RHOL", keys)
+        End Function
         Public Function [ThVesselWall](ByVal ParamArray keys As Object()) As Object
             Return Member("ThVesselWall", keys)
         End Function
@@ -2658,14 +2931,41 @@ Namespace AspenCustomModelerLibrary
         Public Function [TriggerLoc](ByVal ParamArray keys As Object()) As Object
             Return Member("TriggerLoc", keys)
         End Function
+        Public Function [TriggerMassFrac](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerMassFrac", keys)
+        End Function
+        Public Function [TriggerMassHold](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerMassHold", keys)
+        End Function
+        Public Function [TriggerMoleFrac](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerMoleFrac", keys)
+        End Function
+        Public Function [TriggerMoleHold](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerMoleHold", keys)
+        End Function
         Public Function [TriggerPath](ByVal ParamArray keys As Object()) As Object
             Return Member("TriggerPath", keys)
+        End Function
+        Public Function [TriggerPressure](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerPressure", keys)
         End Function
         Public Function [TriggerSDReceiver](ByVal ParamArray keys As Object()) As Object
             Return Member("TriggerSDReceiver", keys)
         End Function
         Public Function [TriggerStage](ByVal ParamArray keys As Object()) As Object
             Return Member("TriggerStage", keys)
+        End Function
+        Public Function [TriggerTemp](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerTemp", keys)
+        End Function
+        Public Function [TriggerVolume](ByVal ParamArray keys As Object()) As Object
+            Return Member("TriggerVolume", keys)
+        End Function
+        Public Function [TRNSWT_KL](ByVal ParamArray keys As Object()) As Object
+            Return Member("TRNSWT_KL", keys)
+        End Function
+        Public Function [TRNSWT_VISL](ByVal ParamArray keys As Object()) As Object
+            Return Member("TRNSWT_VISL", keys)
         End Function
         Public Function [True](ByVal ParamArray keys As Object()) As Object
             Return Member("True", keys)

@@ -153,26 +153,37 @@ Namespace AspenCustomModelerLibrary
         End Sub
 
         ''' <summary>
-        ''' Variables directly in this object whose name matches the pattern ("~" or "*": any), with an
-        ''' optional spec filter (second argument); the other arguments select kinds and are accepted.
+        ''' Variables of this object and of its sub-models already created, named relative to this
+        ''' object (LHHW(1).NAdsTerm), whose relative name matches the pattern ("~" or "*": any
+        ''' number of characters, "?": one), with an optional spec filter (second argument); the
+        ''' other arguments select kinds and are accepted.
         ''' </summary>
         Public Function FindMatchingVariables(ByVal ParamArray args As Object()) As HostSet
             Dim pattern As String = If(args.Length > 0, CStr(args(0)), "~")
             Dim spec As String = If(args.Length > 1, CStr(args(1)), "")
             Dim result As New HostSet
+            CollectVariables(pattern, spec, mPath.Length + 1, result)
+            Return result
+        End Function
+
+        Private Sub CollectVariables(ByVal pattern As String, ByVal spec As String, ByVal cut As Integer, ByVal result As HostSet)
             For Each t As TemplateNode In mTemplate.Children.Values
                 If t.Decl IsNot Nothing AndAlso t.Arity = 0 Then ChildOf(t.Name, New String() {})
             Next
-            For Each o As Object In mChildren.Values
+            For Each o As Object In New List(Of Object)(mChildren.Values)
+                Dim m As ModelObject = TryCast(o, ModelObject)
+                If m IsNot Nothing Then
+                    m.CollectVariables(pattern, spec, cut, result)
+                    Continue For
+                End If
                 Dim v As Variable = TryCast(o, Variable)
                 If v Is Nothing Then Continue For
-                Dim local As String = v.Name.Substring(mPath.Length + 1)
-                If pattern <> "~" AndAlso pattern <> "*" AndAlso Not (local Like pattern.Replace("~", "*")) Then Continue For
+                Dim local As String = v.Name.Substring(cut)
+                If pattern <> "~" AndAlso pattern <> "*" AndAlso Not (local Like pattern.Replace("~", "*").Replace("[", "[[]")) Then Continue For
                 If spec <> "" AndAlso Not String.Equals(v.Spec, spec, StringComparison.OrdinalIgnoreCase) Then Continue For
                 result.AddValues(v)
             Next
-            Return result
-        End Function
+        End Sub
 
         ''' <summary>The host moved simulated time: a block with CurrentTime shows it.</summary>
         Friend Sub SetTime(ByVal time As Double)

@@ -186,12 +186,33 @@ Namespace AspenCustomModelerLibrary
         Public Property Valid As Object
             Get
                 If mValid IsNot Nothing Then Return New HostSet(mValid)
-                Return New HostSet(Decl.ValidValues)
+                Dim result As New HostSet
+                For Each v As String In Decl.ValidValues
+                    If v.StartsWith("@") Then
+                        For Each e As Object In ValidFrom(v.Substring(1))
+                            result.AddValues(CStr(e))
+                        Next
+                    Else
+                        result.AddValues(v)
+                    End If
+                Next
+                Return result
             End Get
             Set(ByVal v As Object)
                 mValid = New HostSet(CType(v, IEnumerable))
             End Set
         End Property
+
+        ''' <summary>
+        ''' A valid value written @Path in the data file stands for the members of the block's set
+        ''' Path (e.g. @ReactionModelsSet), or the block's components for @ComponentList.
+        ''' </summary>
+        Private Function ValidFrom(ByVal setPath As String) As IEnumerable
+            Dim blockName As String = mPath.Split("."c)(0)
+            Dim o As Object = mApp.Simulation.Flowsheet.Resolve(blockName & "." & setPath)
+            If TypeOf o Is ComponentListVariable Then Return CType(CType(o, ComponentListVariable).Components, IEnumerable)
+            Return CType(CType(o, Variable).Value(), IEnumerable)
+        End Function
 
         ''' <summary>Free, Fixed, Initial...: variables start Free, parameters Fixed.</summary>
         Public Property Spec As String

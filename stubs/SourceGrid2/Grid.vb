@@ -616,13 +616,13 @@ Namespace SourceGrid2
             MyBase.OnMouseLeave(e)
         End Sub
 
-        ''' <summary>A left click reaches the clicked cell's OnClick (focus cell already set), then the Click event.</summary>
+        ''' <summary>A left click raises the Click event, then reaches the clicked cell's OnClick (focus cell already set).</summary>
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
+            MyBase.OnClick(e)
             If mMouseButton = MouseButtons.Left AndAlso Not mMouse.IsEmpty Then
                 Dim cell As Cells.ICell = MouseCell
                 If cell IsNot Nothing Then cell.OnClick(New PositionEventArgs(mMouse, cell))
             End If
-            MyBase.OnClick(e)
         End Sub
 
         Private Sub UpdateToolTip()
