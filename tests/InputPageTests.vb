@@ -49,6 +49,23 @@ Public Class InputPageTests
         s.Pump()
     End Sub
 
+    ''' <summary>Records and closes the message boxes a dialog raises while the Answer handles it
+    ''' (the session's own watcher is busy in that Answer).</summary>
+    Private Shared Function WatchMessages(ByVal s As Session) As Timer
+        Dim t As New Timer With {.Interval = 20}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   If text IsNot Nothing AndAlso f.Visible Then
+                                       s.Messages.Add(CStr(text.GetValue(f)))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
     Private Shared Function RowOf(ByVal g As ctlARMGridInf, ByVal name As String) As Integer
         Dim dgv As DataGridView = g.Grid
         For i As Integer = 0 To dgv.RowCount - 1
@@ -181,10 +198,10 @@ Public Class InputPageTests
             Dim b As Object = s.Block
             Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
             Assert.True(page.rbTankOverheadCondenser.Checked)
-            Assert.False(page.chkReactions.Enabled)
             page.rbTank.PerformClick()
             s.Pump()
             Assert.Equal("Pot", CStr(b.Configuration.Value))
+            Assert.False(page.chkReactions.Enabled)
             Assert.Equal("", CStr(b.NewConfiguration.Value).Trim())
             page.rbBatchDistillationColumn.PerformClick()
             s.Pump()
@@ -212,6 +229,7 @@ Public Class InputPageTests
             Assert.False(CBool(b.SetupValid.Value))
             Assert.Equal(Invalid, s.Node("Configuration").ImageIndex)
 
+            page.tabSetupTabs.SelectedTab = page.tpgReactions
             Pick(s, page.cmbColumnReactionModel, "R2")
             Assert.Equal("R2", CStr(b.ReactionModel.Value))
             page.rbInPotOnly.PerformClick()
@@ -282,6 +300,7 @@ Public Class InputPageTests
             s.Pump()
             Assert.Equal(15, CInt(b.NStage.Value))
 
+            page.rbTank.PerformClick()
             page.rbShortcut.PerformClick()
             s.Pump()
             Assert.Equal("Shortcut", CStr(b.Pot.ModelDetail.Value))
@@ -309,9 +328,14 @@ Public Class InputPageTests
     ' Configuration job 5: valid phases, key components, mass transfer and venting.
     <Fact>
     Public Sub ConfigurationPhasesTabKeyComponentsMassTransferAndVenting()
-        Using s As New Session(Sub(h, blk) CObj(blk).Pot.P_vent.Value = 1.1)
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = Pot(h, blk)
+                                   b.Pot.ModelDetail.Value = "Shortcut"
+                                   b.Pot.P_vent.Value = 1.1
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
+            page.tabSetupTabs.SelectedTab = page.tpgPhases
             Pick(s, page.cmbValidPhases1, "Vapor-Liquid-FreeWater")
             Assert.Equal("Vapor-Liquid-FreeWater", CStr(b.ValidPhases.Value))
             Assert.Equal("WATER", CStr(b.Global.WaterID.Value))
@@ -414,7 +438,7 @@ Public Class InputPageTests
                                    End Sub)
                 Dim b As Object = s.Block
                 Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
-
+                Dim watcher As Timer = WatchMessages(s)
                 s.Answer = Sub(f)
                                Dim d As dlgExportVessel = CType(f, dlgExportVessel)
                                d.txtVesselID.Text = ""
@@ -453,6 +477,7 @@ Public Class InputPageTests
                 Assert.Equal(2.0, CDbl(page.txtPotDiameter.Text))
                 Assert.Equal("V-101", page.txtVesselID.Text)
                 Assert.Single(s.Messages)
+                watcher.Dispose()
             End Using
         Finally
             IO.File.Delete(libFile)
@@ -488,6 +513,7 @@ Public Class InputPageTests
             Assert.Equal("Condenser type = Partial when Initial condition = Empty", page.ErrProvider.GetError(page.cmbCondenserType))
             Pick(s, page.cmbCondenserType, "Partial, with 2nd condenser")
             Assert.True(page.tpgCondenser2.Enabled)
+            page.tabOverheadTabs.SelectedTab = page.tpgCondenser2
             Pick(s, page.cmbPartialCondenserSpec2, "Temperature")
             s.Type(page.txtTemperature2, "20")
             Assert.Equal(20.0, CDbl(b.Condenser2(1).T.Value("C")), 6)
@@ -510,6 +536,7 @@ Public Class InputPageTests
             Assert.Equal("Reflux specification not selected", page.ErrProvider.GetError(page.cmbRefluxSpec))
             Assert.False(CBool(b.OverHeadValid.Value))
 
+            page.tabOverheadTabs.SelectedTab = page.tpgReflux
             Pick(s, page.cmbRefluxSpec, "Reflux ratio")
             Assert.Equal("Reflux ratio", CStr(b.Split.SpecType.Value))
             Assert.Equal(2.5, CDbl(page.txtLiquid1.Text))
@@ -525,6 +552,7 @@ Public Class InputPageTests
             Assert.True(page.txtDiameter.Enabled)
             s.Type(page.txtDiameter, "0.8")
             Assert.Equal(0.8, CDbl(b.Drum(1).Diameter.Value), 6)
+            page.tabOverheadTabs.SelectedTab = page.tpgRefluxLevel
             s.Type(page.txtSetPointL1, "0.4")
             s.Type(page.txtGainL1, "2")
             Assert.Equal(0.4, CDbl(b.Cont("DrumLevel").SP.Value), 6)
@@ -577,6 +605,7 @@ Public Class InputPageTests
         Using s As New Session(Sub(h, blk) CObj(blk).TAmb.Value = 20.0)
             Dim b As Object = s.Block
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatLoss
             Assert.Equal(20.0, CDbl(page.txtAmbient.Text))
             Tick(s, page.chkHeatLoss, True)
             Assert.True(CBool(b.HeatLoss.Value))
@@ -585,6 +614,7 @@ Public Class InputPageTests
             Assert.Equal(25.0, CDbl(b.TAmb.Value("C")), 6)
             Assert.Equal(0.5, CDbl(b.Pot.HeatTransfer.UEnv.Value), 6)
 
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatCapacity
             Tick(s, page.chkHeatCapacities, True)
             Assert.True(CBool(b.HeatCap.Value))
             s.Type(page.txtPotMass, "500")
@@ -594,6 +624,7 @@ Public Class InputPageTests
             s.Type(page.txtPotMass, "")
             Assert.Equal(500.0, CDbl(b.Pot.Mass.Value("kg")), 6)
 
+            page.tabHeatTransfer.SelectedTab = page.tpgSideDuties
             Assert.True(page.grdSideDuty.Visible)
             Dim g = page.grdSideDuty
             EditCell(s, g, g.Grid.RowCount - 1, 0, "3")
@@ -610,6 +641,7 @@ Public Class InputPageTests
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
             Assert.True(page.rbCalculateFilmHeatTransferCoefficient.Checked)
             Assert.False(page.txtFixedFilmHeatTransferCoefficient.Enabled)
+            page.tabHeatTransfer.SelectedTab = page.tpgProcessSideHTC
             s.Type(page.txtAgitatorDiameter, "0.6")
             Assert.Equal(0.6, CDbl(b.Pot.HeatTransfer.AgitatorDia.Value), 6)
 

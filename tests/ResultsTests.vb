@@ -254,26 +254,6 @@ Public Class ResultsTests
         Return s.Host.Calls.Last().ToString()
     End Function
 
-    ''' <summary>Runs an action that asks a Yes/No question and answers Yes (the session's own watcher, which closes every message box, waits meanwhile).</summary>
-    Private Shared Sub AnsweringYes(ByVal s As Session, ByVal act As Action)
-        Dim watcher As Timer = CType(GetType(Session).GetField("Watcher", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(s), Timer)
-        Dim yes As New Timer With {.Interval = 20}
-        AddHandler yes.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                     Dim b As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes")
-                                     If b IsNot Nothing AndAlso f.Visible Then yes.Stop() : b.PerformClick()
-                                 Next
-                             End Sub
-        watcher.Stop()
-        yes.Start()
-        Try
-            act()
-        Finally
-            yes.Dispose()
-            watcher.Start()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub PlotButtonsCreateThePotPlotsThenReopenThem()
         Using s As New Session()
@@ -353,7 +333,8 @@ Public Class ResultsTests
             s.Pump()
             Assert.Contains("Do you wish to delete the selected plots?", s.Messages)
             Assert.Equal("Temps", b.CustomPlotNames.Value)
-            AnsweringYes(s, Sub() page.btnDelete.PerformClick())
+            s.Yes = True
+            page.btnDelete.PerformClick()
             s.Pump()
             Assert.Contains("DeleteForm(Temps)", s.Host.Calls.Select(Function(c) c.ToString()))
             Assert.Equal("", b.CustomPlotNames.Value)

@@ -13,6 +13,8 @@ Friend NotInheritable Class Session
     Public ReadOnly Window As New Form With {.Size = New Size(1000, 720)}
     Public ReadOnly Messages As New List(Of String)
     Public Answer As Action(Of Form)
+    ''' <summary>When True, message boxes that ask are answered Yes instead of closed.</summary>
+    Public Yes As Boolean
     Private ReadOnly Watcher As New Timer With {.Interval = 20}
 
     Public Sub New(Optional ByVal prepare As Action(Of AspenCustomModeler, ModelObject) = Nothing, Optional ByVal components As String() = Nothing)
@@ -79,6 +81,8 @@ Friend NotInheritable Class Session
             Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
+                Dim b As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes")
+                If Yes AndAlso b IsNot Nothing Then b.PerformClick()
             ElseIf Answer IsNot Nothing Then
                 Dim act As Action(Of Form) = Answer
                 Answer = Nothing
