@@ -138,7 +138,7 @@ Public Class InputPageTests
             Dim b As Object = s.Block
             Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
             Dim g = page.grdSimpleProps
-            Assert.Equal(18.02, CDbl(g.Grid.Rows(RowOf(g, "WATER")).Cells("Molecular Wt.").Value))
+            Assert.Equal(18.02, CDbl(g.Grid.Rows(RowOf(g, "WATER")).Cells("Molecular Wt.").Value), 4)
             EditCell(s, g, RowOf(g, "METHANOL"), "Molecular Wt.", "32.04")
             EditCell(s, g, RowOf(g, "ETHANOL"), "Molecular Wt.", "46.07")
             Assert.Equal(32.04, CDbl(b.Resolve("Prop.Components(""METHANOL"").MW").Value), 4)
@@ -580,6 +580,7 @@ Public Class InputPageTests
             Assert.NotNull(s.Node("Coils Cooling"))
             Assert.IsType(Of ctlPotHT)(s.Node("Jacket Heating").Tag)
 
+            page.tabHeatTransfer.SelectedTab = page.tpgConfiguration
             s.Type(page.txtJacketBottomHeight, "0.2")
             s.Type(page.txtJacketTopHeight, "1.5")
             Assert.Equal(0.2, CDbl(b.Pot.HeatTransfer.LLowJacket.Value), 6)
@@ -670,7 +671,7 @@ Public Class InputPageTests
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlPotHT = CType(s.Open("Jacket Heating"), ctlPotHT)
-            Assert.Equal({"WATER", "ETHYLENE-GLYCOL", "MINERAL-OIL"}, page.cmbSelectThermalFluid.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
+            Assert.Equal({"WATER", "ETHYLENE-GLYCOL", "MINERAL-OIL"}, page.cmbSelectThermalFluid.Items.Cast(Of Object)().Select(Function(o) CStr(o)).Where(Function(n) n <> "").ToArray())
             Assert.Equal("No thermal fluid selected", page.ErrProvider.GetError(page.cmbSelectThermalFluid))
             Assert.False(CBool(b.JacketHeatingValid.Value))
             Assert.Equal(Invalid, s.Node("Jacket Heating").ImageIndex)

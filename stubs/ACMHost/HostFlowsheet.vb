@@ -45,6 +45,22 @@ Namespace AspenCustomModelerLibrary
             End If
         End Sub
 
+        ''' <summary>
+        ''' Connects the stream <paramref name="streamName"/> to a block's port (e.g. "B1.In_Charge"):
+        ''' the port's Connection collection and its ConnectionSet list the stream, and the event
+        ''' sinks hear OnStreamConnected.
+        ''' </summary>
+        Public Sub ConnectStream(ByVal port As Object, ByVal streamName As Object)
+            Dim p As ModelObject = CType(Resolve(port), ModelObject)
+            Dim name As String = CStr(streamName)
+            CType(p.Member("Connection", New Object() {}), HostSet).AddValues(name)
+            Dim names As Variable = CType(p.Member("ConnectionSet", New Object() {}), Variable)
+            Dim s As HostSet = CType(names.Value(), HostSet)
+            s.AddValues(name)
+            names.Value() = s
+            mApp.Notify(Sub(sink) sink.OnStreamConnected(name))
+        End Sub
+
         ''' <summary>A full path: a block name or "Reactions" first, then the path inside it.</summary>
         Public Function Resolve(ByVal path As Object) As Object
             Dim segs As List(Of PathSegment) = PathSegment.Parse(CStr(path))

@@ -52,6 +52,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [ActiveRxn](ByVal ParamArray keys As Object()) As Object
             Return Member("ActiveRxn", keys)
         End Function
+        Public Function [AddChargeFlowBasis](ByVal ParamArray keys As Object()) As Object
+            Return Member("AddChargeFlowBasis", keys)
+        End Function
         Public Function [AddToNextBatchIniCharge](ByVal ParamArray keys As Object()) As Object
             Return Member("AddToNextBatchIniCharge", keys)
         End Function
@@ -2292,6 +2295,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [PrimaryPhase](ByVal ParamArray keys As Object()) As Object
             Return Member("PrimaryPhase", keys)
+        End Function
+        Public Function [ProdStream](ByVal ParamArray keys As Object()) As Object
+            Return Member("ProdStream", keys)
         End Function
         Public Function [Products](ByVal ParamArray keys As Object()) As Object
             Return Member("Products", keys)

@@ -1,6 +1,7 @@
 ' Stand-in for the host's model objects: a block, a structure or a sub-model, made from the
 ' declarations in BlockModel.txt. Members are reached late-bound by name (ModelMembers.vb holds one
 ' real property per name the code uses), by Resolve(path), or indexed: Charge("S1"), Drum(1), T(-1).
+' A port's Connection (declared type connections) is the collection of streams connected to it.
 Imports System.Collections.Generic
 
 Namespace AspenCustomModelerLibrary
@@ -78,7 +79,9 @@ Namespace AspenCustomModelerLibrary
             If t Is Nothing Then Throw New HostException(mPath & "." & key & " does not exist")
             Dim seg As String = PathSegment.Text(t.Name, keys)
             Dim p As String = mPath & "." & seg
-            If t.Decl IsNot Nothing Then
+            If t.Decl IsNot Nothing AndAlso t.Decl.Type = "connections" Then
+                o = New HostSet
+            ElseIf t.Decl IsNot Nothing Then
                 o = Variable.Create(mApp, t.Decl, p)
             Else
                 o = New ModelObject(mApp, t, seg, p)

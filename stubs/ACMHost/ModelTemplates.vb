@@ -13,7 +13,7 @@ Namespace AspenCustomModelerLibrary
         Public Path As String
         ''' <summary>"var" (a variable, with a spec) or "par" (a parameter).</summary>
         Public Kind As String
-        ''' <summary>real, int, string, logical, stringset, intset or complist.</summary>
+        ''' <summary>real, int, string, logical, stringset, intset, complist or connections (a port's connected streams).</summary>
         Public Type As String
         Public DefaultText As String
         Public BaseUnit As String
