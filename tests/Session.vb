@@ -16,6 +16,7 @@ Friend NotInheritable Class Session
     ''' <summary>When True, message boxes that ask are answered Yes instead of closed.</summary>
     Public Yes As Boolean
     Private ReadOnly Watcher As New Timer With {.Interval = 20}
+    Private ReadOnly Answered As New List(Of Form)
 
     Public Sub New(Optional ByVal prepare As Action(Of AspenCustomModeler, ModelObject) = Nothing, Optional ByVal components As String() = Nothing)
         Host.Simulation.Flowsheet.Properties.SetComponents(If(components, {"WATER", "METHANOL", "ETHANOL"}))
@@ -36,7 +37,6 @@ Friend NotInheritable Class Session
 
     ''' <summary>The tree node with this text, at any depth (Nothing when there is none).</summary>
     Public Function Node(ByVal text As String) As TreeNode
-        Dim found As TreeNode() = Control.tvwNodeTree.Nodes.Find(text, True)
         For Each n As TreeNode In All(Control.tvwNodeTree.Nodes)
             If n.Text = text Then Return n
         Next
@@ -78,6 +78,7 @@ Friend NotInheritable Class Session
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f Is Window OrElse Not f.Visible Then Continue For
+            If Not Answered.Contains(f) Then Answered.Add(f)
             Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
@@ -94,6 +95,10 @@ Friend NotInheritable Class Session
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Watcher.Stop()
+        ' The code leaves the dialogs it showed to the finalizer, which under Mono may fail in GDI+.
+        For Each f As Form In Answered
+            f.Dispose()
+        Next
         Window.Close()
         Window.Dispose()
     End Sub
