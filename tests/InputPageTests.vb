@@ -182,6 +182,10 @@ Public Class InputPageTests
         Using s As New Session()
             Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
             Clipboard.Clear()
+            ' The grid's top-left button selects every row and offers the copy with headers.
+            Assert.False(page.CopyWithHeadersTSMI.Enabled)
+            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page.grdRigComps, {New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)})
+            Assert.True(page.CopyWithHeadersTSMI.Enabled)
             page.CopyWithHeadersTSMI.PerformClick()
             s.Pump()
             Dim text As String = Clipboard.GetText()
@@ -194,19 +198,22 @@ Public Class InputPageTests
     ' Configuration job 1: the radios switch the block's configuration and re-arm the guard.
     <Fact>
     Public Sub ConfigurationSwitchWritesTheBlock()
-        Using s As New Session(Sub(h, blk) CObj(blk).Configuration.Value = "Pot + overhead condenser")
+        Using s As New Session(Sub(h, blk)
+                                   CObj(blk).Configuration.Value = "Pot + overhead condenser"
+                                   CObj(blk).UseReactions.Value = True
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
             Assert.True(page.rbTankOverheadCondenser.Checked)
             page.rbTank.PerformClick()
             s.Pump()
             Assert.Equal("Pot", CStr(b.Configuration.Value))
-            Assert.False(page.chkReactions.Enabled)
+            Assert.False(page.rbInAllStages.Enabled)
             Assert.Equal("", CStr(b.NewConfiguration.Value).Trim())
             page.rbBatchDistillationColumn.PerformClick()
             s.Pump()
             Assert.Equal("Batch distillation column", CStr(b.Configuration.Value))
-            Assert.True(page.chkReactions.Enabled)
+            Assert.True(page.rbInAllStages.Enabled)
             Assert.Empty(s.Messages)
         End Using
     End Sub
@@ -218,9 +225,7 @@ Public Class InputPageTests
         Using s As New Session(Sub(h, blk)
                                    Dim b As Object = blk
                                    b.UseReactions.Value = True
-                                   b.ReactionModelsSet.Value = b.NewStringSet()
-                                   b.ReactionModelsSet.Value.AddValues("R1")
-                                   b.ReactionModelsSet.Value.AddValues("R2")
+                                   b.ReactionModelsSet.Value = {"R1", "R2"}
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
@@ -261,9 +266,7 @@ Public Class InputPageTests
                                    Dim b As Object = Pot(h, blk)
                                    b.Pot.ModelDetail.Value = "Shortcut"
                                    b.SimOption.Value = "Operating steps"
-                                   b.ExperimentsSet.Value = b.NewStringSet()
-                                   b.ExperimentsSet.Value.AddValues("E1")
-                                   b.ExperimentsSet.Value.AddValues("E2")
+                                   b.ExperimentsSet.Value = {"E1", "E2"}
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlSetup = CType(s.Open("Configuration"), ctlSetup)
@@ -325,11 +328,13 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration job 5: valid phases, key components, mass transfer and venting.
+    ' Configuration job 5: valid phases (free water is offered with an overhead, not for a pot
+    ' alone), key components, then mass transfer and venting of a shortcut pot.
     <Fact>
     Public Sub ConfigurationPhasesTabKeyComponentsMassTransferAndVenting()
         Using s As New Session(Sub(h, blk)
-                                   Dim b As Object = Pot(h, blk)
+                                   Dim b As Object = blk
+                                   b.Configuration.Value = "Pot + overhead condenser"
                                    b.Pot.ModelDetail.Value = "Shortcut"
                                    b.Pot.P_vent.Value = 1.1
                                End Sub)
@@ -350,12 +355,17 @@ Public Class InputPageTests
             Assert.Equal("", page.ErrProvider.GetError(page.gpbKeyComp))
             Assert.True(CBool(b.SetupValid.Value))
 
+            page.rbTank.PerformClick()
+            s.Pump()
+            Assert.DoesNotContain("Vapor-Liquid-FreeWater", Names(page.cmbValidPhases1.Items))
+            Pick(s, page.cmbValidPhases1, "Vapor-Liquid")
             page.rbModelMassTransfer.PerformClick()
             s.Pump()
             Assert.Equal("No", CStr(b.Pot.PhaseEquilibrium.Value))
             s.Type(page.txtKLAgas, "0.25")
             Assert.Equal(0.25, CDbl(b.Pot.KLA.Value), 6)
 
+            page.tabSetupTabs.SelectedTab = page.tpgConfiguration
             Tick(s, page.chkVentVapor, True)
             Assert.True(CBool(b.Pot.Vent_Vapor.Value))
             Assert.Equal(1.1, CDbl(page.txtVent.Text))
@@ -512,8 +522,12 @@ Public Class InputPageTests
             Assert.Equal("Total", CStr(b.Condenser.CondenserType.Value))
             Assert.Equal("Condenser type = Partial when Initial condition = Empty", page.ErrProvider.GetError(page.cmbCondenserType))
             Pick(s, page.cmbCondenserType, "Partial, with 2nd condenser")
+            ' The host announces the change (and makes the second condenser) before the tab opens.
+            s.Host.Simulation.RaiseUserChangedVariable("B1.Condenser.CondenserType")
+            s.Pump()
             Assert.True(page.tpgCondenser2.Enabled)
             page.tabOverheadTabs.SelectedTab = page.tpgCondenser2
+            Pick(s, page.cmbCondenserType2, "Partial")
             Pick(s, page.cmbPartialCondenserSpec2, "Temperature")
             s.Type(page.txtTemperature2, "20")
             Assert.Equal(20.0, CDbl(b.Condenser2(1).T.Value("C")), 6)
@@ -528,6 +542,7 @@ Public Class InputPageTests
         Using s As New Session(Sub(h, blk)
                                    Dim b As Object = blk
                                    b.InitialCond.Value = "Total reflux"
+                                   b.Split.SpecType.Value = ""
                                    b.Split.RefluxRatio.Value = 2.5
                                    b.PressureHoldups.Value = "Calculated"
                                End Sub)
@@ -566,7 +581,10 @@ Public Class InputPageTests
     ' makes its validity flag True; jacket heights are checked against each other.
     <Fact>
     Public Sub HeatTransferDevicesAddAndRemoveTheirPages()
-        Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.ExtHXHeating.Value = True)
+        Using s As New Session(Sub(h, blk)
+                                   CObj(blk).Pot.HeatTransfer.ExtHXHeating.Value = True
+                                   CObj(blk).Pot.Orientation.Value = "Vertical"
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
             Assert.True(page.chkExtHXHeat.Checked)
@@ -628,8 +646,9 @@ Public Class InputPageTests
             page.tabHeatTransfer.SelectedTab = page.tpgSideDuties
             Assert.True(page.grdSideDuty.Visible)
             Dim g = page.grdSideDuty
-            EditCell(s, g, g.Grid.RowCount - 1, 0, "3")
-            Assert.True(g.Table.Rows.Count > 0)
+            Assert.Equal({"2", "3", "4", "5", "6", "7", "8", "9"}, Enumerable.Range(1, g.Grid.RowCount - 1).Select(Function(i) CStr(g.Grid.Rows(i).Cells(0).Value)).ToArray())
+            EditCell(s, g, RowOf(g, "3"), "Duty", "1.5")
+            Assert.Equal(1.5, CDbl(b.Resolve("Stage(3).Duty").Value("GJ/hr")), 6)
             Assert.True(CBool(b.HeatTransferValid.Value))
         End Using
     End Sub

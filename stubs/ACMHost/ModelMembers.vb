@@ -1951,6 +1951,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [NewOutput](ByVal ParamArray keys As Object()) As Object
             Return Member("NewOutput", keys)
         End Function
+        Public Function [NewOutputType](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewOutputType", keys)
+        End Function
         Public Function [NewPotDuty](ByVal ParamArray keys As Object()) As Object
             Return Member("NewPotDuty", keys)
         End Function
@@ -2001,6 +2004,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [NewSetPoint](ByVal ParamArray keys As Object()) As Object
             Return Member("NewSetPoint", keys)
+        End Function
+        Public Function [NewSetPointType](ByVal ParamArray keys As Object()) As Object
+            Return Member("NewSetPointType", keys)
         End Function
         Public Function [NewSim](ByVal ParamArray keys As Object()) As Object
             Return Member("NewSim", keys)

@@ -789,14 +789,19 @@ Namespace Infragistics.Win.UltraWinGrid
             MyBase.OnCellMouseDown(e)
         End Sub
 
-        ''' <summary>Header click selects the column; a click on the top-left corner is the column-chooser button.</summary>
+        ''' <summary>A click on the top-left corner is the column-chooser button (Mono raises no cell click there).</summary>
+        Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            If HitTest(e.X, e.Y).Type = DataGridViewHitTestType.TopLeftHeader _
+                    AndAlso mLayout.Override.RowSelectorHeaderStyle = RowSelectorHeaderStyle.ColumnChooserButton Then
+                RaiseEvent BeforeColumnChooserDisplayed(Me, New BeforeColumnChooserDisplayedEventArgs())
+            End If
+        End Sub
+
+        ''' <summary>Header click selects the column.</summary>
         Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
             MyBase.OnCellMouseClick(e)
-            If e.RowIndex = -1 AndAlso e.ColumnIndex = -1 Then
-                If mLayout.Override.RowSelectorHeaderStyle = RowSelectorHeaderStyle.ColumnChooserButton Then
-                    RaiseEvent BeforeColumnChooserDisplayed(Me, New BeforeColumnChooserDisplayedEventArgs())
-                End If
-            ElseIf e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 AndAlso e.Button = MouseButtons.Left Then
+            If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 AndAlso e.Button = MouseButtons.Left Then
                 Dim col = mLayout.Bands(0).Columns(e.ColumnIndex)
                 If (ModifierKeys And Keys.Control) = 0 Then
                     mSelectedHeaders.Clear()

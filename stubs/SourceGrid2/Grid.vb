@@ -1,7 +1,8 @@
 ' Stand-in for the SourceGrid2 grid library: SourceGrid2.Grid, a control that holds a table of
 ' cell objects and draws them itself. Fixed rows and columns stay in place while the rest scrolls;
 ' a left click sets the focus and mouse cell, selects, and then calls the cell's OnClick; Shift,
-' Ctrl and dragging extend the selection; Ctrl+C copies the selection as tab-separated text.
+' Ctrl and dragging extend the selection; Ctrl+C copies the selection as tab-separated text. A
+' control a caller hosts in the grid stays hidden until the caller shows it.
 Namespace SourceGrid2
 
     Public Class Grid
@@ -43,6 +44,12 @@ Namespace SourceGrid2
             mVScroll.Visible = False
             Controls.Add(mHScroll)
             Controls.Add(mVScroll)
+        End Sub
+
+        ''' <summary>A control a caller hosts in the grid lies under the cells, unseen, until the caller shows it (Visible, BringToFront).</summary>
+        Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
+            If e.Control IsNot mHScroll AndAlso e.Control IsNot mVScroll Then e.Control.Visible = False
+            MyBase.OnControlAdded(e)
         End Sub
 
 #Region "Designer properties"
