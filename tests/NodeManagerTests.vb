@@ -170,23 +170,27 @@ Public Class NodeManagerTests
             Assert.Equal("", String.Join(vbLf, s.Messages))
             Dim m = CType(s.Open("Controllers"), ctlNodeManager)
             Dim c = CType(s.Open("PID1"), ctlController)
+            c.tabController.SelectedTab = c.tpgParameters
+            s.Pump()
             s.Type(c.txtGain, "2.5")
             s.Type(c.txtITime, "12")
             Assert.Equal(2.5, CDbl(Value(s, "Cont(""PID1"").Gain")))
             Assert.Equal(12.0, CDbl(Value(s, "Cont(""PID1"").IntegralTime")))
             s.Type(c.txtGain, "abc")
             Assert.Equal(2.5, CDbl(Value(s, "Cont(""PID1"").Gain")))
-            c.cmbOPLoc.SelectedItem = "Jacket"
+            c.rbReverse.PerformClick()
             s.Pump()
-            Assert.Equal("Jacket", CStr(Value(s, "ContParam(""PID1"").OPLoc")))
-            c.rbReverse.Checked = True
+            Assert.Equal("Reverse", CStr(Value(s, "Cont(""PID1"").Action")))
+            c.tabController.SelectedTab = c.tpgConnections
             s.Pump()
-            Assert.Equal("Reverse", CStr(Value(s, "ContParam(""PID1"").Action")))
+            c.cmbOPLoc.SelectedItem = "Condenser"
+            s.Pump()
+            Assert.Equal("Condenser", CStr(Value(s, "ContParam(""PID1"").OPLoc")))
             s.Open("Controllers")
             SelectRow(s, m, 0)
             NameDialog(s, m, m.btnRename, "TC1")
             Assert.Equal("TC1", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
-            Assert.Equal("Jacket", CStr(Value(s, "ContParam(""TC1"").OPLoc")))
+            Assert.Equal("Condenser", CStr(Value(s, "ContParam(""TC1"").OPLoc")))
         End Using
     End Sub
 
@@ -257,6 +261,8 @@ Public Class NodeManagerTests
             m.NodeTable.Rows.Find("Heat")("Active") = False
             s.Pump()
             Assert.False(CBool(Value(s, "OpStep(""Heat"").Active")))
+            m.tabNodeManager.SelectedTab = m.tpgMultipleBatches
+            s.Pump()
             m.cmbEndCondition.SelectedItem = "Mass holdup changes"
             s.Pump()
             Assert.Equal("Mass holdup changes", CStr(Value(s, "EndCondition")))
@@ -274,10 +280,14 @@ Public Class NodeManagerTests
             Assert.Equal("", String.Join(vbLf, s.Messages))
             s.Open("Operating Steps")
             Dim p = CType(s.Open("S1"), ctlOperatingSteps)
+            p.tabOpSteps.SelectedTab = p.tpgEndCondition
+            s.Pump()
             s.Type(p.txtDuration, "2")
             Assert.Equal(2.0, CDbl(Value(s, "OpStep(""S1"").Duration")), 6)
             s.Type(p.txtDuration, "-")
             Assert.Equal(2.0, CDbl(Value(s, "OpStep(""S1"").Duration")), 6)
+            p.tabOpSteps.SelectedTab = p.tpgChangedParameters
+            s.Pump()
             Dim view = CType(p.grdParms.DataSource, DataView)
             Dim rows = view.Count
             view.AddNew().EndEdit()
@@ -343,8 +353,12 @@ Public Class NodeManagerTests
             Dim p = CType(s.Open("E1"), ctlExperiment)
             s.Type(p.txtExpDescription, "Run at 60 C")
             Assert.Equal("Run at 60 C", CStr(Value(s, "Experiments(""E1"").ExperimentDesc")))
+            p.TabExperiment.SelectedTab = p.tpgReactorConditions
+            s.Pump()
             s.Type(p.txtReactorT, "60")
             Assert.Equal(60.0, CDbl(Value(s, "Experiments(""E1"").Reactor.T")), 6)
+            p.TabExperiment.SelectedTab = p.tpgMeasurements
+            s.Pump()
             Dim rows = p.grdMeasurements.Rows.Count
             Click(s, p, p.btnInsertOneRow)
             Assert.Equal(rows + 1, p.grdMeasurements.Rows.Count)

@@ -7,6 +7,30 @@ Namespace AspenCustomModelerLibrary
         Public Function [A](ByVal ParamArray keys As Object()) As Object
             Return Member("A", keys)
         End Function
+        Public Function [AbsResiduals](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResiduals", keys)
+        End Function
+        Public Function [AbsResidualsDuty](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsDuty", keys)
+        End Function
+        Public Function [AbsResidualsMassConc](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsMassConc", keys)
+        End Function
+        Public Function [AbsResidualsMassHoldup](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsMassHoldup", keys)
+        End Function
+        Public Function [AbsResidualsMolarConc](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsMolarConc", keys)
+        End Function
+        Public Function [AbsResidualsMolarHoldup](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsMolarHoldup", keys)
+        End Function
+        Public Function [AbsResidualsPressure](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsPressure", keys)
+        End Function
+        Public Function [AbsResidualsTemperature](ByVal ParamArray keys As Object()) As Object
+            Return Member("AbsResidualsTemperature", keys)
+        End Function
         Public Function [ABSRunMode](ByVal ParamArray keys As Object()) As Object
             Return Member("ABSRunMode", keys)
         End Function
@@ -687,6 +711,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [DutyValues](ByVal ParamArray keys As Object()) As Object
             Return Member("DutyValues", keys)
+        End Function
+        Public Function [DutyValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("DutyValuesCalc", keys)
         End Function
         Public Function [Eff](ByVal ParamArray keys As Object()) As Object
             Return Member("Eff", keys)
@@ -1555,6 +1582,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [MassConcValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MassConcValues", keys)
         End Function
+        Public Function [MassConcValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassConcValuesCalc", keys)
+        End Function
         Public Function [MassDosage](ByVal ParamArray keys As Object()) As Object
             Return Member("MassDosage", keys)
         End Function
@@ -1564,8 +1594,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [MassFracValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MassFracValues", keys)
         End Function
+        Public Function [MassFracValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassFracValuesCalc", keys)
+        End Function
         Public Function [MassHoldupValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MassHoldupValues", keys)
+        End Function
+        Public Function [MassHoldupValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MassHoldupValuesCalc", keys)
         End Function
         Public Function [Material](ByVal ParamArray keys As Object()) As Object
             Return Member("Material", keys)
@@ -1768,8 +1804,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [MolarConcValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MolarConcValues", keys)
         End Function
+        Public Function [MolarConcValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MolarConcValuesCalc", keys)
+        End Function
         Public Function [MolarHoldupValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MolarHoldupValues", keys)
+        End Function
+        Public Function [MolarHoldupValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MolarHoldupValuesCalc", keys)
         End Function
         Public Function [MoleDosage](ByVal ParamArray keys As Object()) As Object
             Return Member("MoleDosage", keys)
@@ -1779,6 +1821,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [MoleFracValues](ByVal ParamArray keys As Object()) As Object
             Return Member("MoleFracValues", keys)
+        End Function
+        Public Function [MoleFracValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("MoleFracValuesCalc", keys)
         End Function
         Public Function [MSol](ByVal ParamArray keys As Object()) As Object
             Return Member("MSol", keys)
@@ -2230,6 +2275,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [PDropSpec](ByVal ParamArray keys As Object()) As Object
             Return Member("PDropSpec", keys)
         End Function
+        Public Function [PercentError](ByVal ParamArray keys As Object()) As Object
+            Return Member("PercentError", keys)
+        End Function
         Public Function [Phase](ByVal ParamArray keys As Object()) As Object
             Return Member("Phase", keys)
         End Function
@@ -2289,6 +2337,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [PressureValues](ByVal ParamArray keys As Object()) As Object
             Return Member("PressureValues", keys)
+        End Function
+        Public Function [PressureValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("PressureValuesCalc", keys)
         End Function
         Public Function [PresUnit](ByVal ParamArray keys As Object()) As Object
             Return Member("PresUnit", keys)
@@ -2709,6 +2760,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [StdError](ByVal ParamArray keys As Object()) As Object
             Return Member("StdError", keys)
         End Function
+        Public Function [StdResiduals](ByVal ParamArray keys As Object()) As Object
+            Return Member("StdResiduals", keys)
+        End Function
         Public Function [StoreOpStepResults](ByVal ParamArray keys As Object()) As Object
             Return Member("StoreOpStepResults", keys)
         End Function
@@ -2771,6 +2825,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [TemperatureValues](ByVal ParamArray keys As Object()) As Object
             Return Member("TemperatureValues", keys)
+        End Function
+        Public Function [TemperatureValuesCalc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TemperatureValuesCalc", keys)
         End Function
         Public Function [ThermalFluidCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ThermalFluidCoolCoils", keys)

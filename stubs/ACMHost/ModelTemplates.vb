@@ -143,7 +143,8 @@ Namespace AspenCustomModelerLibrary
                         .DefaultText = Field(f, 3, ""), .BaseUnit = Field(f, 4, ""), .Description = Field(f, 8, "")}
                     If Field(f, 5, "") <> "" Then d.Lower = Double.Parse(f(5), CultureInfo.InvariantCulture)
                     If Field(f, 6, "") <> "" Then d.Upper = Double.Parse(f(6), CultureInfo.InvariantCulture)
-                    d.ValidValues = Field(f, 7, "").Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
+                    ' A list written with a leading "|" starts with the blank choice.
+                    d.ValidValues = Field(f, 7, "").Split(New Char() {"|"c}, If(Field(f, 7, "").StartsWith("|"), StringSplitOptions.None, StringSplitOptions.RemoveEmptyEntries))
                     If d.Description = "" Then d.Description = d.Path
                     If d.Type = "int" AndAlso Field(f, 5, "") = "" Then d.Lower = Integer.MinValue
                     If d.Type = "int" AndAlso Field(f, 6, "") = "" Then d.Upper = Integer.MaxValue

@@ -72,6 +72,9 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal v As Object)
                 mValue = Coerce(v, UnitName(unit))
+                ' A set written through automation is reported to the sinks at once, as the host does
+                ' (the node managers follow their sets through this event).
+                If IsSet Then mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Value"))
             End Set
         End Property
 
