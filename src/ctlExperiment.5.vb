@@ -289,6 +289,8 @@ Partial Friend Class ctlExperiment
             btnMeasInclude.Enabled = False
         End If
 
+        ' The table is built: later cell edits are the user's and are saved to the model.
+        bIsInitialising = False
     End Sub
 
 

@@ -40,6 +40,12 @@ Public Class ExperimentFittingTests
         Return p
     End Function
 
+    ''' <summary>The grid column of a measurement: the one whose header row names it (new columns go
+    ''' right of the "New measurement" placeholder, ctlExperiment.6.vb:462-466).</summary>
+    Private Shared Function MeasColumn(ByVal g As DataGridView, ByVal name As String) As Integer
+        Return Enumerable.Range(0, g.ColumnCount).Last(Function(c) CStr(g.Rows(0).Cells(c).Value) = name)
+    End Function
+
     ''' <summary>Types into a grid cell as a user does: the cell's editor, then leaving it.</summary>
     Private Shared Sub EditCell(ByVal s As Session, ByVal dgv As DataGridView, ByVal row As Integer, ByVal key As Object, ByVal text As String)
         dgv.Focus()
@@ -71,10 +77,13 @@ Public Class ExperimentFittingTests
         s.Pump()
     End Sub
 
-    ''' <summary>Selects a whole column as a click on its header does.</summary>
+    ''' <summary>Selects a whole column as a click on its header does (mouse down and up on the header).</summary>
     Private Shared Sub ClickHeader(ByVal s As Session, ByVal dgv As DataGridView, ByVal column As Integer)
-        Dim e As New DataGridViewCellMouseEventArgs(column, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
-        GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {e})
+        Dim r As Rectangle = dgv.GetCellDisplayRectangle(column, -1, False)
+        Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        For Each name As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {m})
+        Next
         s.Pump()
     End Sub
 
@@ -134,7 +143,7 @@ Public Class ExperimentFittingTests
             Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
             Dim g As DataGridView = p.grdMeasurements
             PickCell(s, g, 0, "New measurement", "Temperature")
-            Dim col As Integer = 3
+            Dim col As Integer = MeasColumn(g, "Temperature")
             If CStr(g.Rows(4).Cells(col).Value) = "" Then PickCell(s, g, 4, col, "C")
             EditCell(s, g, g.RowCount - 1, "Time", "1")
             EditCell(s, g, 6, col, "20")
@@ -158,7 +167,8 @@ Public Class ExperimentFittingTests
         Using s As New Session(AddressOf Measured)
             Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
             Dim g As DataGridView = p.grdMeasurements
-            Assert.Equal("30", CStr(g.Rows(7).Cells(3).Value))
+            Dim col As Integer = MeasColumn(g, "Temperature")
+            Assert.Equal("30", CStr(g.Rows(7).Cells(col).Value))
             SelectRows(s, g, 7)
             Click(s, p.btnMeasExclude)
             Assert.True(CBool(Value(s, E1 & "ExcludeFromExperiment(2)")))
@@ -167,7 +177,7 @@ Public Class ExperimentFittingTests
             p.IncludeToolStripMenuItem.PerformClick()
             s.Pump()
             Assert.False(CBool(Value(s, E1 & "ExcludeFromExperiment(2)")))
-            ClickHeader(s, g, 3)
+            ClickHeader(s, g, col)
             Click(s, p.btnMeasExclude)
             Assert.True(CBool(Value(s, E1 & "Measurements(""t"").ExcludeFromExperiment")))
             ' A header row can't be removed: nothing changes.
@@ -178,7 +188,7 @@ Public Class ExperimentFittingTests
             Click(s, p.btnRemoveRowOrCol)
             Assert.Equal(1, CInt(Value(s, E1 & "Npts")))
             Assert.Equal(30.0, CDbl(Value(s, E1 & "Measurements(""t"").TemperatureValues(1)")), 6)
-            ClickHeader(s, g, 3)
+            ClickHeader(s, g, col)
             Click(s, p.btnRemoveRowOrCol)
             Assert.Equal("[]", Value(s, E1 & "MeasurementSet").ToString())
         End Using
@@ -204,7 +214,7 @@ Public Class ExperimentFittingTests
             Assert.Equal("[t]", Value(s, E1 & "MeasurementSet").ToString())
             Assert.Equal(20.0, CDbl(Value(s, E1 & "Measurements(""t"").TemperatureValues(1)")), 6)
             Assert.Equal(30.0, CDbl(Value(s, E1 & "Measurements(""t"").TemperatureValues(2)")), 6)
-            Assert.Equal("30", CStr(g.Rows(7).Cells(3).Value))
+            Assert.Equal("30", CStr(g.Rows(7).Cells(MeasColumn(g, "Temperature")).Value))
         End Using
     End Sub
 
@@ -263,6 +273,11 @@ Public Class ExperimentFittingTests
                                    SetValue(b, FC1 & "UnSelectedVarsSet", {"k2"})
                                    SetValue(b, FC1 & "EstimatedVarsSet", {"k1"})
                                    SetValue(b, FC1 & "ActiveExperimentsSet", {"E1"})
+                                   ' A case ready to fit: custom parameter k1 estimated, an active experiment.
+                                   SetValue(b, FC1 & "CustomSet", {"k1"})
+                                   SetValue(b, FC1 & "ExperimentActive(""E1"")", True)
+                                   SetValue(b, FC1 & "AvailableVars(""k1"").SpecV", "Estimate")
+                                   SetValue(b, FC1 & "ModifiedSinceLastFit", True)
                                    SetValue(b, r & "MeasurementDescriptionSet", {"Temperature"})
                                    SetValue(b, r & "MeasurementName(""Temperature"")", "t")
                                    SetValue(b, r & "Measurements(""t"").Npts", 2)
@@ -273,6 +288,8 @@ Public Class ExperimentFittingTests
                                    Next
                                End Sub)
             Assert.Equal("", String.Join(vbLf, s.Messages))
+            ' The reaction model's own page found it complete (it sets this flag when it validates).
+            s.Host.Simulation.Flowsheet.Reactions.Resolve("RM1").ReactionsValid.Value = True
             s.Open("Fitting Cases")
             Dim p = CType(s.Open("FC1"), ctlFittingCase)
             ' A fit that converged leaves its estimates in the case; the page reads them when the run ends.

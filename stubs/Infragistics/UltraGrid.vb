@@ -799,9 +799,9 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         ''' <summary>Header click selects the column.</summary>
-        Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
-            MyBase.OnCellMouseClick(e)
-            If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 AndAlso e.Button = MouseButtons.Left Then
+        Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
+            MyBase.OnColumnHeaderMouseClick(e)
+            If e.ColumnIndex >= 0 AndAlso e.Button = MouseButtons.Left Then
                 Dim col = mLayout.Bands(0).Columns(e.ColumnIndex)
                 If (ModifierKeys And Keys.Control) = 0 Then
                     mSelectedHeaders.Clear()
