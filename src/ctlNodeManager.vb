@@ -841,6 +841,8 @@ Partial Friend Class ctlNodeManager
 				If ControlContext.Resolve(changeVar).loc.value = "Controller" Then
 					If ControlContext.Resolve(changeVar).Controller.value = missingName Then
 						ControlContext.Resolve(changeVar).Controller.value = NewName
+						' The step's page shows the new name too (as for other direct writes to a change).
+						If Not Utilities.IsStandAlone Then BSTop.UserControls("Operating Steps").ACMValueChanged(changeVar & ".Controller")
 					End If
 				End If
 			Next

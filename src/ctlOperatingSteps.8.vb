@@ -86,6 +86,11 @@ Partial Friend Class ctlOperatingSteps
 	End Sub
 
 	Private Sub SetChangeHandler(att As String)
+		' While a manager renames an entry its set briefly lacks the old name; that manager then
+		' repoints the changes using it (AfterControllerRename), so no row is cleared meanwhile.
+		For Each manager As Object In BSTop.UserControls.Values
+			If TypeOf manager Is ctlNodeManager AndAlso CType(manager, ctlNodeManager).DoingRename Then Exit Sub
+		Next
 		Dim val As Object = ControlContext.resolve(att).value
 		Dim var As String
 		Dim row As DataRow

@@ -157,7 +157,9 @@ Public Class NodeManagerTests
             s.Host.Simulation.RaiseUserChangedVariable("B1.UserControllers")
             s.Pump()
             Assert.Null(s.Node("PID1"))
-            Assert.Equal("", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
+            ' The step's page reacts first (its handler is registered before the Controllers
+            ' manager's) and clears the change's location, so the change no longer uses PID1.
+            Assert.Equal("", CStr(Value(s, "OpStep(""S1"").Change(1).Loc")))
         End Using
     End Sub
 
