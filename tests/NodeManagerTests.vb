@@ -391,11 +391,30 @@ Public Class NodeManagerTests
             p.rbRateConstants.Checked = True
             s.Pump()
             Assert.Equal("Rate constants", CStr(Value(s, "FittingCases(""FC1"").FittingOption")))
+            ' Fit is offered only for a case ready to fit: an estimated custom parameter, an active
+            ' experiment and a complete reaction model.
+            p.rbCustom.Checked = True
+            s.Pump()
+            SetValue(s.Block, "FittingCases(""FC1"").CustomSet", {"k1"})
+            SetValue(s.Block, "FittingCases(""FC1"").SelectedVarsSet", {"k1"})
+            SetValue(s.Block, "FittingCases(""FC1"").EstimatedVarsSet", {"k1"})
+            SetValue(s.Block, "FittingCases(""FC1"").ExperimentsSet", {"E1"})
+            SetValue(s.Block, "FittingCases(""FC1"").ActiveExperimentsSet", {"E1"})
+            SetValue(s.Block, "FittingCases(""FC1"").ModifiedSinceLastFit", True)
+            SetValue(s.Block, "FittingCases(""FC1"").ExperimentActive(""E1"")", True)
+            SetValue(s.Block, "FittingCases(""FC1"").AvailableVars(""k1"").SpecV", "Estimate")
+            s.Host.Simulation.Flowsheet.Reactions.Resolve("RM1").ReactionsValid.Value = True
+            s.Open("FC2")
+            s.Open("FC1")
             Click(s, p, p.btnFit)
             Assert.Equal("FC1", CStr(Value(s, "CurrentFittingCase")))
             Assert.Contains(s.Host.Calls, Function(c) c.ToString().Contains("RunABSFit"))
+            ' The host runs the estimation; while it runs the page offers Interrupt.
+            s.Host.Simulation.Run()
+            s.Pump()
             Click(s, p, p.btnInterrupt)
             Assert.True(CBool(Value(s, "Interrupt")))
+            Assert.False(s.Host.Simulation.Running)
         End Using
     End Sub
 
