@@ -317,4 +317,86 @@ Public Class ExperimentFittingTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Renames the manager's first row through its Rename button, answering the name dialog with
+    ''' each name in turn (cancelling if shown again). Returns the rule texts the dialog showed.
+    ''' </summary>
+    Private Shared Function Rename(ByVal s As Session, ByVal manager As String, ByVal ParamArray names As String()) As List(Of String)
+        Dim m = CType(s.Open(manager), ctlNodeManager)
+        m.grdNodes.CurrentRowIndex = 0
+        Dim shown As New List(Of String)
+        Dim i As Integer = 0
+        Dim answer As Action(Of Form) = Nothing
+        answer = Sub(f)
+                     Dim d = CType(f, dlgNodeName)
+                     If d.rtbNodeName.Text <> "" Then shown.Add(d.rtbNodeName.Text)
+                     If i < names.Length Then
+                         d.txtName.Text = names(i)
+                         i += 1
+                         s.Answer = answer
+                         d.btnOK.PerformClick()
+                     Else
+                         d.btnCancel.PerformClick()
+                     End If
+                 End Sub
+        s.Answer = answer
+        Click(s, m.btnRename)
+        s.Answer = Nothing
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub RenamedExperimentKeepsItsDataAndThePageEditsTheNewName()
+        Using s As New Session(AddressOf Measured)
+            Dim p = OpenExperiment(s, Function(x) x.tpgDescription)
+            s.Type(p.txtExpDescription, "Run at 60 C")
+            Dim valid As Boolean = CBool(Value(s, "ExperimentsValid(""E1"")"))
+            Assert.Equal({"Names can contain alphabetic, numeric or _ characters only"}, Rename(s, "Experiments", "E 2", "E2"))
+            Assert.Equal("[E2]", Value(s, "ExperimentsSet").ToString())
+            Assert.Equal("Run at 60 C", CStr(Value(s, "Experiments(""E2"").ExperimentDesc")))
+            Assert.Equal(30.0, CDbl(Value(s, "Experiments(""E2"").Measurements(""t"").TemperatureValues(2)")), 6)
+            Assert.Equal(valid, CBool(Value(s, "ExperimentsValid(""E2"")")))
+            Assert.Same(p, s.Open("E2"))
+            p.TabExperiment.SelectedTab = p.tpgReactorConditions
+            s.Pump()
+            s.Type(p.txtReactorT, "70")
+            Assert.Equal(70.0, CDbl(Value(s, "Experiments(""E2"").Reactor.T")), 6)
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RenamedFittingCaseKeepsItsDataAndThePageEditsTheNewName()
+        Using s As New Session(AddressOf FittingCase)
+            s.Open("Fitting Cases")
+            Dim p = CType(s.Open("FC1"), ctlFittingCase)
+            Dim valid As Boolean = CBool(Value(s, "FittingCasesValid(""FC1"")"))
+            Assert.Equal({"Names should start with an alphabetic character"}, Rename(s, "Fitting Cases", "2FC", "FC2"))
+            Assert.Equal("[FC2]", Value(s, "FittingCasesSet").ToString())
+            Assert.Equal("Custom", CStr(Value(s, "FittingCases(""FC2"").FittingOption")))
+            Assert.Equal("[E1, E2]", Value(s, "FittingCases(""FC2"").ExperimentsSet").ToString())
+            Assert.Equal(valid, CBool(Value(s, "FittingCasesValid(""FC2"")")))
+            Assert.Same(p, s.Open("FC2"))
+            p.rbRateConstants.Checked = True
+            s.Pump()
+            Assert.Equal("Rate constants", CStr(Value(s, "FittingCases(""FC2"").FittingOption")))
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RenamedReactionModelMovesToAStructureUnderTheNewName()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Rename(s, "Reaction Models", "RM2")
+            Assert.Equal("[RM2]", Value(s, "ReactionModelsSet").ToString())
+            Dim structures As Object = s.Host.Simulation.Flowsheet.Reactions.Structures
+            Assert.True(structures.Contains("RM2"))
+            Assert.False(structures.Contains("RM1"))
+            Dim p = CType(s.Open("RM2"), ctlReactionModel)
+            Assert.Same(structures("RM2"), p.ControlContext)
+            Assert.Equal(structures("RM2").GetPath(), p.Route)
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+        End Using
+    End Sub
+
 End Class

@@ -1,0 +1,33 @@
+Option Strict Off
+Option Explicit On
+
+Partial Friend Class ctlFittingCase
+    Inherits ATNodeControl
+
+#Region " Renaming "
+
+    ''' <summary>
+    ''' Called by the node manager while the set briefly holds both names: the values under the
+    ''' old route are copied to the new one and the validity flag moves with them.
+    ''' </summary>
+    Public Overrides Sub Rename(ByVal newName As String)
+
+        Dim newRoute As String = ACMAttribute & "(""" & newName & """)"
+
+        ' Copied through the old Route, so this runs before Route changes at the end.
+        ctlExperiment.CopyRouteValues(ControlContext, Route, newRoute)
+
+        ' Read under the old attribute name before ACMValidAtt is repointed.
+        Dim flag As Boolean = ControlContext.resolve(ACMValidAtt).value
+        ACMValidAtt = "FittingCasesValid(""" & newName & """)"
+        ControlContext.resolve(ACMValidAtt).value = flag
+
+        ' Index and Route change last.
+        Index = newName
+        Route = newRoute
+
+    End Sub
+
+#End Region
+
+End Class
