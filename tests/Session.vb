@@ -101,5 +101,9 @@ Friend NotInheritable Class Session
         Next
         Window.Close()
         Window.Dispose()
+        ' libgdiplus is not safe against the finalizer thread freeing fonts while a test draws:
+        ' finalize between tests, while nothing else draws.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class
