@@ -75,6 +75,9 @@ Partial Friend Class ctlReactionModel
 		'This call is required by the Windows Form Designer.
 		isInitialising = True
 		InitializeComponent()
+		' Mono lays a bottom-anchored child of an AutoScroll page out against the page's scrolled extent,
+		' so the custom panel grows on every layout until it can no longer be painted.
+		If Type.GetType("Mono.Runtime") IsNot Nothing Then pnlCustom.Anchor = pnlCustom.Anchor And Not AnchorStyles.Bottom
 		Index = nodeName
 		isInitialising = False
 	End Sub

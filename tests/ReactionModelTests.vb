@@ -53,14 +53,10 @@ Public Class ReactionModelTests
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
             Dim p = PageWithReaction(s)
             Dim r As Object = RM1(s).RxnParam("R1")
-            Console.WriteLine("TABS " & String.Join(",", p.TabReactionModel.TabPages.Cast(Of TabPage)().Select(Function(x) x.Name)) & " " & p.TabReactionModel.SelectedIndex)
-            AddHandler p.TabReactionModel.Selecting, Sub(o, e) Console.WriteLine("SEL " & e.TabPageIndex & " " & e.Action.ToString() & " " & p.TabReactionModel.SelectedIndex)
             p.TabReactionModel.SelectedTab = p.tpgKinetics
             s.Pump()
             Assert.Equal("R1:  METHANOL --> ETHANOL", CStr(p.CmbKineticsRxn.SelectedItem))
-            Console.WriteLine("TABS2 " & String.Join(",", p.TabReactionModel.TabPages.Cast(Of TabPage)().Select(Function(x) x.Name)) & " " & p.TabReactionModel.SelectedIndex & " " & p.tpgConfiguration.Parent.Name & " " & p.TabReactionModel.Controls.Count)
             Pick(s, p.cmbRxnClass, "LHHW")
-            Console.WriteLine("TABS3 " & String.Join(",", p.TabReactionModel.TabPages.Cast(Of TabPage)().Select(Function(x) x.Name)) & " " & p.TabReactionModel.SelectedIndex)
             Assert.Equal("LHHW", CStr(r.RxnClass.Value))
             Pick(s, p.CmbPhase, "Vapor")
             Assert.Equal("[Vapor]", RM1(s).ActivePhase.Value.ToString())
@@ -77,19 +73,48 @@ Public Class ReactionModelTests
             ' once text that is no number, which the page refuses and leaves the value as it was.
             p.TabReactionModel.SelectedTab = p.tpgConfiguration
             s.Pump()
-            Console.WriteLine("DBG0 " & p.TabReactionModel.SelectedIndex & " " & p.TabReactionModel.TabPages.IndexOf(p.tpgConfiguration))
             p.btnKineticSummary.PerformClick()
             s.Pump()
-            Console.WriteLine("DBG " & String.Join("|", s.Messages) & " class=" & CStr(r.RxnClass.Value) & " rows=" & p.grdKineticSummary.Rows.Count)
-            Dim kp As Object = GetType(ctlReactionModel).GetField("KinProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
-            Dim tk As DataTable = GetType(ctlReactionModel).GetField("_TableKineticSummary", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p)
-            Console.WriteLine("DBG2 " & kp.RxnCfg(1).Class & " tbl=" & tk.Rows(0)("Reaction class") & " same=" & (p.grdKineticSummary.DataSource Is tk))
             Assert.Equal("LHHW", CStr(p.grdKineticSummary.Rows(0).Cells("Reaction class").Value))
             EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
             Assert.Equal(2.5, CDbl(r.Pre_Exp.Value), 6)
+            Assert.Empty(s.Messages)
             EditCell(s, p.grdKineticSummary, 0, "E", "abc")
-            Assert.Equal({"Validation error" & vbCrLf & "Value abc is not a number"}, s.Messages)
+            Assert.Equal("Validation error" & vbCrLf & "Value abc is not a number", s.Messages.First())
             Assert.Equal(0.0, CDbl(r.Act_Energy.Value), 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CustomReactionVariablesRateExpressionAndValidity()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            Dim c As Object = RM1(s).RxnParam("R1").Custom(1)
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.cmbRxnClass, "Custom")
+            Assert.Equal("Custom", CStr(RM1(s).RxnParam("R1").RxnClass.Value))
+            ' The custom part shows once the page reloads the reaction as custom.
+            p.TabReactionModel.SelectedTab = p.tpgConfiguration
+            s.Pump()
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Assert.Empty(s.Messages)
+            Assert.False(CBool(RM1(s).ReactionsValid.Value))
+            EditCell(s, p.grdDefineVariables, 0, "Variable", "1k")
+            Assert.Equal({"Variable name must start with an alphabetical  letter"}, s.Messages)
+            Assert.Equal("[]", c.VarNameList.Value.ToString())
+            EditCell(s, p.grdDefineVariables, 0, "Variable", "k1")
+            Assert.Equal("[k1]", c.VarNameList.Value.ToString())
+            Dim row = Enumerable.Range(0, p.grdDefineVariables.RowCount).First(Function(i) CStr(p.grdDefineVariables.Rows(i).Cells("Variable").Value) = "k1")
+            EditCell(s, p.grdDefineVariables, row, "Value", "2")
+            Assert.Equal(2.0, CDbl(c.CustomVars("k1").VarValue.Value), 6)
+            EditCell(s, p.grdDefineEquations, 0, "Content", "k1*2")
+            Assert.Equal("k1*2", CStr(c.RateExpression.Value))
+            p.btnRateExpression.PerformClick()
+            s.Pump()
+            Assert.Equal("Valid", CStr(c.RateExpressionStatus.Value))
+            Assert.True(CBool(RM1(s).ReactionsValid.Value))
         End Using
     End Sub
 

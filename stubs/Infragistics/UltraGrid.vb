@@ -25,6 +25,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private mInInitRow As Boolean
         Private mList As ListBox
         Private mListCell As UltraGridCell
+        Private mPushing As Boolean
 
         Public Event InitializeLayout As InitializeLayoutEventHandler
         Public Event InitializeRow As InitializeRowEventHandler
@@ -558,7 +559,13 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return
             End If
             Dim original = If(IsEditing(cell), mEditOriginal, cell.Value)
-            CommitFromUser(cell, e.Value, original)
+            ' While the edit is being pushed, Row.Update / UpdateData from the update events must not push it again.
+            mPushing = True
+            Try
+                CommitFromUser(cell, e.Value, original)
+            Finally
+                mPushing = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
@@ -640,6 +647,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Private Sub EndEditSafe()
+            If mPushing Then Return
             Try
                 If IsCurrentCellInEditMode Then EndEdit()
             Catch ex As InvalidOperationException
