@@ -208,11 +208,11 @@ Partial Friend Class ctlHeatTransfer
 
 #Region " Vessel wall "
 
-    Private Sub txtVesselWallThickness_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThickness.Leave
+    Private Sub VesselWallField_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThickness.Leave, txtVesselWallThermalConductivity.Leave
         Utils.NumberUpdate(sender)
     End Sub
 
-    Private Sub txtVesselWallThickness_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtVesselWallThickness.KeyPress
+    Private Sub VesselWallField_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtVesselWallThickness.KeyPress, txtVesselWallThermalConductivity.KeyPress
         If e.KeyChar = vbCr Then
             Utils.NumberUpdate(sender)
             Me.Validate()
@@ -220,29 +220,13 @@ Partial Friend Class ctlHeatTransfer
         End If
     End Sub
 
-    Private Sub txtVesselWallThickness_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThickness.Enter
+    Private Sub VesselWallField_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThickness.Enter, txtVesselWallThermalConductivity.Enter
         BSTop.ShowDescription(sender)
     End Sub
 
     Private Sub cmbVesselWallThicknessUOM_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVesselWallThicknessUOM.SelectedValueChanged
         If isInitialising Then Exit Sub
         Utils.UnitsUpdate(sender, txtVesselWallThickness)
-    End Sub
-
-    Private Sub txtVesselWallThermalConductivity_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThermalConductivity.Leave
-        Utils.NumberUpdate(sender)
-    End Sub
-
-    Private Sub txtVesselWallThermalConductivity_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtVesselWallThermalConductivity.KeyPress
-        If e.KeyChar = vbCr Then
-            Utils.NumberUpdate(sender)
-            Me.Validate()
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub txtVesselWallThermalConductivity_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVesselWallThermalConductivity.Enter
-        BSTop.ShowDescription(sender)
     End Sub
 
     Private Sub cmbVesselWallThermalConductUOM_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVesselWallThermalConductUOM.SelectedValueChanged
