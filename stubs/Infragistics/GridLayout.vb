@@ -66,9 +66,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mGrid.InvalidateLater
-                mGrid.InvalidateLater()
+                mAppearance = mGrid.Watched(value)
             End Set
         End Property
 
@@ -130,9 +128,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mCellAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mCellAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mGrid.InvalidateLater
-                mGrid.InvalidateLater()
+                mCellAppearance = mGrid.Watched(value)
             End Set
         End Property
 
@@ -141,9 +137,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mRowAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mRowAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mGrid.InvalidateLater
-                mGrid.InvalidateLater()
+                mRowAppearance = mGrid.Watched(value)
             End Set
         End Property
 
@@ -446,9 +440,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mCellAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mCellAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mGrid.InvalidateLater
-                mGrid.InvalidateLater()
+                mCellAppearance = mGrid.Watched(value)
             End Set
         End Property
 

@@ -97,9 +97,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mGrid.InvalidateLater
-                mGrid.InvalidateLater()
+                mAppearance = mGrid.Watched(value)
             End Set
         End Property
 
@@ -224,9 +222,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return mAppearance
             End Get
             Set(value As Infragistics.Win.Appearance)
-                mAppearance = value
-                If value IsNot Nothing Then value.Changed = AddressOf mRow.Grid.InvalidateLater
-                mRow.Grid.InvalidateLater()
+                mAppearance = mRow.Grid.Watched(value)
             End Set
         End Property
 

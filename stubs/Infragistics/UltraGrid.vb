@@ -364,6 +364,13 @@ Namespace Infragistics.Win.UltraWinGrid
             Invalidate()
         End Sub
 
+        ''' <summary>An appearance set on a part of the grid: the grid redraws now and whenever it changes.</summary>
+        Friend Function Watched(ByVal appearance As Infragistics.Win.Appearance) As Infragistics.Win.Appearance
+            If appearance IsNot Nothing Then appearance.Changed = AddressOf InvalidateLater
+            InvalidateLater()
+            Return appearance
+        End Function
+
         Friend Sub SyncRowCount()
             If mLayout Is Nothing Then Return
             Dim n = If(MyBase.Columns.Count = 0, 0, mRows.Count + If(AddRowShown, 1, 0))
