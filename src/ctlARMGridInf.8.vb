@@ -28,11 +28,9 @@ Partial Public Class ctlARMGridInf
 
     ''' <summary>
     ''' The model route of a tagged column for the row with the given index: {0} in the column's
-    ''' route takes the index. Pages set Route to the parent route (e.g. "HoldupSections({0})"), and
-    ''' the column's tag names the variable under it, unless Route already ends with the tag.
+    ''' route (which ends with the column's variable, see ARMGridColInfo.Route) takes the index.
     ''' </summary>
     Private Function ColumnRoute(ByVal info As ARMGridColInfo, ByVal index As Object) As String
-        If info.Tag <> "" AndAlso Not info.Route.EndsWith(info.Tag) Then Return String.Format(info.Route & "." & info.Tag, index)
         Return String.Format(info.Route, index)
     End Function
 
