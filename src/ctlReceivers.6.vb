@@ -312,6 +312,9 @@ Partial Friend Class ctlReceivers
                      End If
                   End If
                End If
+               ' The side-draw table belongs to the configuration, so it is rebuilt as for NStage.
+               InitialiseFields()
+               Validate()
 
          End Select
 

@@ -296,6 +296,9 @@ Partial Friend Class ctlSetup
     ''' </summary>
     Private Sub FilterRunMode()
         Dim strConfig As String = ControlContext.Configuration.value
+        Dim wasInitialising As Boolean = Utils.IsInitialising
+        ' The refill is initialisation: the combo's selection events must not write the run mode.
+        Utils.IsInitialising = True
         Utils.InitialiseCombo(BSTop.cmbRunMode, "", Nothing)
 
         If strConfig <> "Pot" Then
@@ -303,6 +306,7 @@ Partial Friend Class ctlSetup
                 BSTop.cmbRunMode.Items.Remove(ABSRunMode.Fitting.ToString)
             End If
         End If
+        Utils.IsInitialising = wasInitialising
     End Sub
 
     ''' <summary>

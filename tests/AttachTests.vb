@@ -113,6 +113,32 @@ Public Class AttachTests
         End Using
     End Sub
 
+    ' Reopening Configuration refills the run mode list without writing the run mode; a switch of
+    ' configuration rebuilds the receivers' side draws, so a run starts and the window closes silently.
+    <Fact>
+    Public Sub ConfigurationKeepsTheRunModeAndASwitchedConfigurationRuns()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            s.Open("Receivers")
+            SelectRunMode(s, "Optimization")
+            s.Open("Configuration")
+            s.Open("Species")
+            Dim page = s.Open("Configuration")
+            Assert.Equal("Optimization", CStr(b.ABSRunMode.Value))
+            Assert.Equal("Optimization", CStr(s.Control.cmbRunMode.SelectedItem))
+
+            CType(page.Controls.Find("rbTank", True)(0), RadioButton).PerformClick()
+            s.Pump()
+            Assert.Equal("Pot", CStr(b.Configuration.Value))
+            s.Host.Simulation.Run()
+            s.Pump()
+            s.Host.Simulation.Pause()
+            s.Window.Close()
+            s.Pump()
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
     ' Job 3: a user change in the host reaches the open page; ReInit moves the results icons; a
     ' units-set change reloads the open page; changes the handler must ignore are ignored.
     <Fact>
@@ -122,36 +148,32 @@ Public Class AttachTests
             Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
 
             b.Pot.D.Value = 2.5
-            s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D")
             s.Pump()
             Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
 
             ' Time-profile (_OP) changes are not passed on.
-            b.Pot.D.Value = 3.5
+            page.txtPotDiameter.Text = "3.5"
             s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D_OP(1)")
             s.Pump()
-            Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
+            Assert.Equal(3.5, CDbl(page.txtPotDiameter.Text))
 
             ' A units-set change reloads the open page from the block.
             s.Host.Simulation.RaiseUomSetChanged("Metric")
             s.Pump()
-            Assert.Equal(3.5, CDbl(page.txtPotDiameter.Text))
+            Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
 
             b.ReInit.Value = False
-            s.Host.Simulation.RaiseUserChangedVariable("B1.ReInit")
             s.Pump()
             Assert.Equal(CInt(enumIcons.FormResultsOK), s.Node("Pot Results").ImageIndex)
             b.ReInit.Value = True
-            s.Host.Simulation.RaiseUserChangedVariable("B1.ReInit")
             s.Pump()
             Assert.Equal(CInt(enumIcons.FormInputChanged), s.Node("Pot Results").ImageIndex)
 
             ' Outside Normal InitMode the host's changes are ignored.
             b.InitMode.Value = "Initialization"
             b.Pot.D.Value = 4.5
-            s.Host.Simulation.RaiseUserChangedVariable("B1.Pot.D")
             s.Pump()
-            Assert.Equal(3.5, CDbl(page.txtPotDiameter.Text))
+            Assert.Equal(2.5, CDbl(page.txtPotDiameter.Text))
             Assert.Empty(s.Messages)
         End Using
     End Sub
@@ -268,9 +290,9 @@ Public Class AttachTests
 
             props.SetComponents({"WATER", "METHANOL", "ETHANOL", "ACETONE"})
             props.ComponentList("Default").Option("OPSET") = "NRTL"
-            b.Pot.D.Value = 2.0
+            page.txtPotDiameter.Text = "2"
             Assert.True(WaitFor(s, Function() species.txtRigOpSet.Text = "NRTL", 8000))
-            Assert.Equal(1.25, CDbl(page.txtPotDiameter.Text))
+            Assert.Equal(2.0, CDbl(page.txtPotDiameter.Text))
             Assert.Empty(s.Messages)
         End Using
     End Sub
@@ -329,9 +351,6 @@ Public Class AttachTests
 
     Private Shared Sub SelectRunMode(ByVal s As Session, ByVal mode As String)
         s.Control.cmbRunMode.SelectedItem = mode
-        ' The host tells its sinks of the change (standalone pages learn of it only this way:
-        ' Utilities.ACMValueChanged passes a change on to the pages only when embedded).
-        s.Host.Simulation.RaiseUserChangedVariable("B1.ABSRunMode")
         s.Pump()
     End Sub
 

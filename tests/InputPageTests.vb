@@ -522,9 +522,6 @@ Public Class InputPageTests
             Assert.Equal("Total", CStr(b.Condenser.CondenserType.Value))
             Assert.Equal("Condenser type = Partial when Initial condition = Empty", page.ErrProvider.GetError(page.cmbCondenserType))
             Pick(s, page.cmbCondenserType, "Partial, with 2nd condenser")
-            ' The host announces the change (and makes the second condenser) before the tab opens.
-            s.Host.Simulation.RaiseUserChangedVariable("B1.Condenser.CondenserType")
-            s.Pump()
             Assert.True(page.tpgCondenser2.Enabled)
             page.tabOverheadTabs.SelectedTab = page.tpgCondenser2
             Pick(s, page.cmbCondenserType2, "Partial")

@@ -150,11 +150,9 @@ Public Class NodeManagerTests
             s.Open("Controllers")
             Dim b As Object = s.Block
             SetValue(b, "UserControllers", {"PID1", "PID2", "TC5"})
-            s.Host.Simulation.RaiseUserChangedVariable("B1.UserControllers")
             s.Pump()
             Assert.NotNull(s.Node("TC5"))
             SetValue(b, "UserControllers", {"PID2", "TC5"})
-            s.Host.Simulation.RaiseUserChangedVariable("B1.UserControllers")
             s.Pump()
             Assert.Null(s.Node("PID1"))
             ' The step's page reacts first (its handler is registered before the Controllers

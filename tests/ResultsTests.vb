@@ -210,20 +210,25 @@ Public Class ResultsTests
 
     <Fact>
     Public Sub OperatingStepResultsListActiveStepsWithEndTimesAndThresholds()
-        Using s As New Session()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.OpSteps.Value = New String() {"Heat", "Boil", "Off"}
+                                   Dim i As Integer = 1
+                                   For Each st As String In {"Heat", "Boil", "Off"}
+                                       ' One change that is valid in any setup, so each step page validates its step.
+                                       b.OpStep(st).Vars.Value = New Integer() {1}
+                                       b.OpStep(st).Change(1).Loc.Value = "Pot"
+                                       b.OpStep(st).Change(1).Change.Value = "Heat transfer coefficient"
+                                       b.OpStep(st).Active.Value = (st <> "Off")
+                                       b.OpStep(st).Index.Value = i
+                                       b.OpStep(st).EndCondition.Value = "Elapsed time"
+                                       i += 1
+                                   Next
+                                   b.OpStep("Heat").EndTime.Value = 1.5
+                                   b.OpStep("Boil").Duration.Value = 0.5
+                                   b.CurrentTime.Value = 1.7
+                               End Sub)
             Dim b As Object = s.Block
-            b.OpSteps.Value = New String() {"Heat", "Boil", "Off"}
-            Dim i As Integer = 1
-            For Each st As String In {"Heat", "Boil", "Off"}
-                b.OpStepsValid(st).Value = True
-                b.OpStep(st).Active.Value = (st <> "Off")
-                b.OpStep(st).Index.Value = i
-                b.OpStep(st).EndCondition.Value = "Elapsed time"
-                i += 1
-            Next
-            b.OpStep("Heat").EndTime.Value = 1.5
-            b.OpStep("Boil").Duration.Value = 0.5
-            b.CurrentTime.Value = 1.7
             Dim page = CType(s.Open("Operating Step Results"), ctlOperatingStepsResults)
             Update(s)
             Dim g = page.grdOperatingStepResults

@@ -72,9 +72,9 @@ Namespace AspenCustomModelerLibrary
             End Get
             Set(ByVal v As Object)
                 mValue = Coerce(v, UnitName(unit))
-                ' A set written through automation is reported to the sinks at once, as the host does
-                ' (the node managers follow their sets through this event).
-                If IsSet Then mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Value"))
+                ' Every write through automation is reported to the sinks at once, as the host does
+                ' (the node managers follow their sets, and the pages each other's values, through it).
+                mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Value"))
             End Set
         End Property
 
@@ -132,6 +132,7 @@ Namespace AspenCustomModelerLibrary
                     Return
                 End If
                 mUnits = UnitTable.Canonical(v, Decl.BaseUnit)
+                mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Units"))
             End Set
         End Property
 
