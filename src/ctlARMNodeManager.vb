@@ -52,8 +52,8 @@ Friend Class ctlARMNodeManager
         NodeCntrls = CType(Nodes.Item(OrigName), ATNodeControl)
 
         NewName = "Copy " + TreeNode.Text
-        NewName = Utilities.GetNodeName(NewName, OrigName, NodeTable)
-        ' Nothing, or a name equal to the original, adds no row.
+        NewName = Utilities.GetNodeName(NewName, "", NodeTable)
+        ' Nothing (the dialog cancelled) adds no row; the original name is refused there as not unique.
         If NewName Is Nothing Then
             DoingCopy = False
             Exit Sub

@@ -293,7 +293,7 @@ Partial Friend Class ctlFittingCase
                 End If
         End Select
 
-        If (var.Contains("RxnClass") Or var.Contains("RxnSet") Or var.Contains("ReactionsValid")) Then Me.Validate()
+        If (var.Contains("RxnClass") Or var.Contains("RxnSet") Or var.Contains("ReactionModelsValid")) Then Me.Validate()
 
     End Sub
     ''' <summary>

@@ -62,6 +62,8 @@ Partial Friend Class ctlPotResults
             CreateHldCompositionTableColumns()
         End If
         InitialiseSummaryGrid()
+        If ht.JacketHeating.value Then InitialiseJacketHeatingGrid()
+        If ht.JacketCooling.value Then InitialiseJacketCoolingGrid()
         If ht.CoilsHeating.value Then InitialiseCoilsHeatingGrid()
         If ht.CoilsCooling.value Then InitialiseCoilsCoolingGrid()
         If ht.ExtHXHeating.value Then InitialiseExtHXHeatingGrid()
@@ -83,7 +85,7 @@ Partial Friend Class ctlPotResults
             UpdateVarGrid(grdConditions)
             UpdateObjectGrid(grdHoldupSummary)
         End If
-        For Each grid As ResultsGrid In New ResultsGrid() {grdSummary, grdCoilsHeat, grdCoilsCool, grdExtHXHeat, grdExtHXCool}
+        For Each grid As ResultsGrid In New ResultsGrid() {grdSummary, grdJacketHeat, grdJacketCool, grdCoilsHeat, grdCoilsCool, grdExtHXHeat, grdExtHXCool}
             UpdateVarGrid(grid)
         Next
     End Sub
@@ -185,7 +187,7 @@ Partial Friend Class ctlPotResults
 
     ''' <summary>
     ''' Fills the value and units cells of a grid whose value cells carry their variable path in
-    ''' Tag (the holdup, conditions, summary, coils and exchanger grids).
+    ''' Tag (the holdup, conditions, summary, jacket, coils and exchanger grids).
     ''' </summary>
     Private Sub UpdateVarGrid(ByVal grid As ResultsGrid)
         If grid.ColumnsCount < 3 Then Exit Sub

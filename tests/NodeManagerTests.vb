@@ -342,6 +342,21 @@ Public Class NodeManagerTests
     End Sub
 
     <Fact>
+    Public Sub CopyRefusesTheSourceNameInAnotherCase()
+        Using s As New Session(Sub(h, b) SetValue(b, "ABSRunMode", "Fitting"))
+            Dim m = CType(s.Open("Experiments"), ctlARMNodeManager)
+            NameDialog(s, m, m.btnNew, "Exp1")
+            SelectRow(s, m, 0)
+            Dim shown = NameDialog(s, m, m.btnCopy, "exp1", "Exp2")
+            Assert.Equal({"Name exp1 is not unique in this table"}, shown)
+            Assert.Equal("[Exp1, Exp2]", SetText(s, "ExperimentsSet"))
+            Assert.Equal(2, m.NodeTable.Rows.Count)
+            Assert.False(m.DoingCopy)
+            Assert.NotNull(s.Node("Exp2"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExperimentDescriptionReactorAndMeasurementButtons()
         Using s As New Session(Sub(h, b) SetValue(b, "ABSRunMode", "Fitting"))
             Assert.Equal("", String.Join(vbLf, s.Messages))
@@ -413,6 +428,27 @@ Public Class NodeManagerTests
             Click(s, p, p.btnInterrupt)
             Assert.True(CBool(Value(s, "Interrupt")))
             Assert.False(s.Host.Simulation.Running)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FittingCaseRevalidatesWhenItsReactionModelsValidityIsWritten()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "ABSRunMode", "Fitting")
+                                   SetValue(b, "ReactionModelsSet", {"RM1"})
+                                   SetValue(b, "FittingCasesSet", {"FC1"})
+                                   SetValue(b, "FittingCases(""FC1"").ReactionModel", "RM1")
+                               End Sub)
+            Dim p = CType(s.Open("FC1"), ctlFittingCase)
+            Assert.Equal("Reaction model RM1 is incomplete", p.ErrProvider.GetError(p.cmbReactionModel))
+            ' The model's own flag alone reaches no page; the block's validity of the model, which
+            ' the reaction model page writes when its validity changes, makes the case check again.
+            s.Host.Simulation.Flowsheet.Reactions.Resolve("RM1").ReactionsValid.Value = True
+            s.Pump()
+            Assert.Equal("Reaction model RM1 is incomplete", p.ErrProvider.GetError(p.cmbReactionModel))
+            SetValue(s.Block, "ReactionModelsValid(""RM1"")", True)
+            s.Pump()
+            Assert.Equal("", p.ErrProvider.GetError(p.cmbReactionModel))
         End Using
     End Sub
 

@@ -246,11 +246,31 @@ Public Class ResultsTests
     End Sub
 
     <Fact>
-    Public Sub MultipleBatchesResultsOpens()
-        Using s As New Session()
-            Dim page = s.Open("Multiple Batches Results")
-            Update(s)
-            Assert.True(page.Visible)
+    Public Sub MultipleBatchesResultsShowTheBatchReachedAgainstItsBound()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.NumberOfBatches.Value = 4
+                                   b.MaxNumberOfBatches.Value = 9
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page = CType(s.Open("Multiple Batches Results"), ctlMultipleBatchesResults)
+            b.BatchNumber.Value = 2
+            s.Host.Simulation.RaiseUserEvent("BSBatchEnd")
+            s.Pump()
+            Dim g = page.grdMultipleBatchesResults
+            Assert.Equal(2, CInt(g(RowOf(g, "Batch number"), 1).Value))
+            Assert.Equal("Fixed number of batches", g(RowOf(g, "End condition"), 1).Value)
+            Assert.Equal(4, CInt(g(RowOf(g, "Number of batches"), 1).Value))
+            ' Batches that end on a holdup change are bound by the maximum number instead.
+            Dim m = CType(s.Open("Operating Steps"), ctlOpStepManager)
+            m.tabNodeManager.SelectedTab = m.tpgMultipleBatches
+            s.Pump()
+            m.cmbEndCondition.SelectedItem = "Molar holdup changes"
+            s.Pump()
+            s.Open("Multiple Batches Results")
+            Assert.Equal("Molar holdup changes", g(RowOf(g, "End condition"), 1).Value)
+            Assert.Equal(-1, RowOf(g, "Number of batches"))
+            Assert.Equal(9, CInt(g(RowOf(g, "Maximum number of batches"), 1).Value))
             Assert.Empty(s.Messages)
         End Using
     End Sub
@@ -415,6 +435,36 @@ Public Class ResultsTests
             Assert.Equal("Mass", b.ResultsBasis.Value)
             Assert.Equal("kg", h(1, 1).Value)
             Assert.Equal(70.0, Num(h, 1, 4), 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PotResultsJacketGridsFollowTheJacketOptionsAndUnits()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Pot.HeatTransfer.JacketHeating.Value = True
+                                   b.Pot.HeatTransfer.JacketHeatOpt.Value = "LMTD"
+                                   b.Pot.HeatTransfer.JacketCooling.Value = True
+                                   b.Pot.HeatTransfer.JacketCoolOpt.Value = "Specified medium temperature"
+                               End Sub)
+            Dim b As Object = s.Block
+            b.Pot.HeatTransfer.QJacket.Value = 1.5
+            b.Pot.HeatTransfer.LMTDHeatJacket.Value = 12.0
+            b.Pot.HeatTransfer.TMedCoolJacket_calc.Value = 20.0
+            Dim page = CType(s.Open("Pot Results"), ctlPotResults)
+            Update(s)
+            page.tabPotResults.SelectedTab = page.tpgJacket
+            s.Pump()
+            Dim g = page.grdJacketHeat
+            Assert.Equal(10, g.RowsCount)
+            Assert.Equal(1.5, Num(g, RowOf(g, "Duty"), 1), 6)
+            Assert.Equal(12.0, Num(g, RowOf(g, "LMTD"), 1), 6)
+            Dim c = page.grdJacketCool
+            Assert.Equal(7, c.RowsCount)
+            Assert.Equal(20.0, Num(c, RowOf(c, "Medium temperature"), 1), 6)
+            PickUnit(s, g, RowOf(g, "Duty"), 2, "kW")
+            Assert.Equal("kW", b.Pot.HeatTransfer.QJacket.Units)
+            Assert.Equal(1.5 * 277777.77777777775 / 1000, Num(g, RowOf(g, "Duty"), 1), 0)
         End Using
     End Sub
 

@@ -109,6 +109,12 @@ Namespace AspenCustomModelerLibrary
         Public Function [AgitatorType](ByVal ParamArray keys As Object()) As Object
             Return Member("AgitatorType", keys)
         End Function
+        Public Function [AJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("AJacket", keys)
+        End Function
+        Public Function [AJacketAct](ByVal ParamArray keys As Object()) As Object
+            Return Member("AJacketAct", keys)
+        End Function
         Public Function [AllChargeStreams](ByVal ParamArray keys As Object()) As Object
             Return Member("AllChargeStreams", keys)
         End Function
@@ -1006,6 +1012,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [FmMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedCoolJacket", keys)
         End Function
+        Public Function [FmMedCoolJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmMedCoolJacket_calc", keys)
+        End Function
         Public Function [FmMedHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedHeatCoils", keys)
         End Function
@@ -1020,6 +1029,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [FmMedHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("FmMedHeatJacket", keys)
+        End Function
+        Public Function [FmMedHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmMedHeatJacket_calc", keys)
         End Function
         Public Function [FmR](ByVal ParamArray keys As Object()) As Object
             Return Member("FmR", keys)
@@ -1065,6 +1077,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [FmSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("FmSteamHeatJacket", keys)
+        End Function
+        Public Function [FmSteamHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("FmSteamHeatJacket_calc", keys)
         End Function
         Public Function [Fmv_out](ByVal ParamArray keys As Object()) As Object
             Return Member("Fmv_out", keys)
@@ -1231,8 +1246,14 @@ Namespace AspenCustomModelerLibrary
         Public Function [HTCCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HTCCoolCoils", keys)
         End Function
+        Public Function [HTCCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("HTCCoolJacket", keys)
+        End Function
         Public Function [HTCHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HTCHeatCoils", keys)
+        End Function
+        Public Function [HTCHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("HTCHeatJacket", keys)
         End Function
         Public Function [HTMode](ByVal ParamArray keys As Object()) As Object
             Return Member("HTMode", keys)
@@ -1392,6 +1413,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [JacketHeatOpt](ByVal ParamArray keys As Object()) As Object
             Return Member("JacketHeatOpt", keys)
+        End Function
+        Public Function [JacketSteamLatentHeat](ByVal ParamArray keys As Object()) As Object
+            Return Member("JacketSteamLatentHeat", keys)
         End Function
         Public Function [JacketSteamLimit](ByVal ParamArray keys As Object()) As Object
             Return Member("JacketSteamLimit", keys)
@@ -1558,11 +1582,17 @@ Namespace AspenCustomModelerLibrary
         Public Function [LMTDCoolExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("LMTDCoolExtHX", keys)
         End Function
+        Public Function [LMTDCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("LMTDCoolJacket", keys)
+        End Function
         Public Function [LMTDHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("LMTDHeatCoils", keys)
         End Function
         Public Function [LMTDHeatExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("LMTDHeatExtHX", keys)
+        End Function
+        Public Function [LMTDHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("LMTDHeatJacket", keys)
         End Function
         Public Function [Loc](ByVal ParamArray keys As Object()) As Object
             Return Member("Loc", keys)
@@ -2410,6 +2440,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [PSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("PSteamHeatJacket", keys)
         End Function
+        Public Function [PSteamHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("PSteamHeatJacket_calc", keys)
+        End Function
         Public Function [PV](ByVal ParamArray keys As Object()) As Object
             Return Member("PV", keys)
         End Function
@@ -2904,6 +2937,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [TMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedCoolJacket", keys)
         End Function
+        Public Function [TMedCoolJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedCoolJacket_calc", keys)
+        End Function
         Public Function [TMedHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedHeatCoils", keys)
         End Function
@@ -2918,6 +2954,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [TMedHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedHeatJacket", keys)
+        End Function
+        Public Function [TMedHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedHeatJacket_calc", keys)
         End Function
         Public Function [TMedInCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInCoolCoils", keys)
@@ -2934,6 +2973,9 @@ Namespace AspenCustomModelerLibrary
         Public Function [TMedInCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInCoolJacket", keys)
         End Function
+        Public Function [TMedInCoolJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedInCoolJacket_calc", keys)
+        End Function
         Public Function [TMedInHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInHeatCoils", keys)
         End Function
@@ -2949,17 +2991,26 @@ Namespace AspenCustomModelerLibrary
         Public Function [TMedInHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedInHeatJacket", keys)
         End Function
+        Public Function [TMedInHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedInHeatJacket_calc", keys)
+        End Function
         Public Function [TMedOutCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedOutCoolCoils", keys)
         End Function
         Public Function [TMedOutCoolExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedOutCoolExtHX", keys)
         End Function
+        Public Function [TMedOutCoolJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedOutCoolJacket", keys)
+        End Function
         Public Function [TMedOutHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedOutHeatCoils", keys)
         End Function
         Public Function [TMedOutHeatExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("TMedOutHeatExtHX", keys)
+        End Function
+        Public Function [TMedOutHeatJacket](ByVal ParamArray keys As Object()) As Object
+            Return Member("TMedOutHeatJacket", keys)
         End Function
         Public Function [TopHead](ByVal ParamArray keys As Object()) As Object
             Return Member("TopHead", keys)
@@ -3062,6 +3113,9 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [TSteamHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("TSteamHeatJacket", keys)
+        End Function
+        Public Function [TSteamHeatJacket_calc](ByVal ParamArray keys As Object()) As Object
+            Return Member("TSteamHeatJacket_calc", keys)
         End Function
         Public Function [TSub](ByVal ParamArray keys As Object()) As Object
             Return Member("TSub", keys)
