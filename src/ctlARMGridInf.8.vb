@@ -137,6 +137,16 @@ Partial Public Class ctlARMGridInf
         Dim var As Object = ControlContext.resolve(ColumnRoute(info, theRow.Item(KeyName())))
         Select Case Type.GetTypeCode(info.DataType)
             Case TypeCode.Single, TypeCode.Double
+                ' A column with units is typed Object in the table, so the grid lets any text
+                ' through: it is refused here as the grid refuses it elsewhere, and the cell goes
+                ' back to the model's value.
+                If Not IsNumeric(theRow(col)) Then
+                    Utilities.ABMDlgMsgBox("Validation error" & vbCrLf & "Value " & theRow(col).ToString & " is not a number")
+                    Me.IsInitialising = True
+                    theRow(col) = ReadModelValue(info, ColumnRoute(info, theRow.Item(KeyName())), col.ColumnName)
+                    Me.IsInitialising = False
+                    Exit Sub
+                End If
                 If info.HasUnits Then
                     If Me.HasUnitsRow AndAlso Not mTable.Rows(0).IsNull(col) Then
                         var.Units = mTable.Rows(0).Item(col)

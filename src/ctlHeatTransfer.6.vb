@@ -357,8 +357,11 @@ Partial Class ctlHeatTransfer
     ''  Scale Resistance
     '' ====================================================================
 
+    Private Sub txtScaleResistance_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtScaleResistance.Leave
+        Utils.NumberUpdate(sender)
+    End Sub
+
     Private Sub txtScaleResistance_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtScaleResistance.KeyPress
-        ' The scale resistance is committed here and validated on Enter.
         If e.KeyChar = vbCr Then
             Utils.NumberUpdate(sender)
             Me.Validate()

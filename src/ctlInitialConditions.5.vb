@@ -348,6 +348,10 @@ Partial Friend Class ctlInitialConditions
 		BSTop.ShowDescription(CType(sender, Control))
 	End Sub
 
+	Private Sub txtTemperature_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTemperature.Leave
+		Utils.NumberUpdate(txtTemperature, "", False)
+	End Sub
+
 	Private Sub txtTemperature_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTemperature.KeyPress
 		If e.KeyChar = vbCr Then
 			Utils.NumberUpdate(txtTemperature, "", False)

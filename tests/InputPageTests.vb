@@ -653,7 +653,10 @@ Public Class InputPageTests
     ' Heat Transfer job 7: the process-side film coefficient, fixed or by correlation.
     <Fact>
     Public Sub HeatTransferFilmCoefficientFixedOrCalculated()
-        Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation")
+        Using s As New Session(Sub(h, blk)
+                                   CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation"
+                                   CObj(blk).Pot.HeatTransfer.JacketHeating.Value = True
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
             Assert.True(page.rbCalculateFilmHeatTransferCoefficient.Checked)
@@ -661,6 +664,9 @@ Public Class InputPageTests
             page.tabHeatTransfer.SelectedTab = page.tpgProcessSideHTC
             s.Type(page.txtAgitatorDiameter, "0.6")
             Assert.Equal(0.6, CDbl(b.Pot.HeatTransfer.AgitatorDia.Value), 6)
+            ' The scale resistance is kept when the user tabs away.
+            s.Type(page.txtScaleResistance, "0.0002")
+            Assert.Equal(0.0002, CDbl(b.Pot.HeatTransfer.ScaleResPot.Value), 8)
 
             page.rbFixedFilmHeatTransferCoefficient.PerformClick()
             s.Pump()

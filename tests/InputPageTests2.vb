@@ -114,6 +114,12 @@ Public Class InputPageTests2
             EditCell(s, g, "2", "EndStage", "abc")
             Assert.Contains(s.Messages, Function(m) m.Contains("Value abc is not a number"))
             Assert.Equal(9, CInt(Value(s, "HoldupSections(2).EndStage")))
+            ' A holdup (a column with units) that is not a number ends the same way.
+            s.Messages.Clear()
+            EditCell(s, g, "2", "Holdup", "abc")
+            Assert.Equal({"Validation error" & vbCrLf & "Value abc is not a number"}, s.Messages)
+            Assert.Equal(0.75, CDbl(Value(s, "HoldupSections(2).HoldupMole")), 6)
+            Assert.Equal(0.75, CDbl(Cell(g, "2", "Holdup")), 6)
 
             ' A section past the last internal stage (NStage - 1 = 9) makes the page invalid.
             g.Grid.Rows(RowOf(g, "2")).Cells("EndStage").Value = 12
@@ -263,6 +269,9 @@ Public Class InputPageTests2
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlInitialConditions = CType(s.Open("Initial Conditions"), ctlInitialConditions)
+            ' The initial temperature is kept when the user tabs away, as its sibling fields are.
+            s.Type(page.txtTemperature, "35")
+            Assert.Equal(35.0, CDbl(b.TInitial1.Value), 6)
             page.tabInitialConditions.SelectedTab = page.tpgInitialCharge
             s.Pump()
             Assert.Equal("Initial charge", CStr(page.cmbCondition.SelectedItem))
