@@ -69,7 +69,12 @@ Public Class TPSARTray
 	End Class
 
 	Public Sub New()
-		BuildLists()
+		' attpsr.dll is a Windows DLL that can't be had everywhere: where it is missing the lists
+		' it fills stay unfilled and the section page goes on without a tray catalogue.
+		Try
+			BuildLists()
+		Catch ex As DllNotFoundException
+		End Try
 	End Sub
 
 	''' <summary>

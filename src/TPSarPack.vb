@@ -174,7 +174,14 @@ Public Class TPSARPack
     ''' BuildLists must run first, because IniDisplayLists reads mvarPackTypes and mvarPackings.
     ''' </summary>
     Public Sub New()
-        BuildLists()
+        ' attpsr.dll is a Windows DLL that can't be had everywhere: where it is missing the
+        ' catalogue is empty and the section page goes on with blank pick lists.
+        Try
+            BuildLists()
+        Catch ex As DllNotFoundException
+            mvarPackTypes = New SortedList
+            mvarPackings = New SortedList
+        End Try
         IniDisplayLists()
     End Sub
 

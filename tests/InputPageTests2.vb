@@ -451,4 +451,41 @@ Public Class InputPageTests2
         End Using
     End Sub
 
+    ' Internals section page: the tray/packing catalogue (a Windows DLL) is missing here, so its
+    ' lists stay empty; the section's type, stages, flooding and validity still work.
+    <Fact>
+    Public Sub InternalsSectionTypeStagesFloodingAndValidity()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InternalsSec.Value = New HostSet({1})
+                                   SetValue(b, "InternalsSections(1).StartStage", 2)
+                                   SetValue(b, "InternalsSections(1).EndStage", 9)
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlInternalSection = CType(s.Open("1"), ctlInternalSection)
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+            Assert.Equal("Packing", page.cboSectionType.Text)
+            Assert.Equal(2, CInt(page.nudStartStage.Value))
+            Assert.Equal(9, CInt(page.nudEndStage.Value))
+            Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
+
+            Pick(s, page.cboSectionType, "Tray")
+            Assert.Equal("Tray", CStr(Value(s, "InternalsSections(1).Internals")))
+            page.tabMain.SelectedTab = page.tpgFlooding
+            Tick(s, page.chkFlooding, True)
+            Assert.Equal("Yes", CStr(Value(s, "InternalsSections(1).Flood_Calc")))
+
+            ' Stage 9 left out of every section makes the section invalid.
+            page.tabMain.SelectedTab = page.tpgMain
+            Spin(s, page.nudEndStage, 8)
+            Assert.Equal(8, CInt(Value(s, "InternalsSections(1).EndStage")))
+            Assert.False(CBool(Value(s, "InternalsSecValid(1)")))
+            Assert.Equal(Invalid, s.Node("1").ImageIndex)
+            Assert.Contains("Stage 9 has not been included", Help(s))
+            Spin(s, page.nudEndStage, 9)
+            Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
+            Assert.Equal(Valid, s.Node("1").ImageIndex)
+        End Using
+    End Sub
+
 End Class

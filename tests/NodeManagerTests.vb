@@ -210,8 +210,6 @@ Public Class NodeManagerTests
             SelectRow(s, m, 0)
             Click(s, m, m.btnDelete)
             Assert.Equal("[3]", SetText(s, "InternalsSec"))
-            ' The section page needs the tray/packing catalogue, a Windows DLL that can't be had here.
-            Assert.Throws(Of DllNotFoundException)(Sub() s.Open("3"))
         End Using
     End Sub
 
