@@ -112,6 +112,12 @@ Public Class dlgImportVessel
         Dim map As Hashtable
         Try
             If vessel Is Nothing Then Throw New Exception("A vessel must be selected.")
+            ' The export lists only values that differ from their defaults, so every mapped value
+            ' starts at its default and the listed ones are then written over it.
+            For Each route In mVarMap.Values
+                Variable = ControlContext.Resolve(route)
+                Variable.value = Variable.defaultvalue
+            Next
             ' The string parameters go first, so the geometry spec and head types are in place
             ' before the dimensions.
             For Each pass As Boolean In New Boolean() {True, False}

@@ -473,6 +473,9 @@ Public Class InputPageTests
                 b.Pot.L.Value = 7.0
                 b.Pot.TopHead.Value = "Conical"
                 b.Pot.VesselID.Value = ""
+                ' Settings the export left out (at their defaults) come back at their defaults.
+                b.Pot.Orientation.Value = "Vertical"
+                b.Pot.Mass.Value = 800.0
                 s.Answer = Sub(f)
                                Dim d As dlgImportVessel = CType(f, dlgImportVessel)
                                d.cmbVesselID.SelectedItem = "V-101"
@@ -483,6 +486,8 @@ Public Class InputPageTests
                 Assert.Equal(2.0, CDbl(b.Pot.D.Value), 6)
                 Assert.Equal(3.0, CDbl(b.Pot.L.Value), 6)
                 Assert.Equal("Hemispherical", CStr(b.Pot.TopHead.Value))
+                Assert.Equal("Horizontal", CStr(b.Pot.Orientation.Value))
+                Assert.Equal(0.0, CDbl(b.Pot.Mass.Value), 6)
                 Assert.Equal("V-101", CStr(b.Pot.VesselID.Value))
                 Assert.Equal(2.0, CDbl(page.txtPotDiameter.Text))
                 Assert.Equal("V-101", page.txtVesselID.Text)
