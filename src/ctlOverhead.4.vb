@@ -167,7 +167,7 @@ Partial Class ctlOverhead
             e.Handled = True
         End If
     End Sub
-    Private Sub cmbDegreeSubcoolingUOM_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDegreeSubcoolingUOM2.SelectedValueChanged
+    Private Sub cmbDegreeSubcoolingUOM_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDegreeSubcoolingUOM.SelectedValueChanged
         If Not IsInitialising Then
             Me.Utils.UnitsUpdate(CType(sender, ComboBox), Me.txtDegreeSubcooling)
             If Not IsInitialising Then Validate()

@@ -44,9 +44,75 @@ Partial Friend Class ctlOverhead
         Else
             ErrProvider.SetError(cmbRefluxSpec, "")
         End If
+        If gpbGeometry.Enabled AndAlso Not RefluxGeometryValid() Then newValid = False
         'Notify change of page valid state
         If oldValid <> newValid Then RaiseEvent PageValidChanged(CType(sender, TabPage), newValid)
     End Sub
+
+    ''' <summary>
+    ''' The reflux drum's geometry, checked and completed as ctlPotGeometry does the pot's: the
+    ''' dimension the spec leaves out is worked out from the other two (both heads are of the
+    ''' drum's one head type), all three must be valid, and after an edit has set
+    ''' RefluxGeometryChanged the derived value is written to Drum(1).
+    ''' </summary>
+    Private Function RefluxGeometryValid() As Boolean
+        Dim newValid As Boolean = True
+        Dim geo As String = ControlContext.Drum(1).GeometrySpec.value
+        Dim headtype As String = ControlContext.Drum(1).HeadType.value
+        Dim height As Double = ControlContext.Drum(1).Length.value
+        Dim diameter As Double = ControlContext.Drum(1).Diameter.value
+        Dim volume As Double = ControlContext.Drum(1).V.value
+        Dim errMsg As String = ""
+
+        Select Case geo
+            Case "LD"
+                volume = CalculateVolume(headtype, headtype, diameter, height)
+            Case "DV"
+                height = CalculateHeight(headtype, headtype, diameter, volume)
+            Case "LV"
+                diameter = CalculateDiameter(headtype, headtype, height, volume)
+        End Select
+
+        If diameter <= 0 Then
+            errMsg = "Invalid diameter for reflux drum, " & diameter
+            AppendMsg(errMsg)
+            ErrProvider.SetError(lblDiameter, errMsg)
+            newValid = False
+        Else
+            ErrProvider.SetError(lblDiameter, "")
+        End If
+
+        If volume <= 0 Then
+            errMsg = "Invalid volume for reflux drum, " & volume
+            AppendMsg(errMsg)
+            ErrProvider.SetError(lblVolume, errMsg)
+            newValid = False
+        Else
+            ErrProvider.SetError(lblVolume, "")
+        End If
+
+        If (headtype = "Flat" And height <= 0) Or height < 0 Then
+            errMsg = "Invalid height for reflux drum " & height
+            AppendMsg(errMsg)
+            ErrProvider.SetError(lblLength, errMsg)
+            newValid = False
+        Else
+            ErrProvider.SetError(lblLength, "")
+        End If
+
+        If newValid And RefluxGeometryChanged Then
+            RefluxGeometryChanged = False
+            Select Case geo
+                Case "LD"
+                    If ControlContext.Drum(1).V.value <> volume Then ControlContext.Drum(1).V.value = volume
+                Case "DV"
+                    If ControlContext.Drum(1).Length.value <> height Then ControlContext.Drum(1).Length.value = height
+                Case "LV"
+                    If ControlContext.Drum(1).Diameter.value <> diameter Then ControlContext.Drum(1).Diameter.value = diameter
+            End Select
+        End If
+        Return newValid
+    End Function
 
     ''' <summary>
     ''' The level controller fields are range-checked as they are typed (NumberUpdate), so the

@@ -579,6 +579,42 @@ Public Class InputPageTests
         End Using
     End Sub
 
+    ' OverHead: the reflux drum's geometry is checked and its third dimension worked out, as the
+    ' pot's is.
+    <Fact>
+    Public Sub OverheadRefluxDrumGeometryIsCheckedAndCompleted()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InitialCond.Value = "Total reflux"
+                                   b.Split.SpecType.Value = "Reflux ratio"
+                                   b.PressureHoldups.Value = "Calculated"
+                                   b.RefluxDrum.Value = "Yes"
+                                   b.Drum(1).GeometrySpec.Value = "LD"
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlOverhead = CType(s.Open("OverHead"), ctlOverhead)
+            page.tabOverheadTabs.SelectedTab = page.tpgReflux
+            s.Pump()
+            Assert.True(page.rbRefluxDL.Checked)
+            s.Type(page.txtDiameter, "1")
+            s.Type(page.txtLength, "2")
+            ' A cylinder of 1 x 2 m with two hemispherical heads: pi/2 + pi/6 m3.
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(b.Drum(1).V.Value), 6)
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(page.txtVolume.Text), 3)
+            Assert.Equal("", page.ErrProvider.GetError(page.lblDiameter))
+            Assert.True(CBool(b.OverHeadValid.Value))
+
+            s.Type(page.txtDiameter, "-1")
+            Assert.Equal("Invalid diameter for reflux drum, -1", page.ErrProvider.GetError(page.lblDiameter))
+            Assert.False(CBool(b.OverHeadValid.Value))
+            Assert.Equal(Invalid, s.Node("OverHead").ImageIndex)
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(b.Drum(1).V.Value), 6)
+            s.Type(page.txtDiameter, "2")
+            Assert.Equal(2 * Math.PI + 4 * Math.PI / 3, CDbl(b.Drum(1).V.Value), 6)
+            Assert.True(CBool(b.OverHeadValid.Value))
+        End Using
+    End Sub
+
     ' Heat Transfer job 1 and geometry: ticking a device adds its page, unticking removes it and
     ' makes its validity flag True; jacket heights are checked against each other.
     <Fact>
