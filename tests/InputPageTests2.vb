@@ -474,6 +474,7 @@ Public Class InputPageTests2
             page.tabMain.SelectedTab = page.tpgFlooding
             Tick(s, page.chkFlooding, True)
             Assert.Equal("Yes", CStr(Value(s, "InternalsSections(1).Flood_Calc")))
+            Assert.Equal("", String.Join(vbLf, s.Messages))
 
             ' Stage 9 left out of every section makes the section invalid.
             page.tabMain.SelectedTab = page.tpgMain
