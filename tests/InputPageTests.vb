@@ -473,6 +473,9 @@ Public Class InputPageTests
                 b.Pot.L.Value = 7.0
                 b.Pot.TopHead.Value = "Conical"
                 b.Pot.VesselID.Value = ""
+                ' Settings the export left out (at their defaults) come back at their defaults.
+                b.Pot.Orientation.Value = "Vertical"
+                b.Pot.Mass.Value = 800.0
                 s.Answer = Sub(f)
                                Dim d As dlgImportVessel = CType(f, dlgImportVessel)
                                d.cmbVesselID.SelectedItem = "V-101"
@@ -483,6 +486,8 @@ Public Class InputPageTests
                 Assert.Equal(2.0, CDbl(b.Pot.D.Value), 6)
                 Assert.Equal(3.0, CDbl(b.Pot.L.Value), 6)
                 Assert.Equal("Hemispherical", CStr(b.Pot.TopHead.Value))
+                Assert.Equal("Horizontal", CStr(b.Pot.Orientation.Value))
+                Assert.Equal(0.0, CDbl(b.Pot.Mass.Value), 6)
                 Assert.Equal("V-101", CStr(b.Pot.VesselID.Value))
                 Assert.Equal(2.0, CDbl(page.txtPotDiameter.Text))
                 Assert.Equal("V-101", page.txtVesselID.Text)
@@ -574,6 +579,42 @@ Public Class InputPageTests
         End Using
     End Sub
 
+    ' OverHead: the reflux drum's geometry is checked and its third dimension worked out, as the
+    ' pot's is.
+    <Fact>
+    Public Sub OverheadRefluxDrumGeometryIsCheckedAndCompleted()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InitialCond.Value = "Total reflux"
+                                   b.Split.SpecType.Value = "Reflux ratio"
+                                   b.PressureHoldups.Value = "Calculated"
+                                   b.RefluxDrum.Value = "Yes"
+                                   b.Drum(1).GeometrySpec.Value = "LD"
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlOverhead = CType(s.Open("OverHead"), ctlOverhead)
+            page.tabOverheadTabs.SelectedTab = page.tpgReflux
+            s.Pump()
+            Assert.True(page.rbRefluxDL.Checked)
+            s.Type(page.txtDiameter, "1")
+            s.Type(page.txtLength, "2")
+            ' A cylinder of 1 x 2 m with two hemispherical heads: pi/2 + pi/6 m3.
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(b.Drum(1).V.Value), 6)
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(page.txtVolume.Text), 3)
+            Assert.Equal("", page.ErrProvider.GetError(page.lblDiameter))
+            Assert.True(CBool(b.OverHeadValid.Value))
+
+            s.Type(page.txtDiameter, "-1")
+            Assert.Equal("Invalid diameter for reflux drum, -1", page.ErrProvider.GetError(page.lblDiameter))
+            Assert.False(CBool(b.OverHeadValid.Value))
+            Assert.Equal(Invalid, s.Node("OverHead").ImageIndex)
+            Assert.Equal(Math.PI / 2 + Math.PI / 6, CDbl(b.Drum(1).V.Value), 6)
+            s.Type(page.txtDiameter, "2")
+            Assert.Equal(2 * Math.PI + 4 * Math.PI / 3, CDbl(b.Drum(1).V.Value), 6)
+            Assert.True(CBool(b.OverHeadValid.Value))
+        End Using
+    End Sub
+
     ' Heat Transfer job 1 and geometry: ticking a device adds its page, unticking removes it and
     ' makes its validity flag True; jacket heights are checked against each other.
     <Fact>
@@ -653,7 +694,10 @@ Public Class InputPageTests
     ' Heat Transfer job 7: the process-side film coefficient, fixed or by correlation.
     <Fact>
     Public Sub HeatTransferFilmCoefficientFixedOrCalculated()
-        Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation")
+        Using s As New Session(Sub(h, blk)
+                                   CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation"
+                                   CObj(blk).Pot.HeatTransfer.JacketHeating.Value = True
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
             Assert.True(page.rbCalculateFilmHeatTransferCoefficient.Checked)
@@ -661,6 +705,9 @@ Public Class InputPageTests
             page.tabHeatTransfer.SelectedTab = page.tpgProcessSideHTC
             s.Type(page.txtAgitatorDiameter, "0.6")
             Assert.Equal(0.6, CDbl(b.Pot.HeatTransfer.AgitatorDia.Value), 6)
+            ' The scale resistance is kept when the user tabs away.
+            s.Type(page.txtScaleResistance, "0.0002")
+            Assert.Equal(0.0002, CDbl(b.Pot.HeatTransfer.ScaleResPot.Value), 8)
 
             page.rbFixedFilmHeatTransferCoefficient.PerformClick()
             s.Pump()

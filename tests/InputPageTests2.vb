@@ -114,6 +114,12 @@ Public Class InputPageTests2
             EditCell(s, g, "2", "EndStage", "abc")
             Assert.Contains(s.Messages, Function(m) m.Contains("Value abc is not a number"))
             Assert.Equal(9, CInt(Value(s, "HoldupSections(2).EndStage")))
+            ' A holdup (a column with units) that is not a number ends the same way.
+            s.Messages.Clear()
+            EditCell(s, g, "2", "Holdup", "abc")
+            Assert.Equal({"Validation error" & vbCrLf & "Value abc is not a number"}, s.Messages)
+            Assert.Equal(0.75, CDbl(Value(s, "HoldupSections(2).HoldupMole")), 6)
+            Assert.Equal(0.75, CDbl(Cell(g, "2", "Holdup")), 6)
 
             ' A section past the last internal stage (NStage - 1 = 9) makes the page invalid.
             g.Grid.Rows(RowOf(g, "2")).Cells("EndStage").Value = 12
@@ -263,6 +269,9 @@ Public Class InputPageTests2
                                End Sub)
             Dim b As Object = s.Block
             Dim page As ctlInitialConditions = CType(s.Open("Initial Conditions"), ctlInitialConditions)
+            ' The initial temperature is kept when the user tabs away, as its sibling fields are.
+            s.Type(page.txtTemperature, "35")
+            Assert.Equal(35.0, CDbl(b.TInitial1.Value), 6)
             page.tabInitialConditions.SelectedTab = page.tpgInitialCharge
             s.Pump()
             Assert.Equal("Initial charge", CStr(page.cmbCondition.SelectedItem))
@@ -439,6 +448,44 @@ Public Class InputPageTests2
             Assert.Equal(0.0001, CDbl(page.txtNelder_OptTolerance.Text), 12)
             s.Type(page.txtNelder_OptTolerance, "0.001")
             Assert.Equal(0.001, CDbl(Value(s, "SolverOptions.NM_OptTol")), 12)
+        End Using
+    End Sub
+
+    ' Internals section page: the tray/packing catalogue (a Windows DLL) is missing here, so its
+    ' lists stay empty; the section's type, stages, flooding and validity still work.
+    <Fact>
+    Public Sub InternalsSectionTypeStagesFloodingAndValidity()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.InternalsSec.Value = New HostSet({1})
+                                   SetValue(b, "InternalsSections(1).StartStage", 2)
+                                   SetValue(b, "InternalsSections(1).EndStage", 9)
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlInternalSection = CType(s.Open("1"), ctlInternalSection)
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+            Assert.Equal("Packing", page.cboSectionType.Text)
+            Assert.Equal(2, CInt(page.nudStartStage.Value))
+            Assert.Equal(9, CInt(page.nudEndStage.Value))
+            Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
+
+            Pick(s, page.cboSectionType, "Tray")
+            Assert.Equal("Tray", CStr(Value(s, "InternalsSections(1).Internals")))
+            page.tabMain.SelectedTab = page.tpgFlooding
+            Tick(s, page.chkFlooding, True)
+            Assert.Equal("Yes", CStr(Value(s, "InternalsSections(1).Flood_Calc")))
+            Assert.Equal("", String.Join(vbLf, s.Messages))
+
+            ' Stage 9 left out of every section makes the section invalid.
+            page.tabMain.SelectedTab = page.tpgMain
+            Spin(s, page.nudEndStage, 8)
+            Assert.Equal(8, CInt(Value(s, "InternalsSections(1).EndStage")))
+            Assert.False(CBool(Value(s, "InternalsSecValid(1)")))
+            Assert.Equal(Invalid, s.Node("1").ImageIndex)
+            Assert.Contains("Stage 9 has not been included", Help(s))
+            Spin(s, page.nudEndStage, 9)
+            Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
+            Assert.Equal(Valid, s.Node("1").ImageIndex)
         End Using
     End Sub
 
