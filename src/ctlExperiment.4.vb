@@ -186,6 +186,9 @@ Partial Friend Class ctlExperiment
                 col.Header.Caption = dataStyle.HeaderText
             End If
         Next
+        ' Columns added to the table come after the placeholder: it is moved back to the last
+        ' visible position, where a pick in its header adds the next measurement.
+        grdMeasurements.DisplayLayout.Bands(0).Columns("New measurement").Header.VisiblePosition = mTable.Columns.Count - 1
     End Sub
 
     Private Sub SetPrimaryKey(ByVal keyName As String)

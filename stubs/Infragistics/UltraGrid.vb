@@ -186,7 +186,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
 #Region "Binding"
 
-        Private Sub Bind(value As Object)
+        Private Sub Bind(value As Object, Optional keepRows As Boolean = False)
             CloseDropDown(False)
             If mView IsNot Nothing Then RemoveHandler mView.ListChanged, AddressOf View_ListChanged
             mDataSource = value
@@ -209,7 +209,7 @@ Namespace Infragistics.Win.UltraWinGrid
             MyBase.RowCount = 0
             MyBase.Columns.Clear()
             mLayout.Bands(0).Bind(mView?.Table)
-            mRowMap.Clear()
+            If Not keepRows Then mRowMap.Clear()
             mAddRow = Nothing
             mRowsCollection.FixedRows.List.Clear()
             For Each col As UltraGridColumn In mLayout.Bands(0).Columns
@@ -264,7 +264,8 @@ Namespace Infragistics.Win.UltraWinGrid
             If e.ListChangedType = ListChangedType.PropertyDescriptorAdded OrElse
                     e.ListChangedType = ListChangedType.PropertyDescriptorDeleted OrElse
                     e.ListChangedType = ListChangedType.PropertyDescriptorChanged Then
-                Bind(mDataSource)
+                ' A column added to or removed from the bound table keeps the rows (and their cells' settings).
+                Bind(mDataSource, True)
                 Return
             End If
             Dim before As New HashSet(Of UltraGridRow)(mRows)
@@ -915,6 +916,9 @@ Namespace Infragistics.Win.UltraWinGrid
             Return True
         End Function
 
+        ''' <summary>The text of this grid's last copy with a header line: a paste of it skips that line, as the grid's own copy.</summary>
+        Private mCopyWithHeaders As String
+
         ''' <summary>The selected cells (rows, columns or cells) as tab-separated lines, with a header line for CopyWithHeaders.</summary>
         Private Sub CopyToClipboard()
             ' Selected rows, else selected columns, else selected cells, else the active cell.
@@ -957,6 +961,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 sb.Append(String.Join(vbTab, fields)).Append(vbCrLf)
             Next
             If sb.Length > 0 Then Clipboard.SetDataObject(sb.ToString(), True)
+            mCopyWithHeaders = If((mLayout.Override.AllowMultiCellOperations And AllowMultiCellOperation.CopyWithHeaders) <> 0, sb.ToString(), Nothing)
         End Sub
 
         ''' <summary>Pastes tab-separated clipboard text from the selected column, row or cell onwards into the bound rows.</summary>
@@ -966,6 +971,7 @@ Namespace Infragistics.Win.UltraWinGrid
             EndEditSafe()
             Dim lines = text.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Split(CChar(vbLf)).ToList()
             If lines.Count > 0 AndAlso lines(lines.Count - 1).Length = 0 Then lines.RemoveAt(lines.Count - 1)
+            If text = mCopyWithHeaders AndAlso lines.Count > 0 Then lines.RemoveAt(0)
             Dim cols = VisibleColumnsInOrder()
             Dim startRow As Integer, startCol As UltraGridColumn = Nothing
             If mSelectedHeaders.Count > 0 Then
