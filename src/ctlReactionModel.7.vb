@@ -27,6 +27,7 @@ Partial Class ctlReactionModel
                     UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
                 Case "Reaction phase"
                     aRxnCfg.Phase = e.Cell.Row.Cells("Reaction phase").Text.ToString
+                    ControlContext.RxnParam(aRxnCfg.Name).Phase.value = aRxnCfg.Phase
                     UpdateACMRxnPhase()
                 Case "Conc. basis"
                     aRxnCfg.CBasis.Name = e.Cell.Row.Cells("Conc. basis").Text.ToString()
@@ -459,8 +460,15 @@ Partial Class ctlReactionModel
             If sender Is cmbRxnClass Then
                 IKinProcUtil.SaveClassEdit(aRxnCfg, KinProc, value)
                 UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
+                ' A reaction made custom gets its custom part and section, as one loaded as custom does.
+                If aRxnCfg.Class = "Custom" Then
+                    InitialiseCustomReactions()
+                    InitialisegrdDefineVariables()
+                    InitialiseDefineEquations()
+                End If
             ElseIf sender Is CmbPhase Then
                 aRxnCfg.Phase = value
+                ControlContext.RxnParam(aRxnCfg.Name).Phase.value = value
                 UpdateACMRxnPhase()
             ElseIf sender Is CmbCBasis Then
                 aRxnCfg.CBasis.Name = value
