@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 13: the Experiments and Fitting Cases child pages in run mode Fitting: doses, the
+' The Experiments and Fitting Cases child pages in run mode Fitting: doses, the
 ' measurements grid and its buttons, and a fitting case's parameters, experiments and results.
 Public Class ExperimentFittingTests
 
@@ -18,13 +18,18 @@ Public Class ExperimentFittingTests
 
     ''' <summary>An experiment E1 with a temperature measurement "t" of 20 and 30 C at 1 and 2 hr.</summary>
     Private Shared Sub Measured(ByVal h As Object, ByVal b As Object)
+        Measured(b, 2)
+    End Sub
+
+    ''' <summary>An experiment E1 with a temperature measurement "t" of 20, 30, ... C at 1, 2, ... hr.</summary>
+    Private Shared Sub Measured(ByVal b As Object, ByVal n As Integer)
         SetValue(b, "ABSRunMode", "Fitting")
         SetValue(b, "ExperimentsSet", {"E1"})
         SetValue(b, E1 & "MeasurementSet", {"t"})
         SetValue(b, E1 & "Measurements(""t"").Measurement", "Temperature")
-        SetValue(b, E1 & "Npts", 2)
-        SetValue(b, E1 & "Measurements(""t"").Npts", 2)
-        For i As Integer = 1 To 2
+        SetValue(b, E1 & "Npts", n)
+        SetValue(b, E1 & "Measurements(""t"").Npts", n)
+        For i As Integer = 1 To n
             SetValue(b, E1 & "Times(" & i & ")", i)
             SetValue(b, E1 & "Measurements(""t"").Times(" & i & ")", i)
             SetValue(b, E1 & "Measurements(""t"").TemperatureValues(" & i & ")", 10 + 10 * i)
@@ -159,6 +164,40 @@ Public Class ExperimentFittingTests
             EditCell(s, g, g.RowCount - 1, "Time", "1")
             Assert.Contains("Time value should be unique", s.Messages)
             Assert.Equal(2, CInt(Value(s, E1 & "Npts")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecondMeasurementColumnFromTheNewMeasurementHeader()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "ABSRunMode", "Fitting")
+                                   SetValue(b, "ExperimentsSet", {"E1"})
+                               End Sub)
+            Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
+            Dim g As DataGridView = p.grdMeasurements
+            PickCell(s, g, 0, "New measurement", "Temperature")
+            PickCell(s, g, 0, "New measurement", "Pressure")
+            Assert.Equal("[p, t]", Value(s, E1 & "MeasurementSet").ToString())
+            Assert.Equal("Pressure", CStr(Value(s, E1 & "Measurements(""p"").Measurement")))
+            Assert.Equal("New measurement", CStr(g.Rows(0).Cells("New measurement").Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TwoMeasuredValuesCopiedAndPastedOverTwoOthers()
+        Using s As New Session(Sub(h, b) Measured(b, 4))
+            Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
+            Dim g As DataGridView = p.grdMeasurements
+            Dim col As Integer = MeasColumn(g, "Temperature")
+            g.CurrentCell = g.Rows(6).Cells(col)
+            g.Rows(7).Cells(col).Selected = True
+            p.CopyToolStripMenuItem.PerformClick()
+            g.CurrentCell = g.Rows(8).Cells(col)
+            p.PasteToolStripMenuItem.PerformClick()
+            s.Pump()
+            Assert.Equal(4, CInt(Value(s, E1 & "Npts")))
+            Assert.Equal({20.0, 30.0, 20.0, 30.0}, Enumerable.Range(1, 4).Select(Function(i) CDbl(Value(s, E1 & "Measurements(""t"").TemperatureValues(" & i & ")"))).ToArray())
+            Assert.Equal("", String.Join(vbLf, s.Messages))
         End Using
     End Sub
 
@@ -314,6 +353,20 @@ Public Class ExperimentFittingTests
             Dim chart = Controls(p).OfType(Of Infragistics.Win.UltraWinChart.UltraChart)().Single()
             Assert.Equal(2, chart.Series.Count)
             Assert.Equal(cmp.RowCount - 1, CType(chart.Series(1).Data.DataSource, DataTable).Rows.Cast(Of DataRow)().Count(Function(r) IsNumeric(r(chart.Series(1).Data.ValueYColumn))))
+            ' The chart draws the measured points (the chart's colour model) and the predicted line (blue).
+            CType(p.tpgPredictedVsMeasured.Parent, TabControl).SelectedTab = p.tpgPredictedVsMeasured
+            s.Pump()
+            Using bmp As New Bitmap(chart.Width, chart.Height)
+                chart.DrawToBitmap(bmp, New Rectangle(0, 0, chart.Width, chart.Height))
+                Dim colours As New HashSet(Of Integer)
+                For x As Integer = 0 To bmp.Width - 1
+                    For y As Integer = 0 To bmp.Height - 1
+                        colours.Add(bmp.GetPixel(x, y).ToArgb())
+                    Next
+                Next
+                Assert.Contains(Color.DarkRed.ToArgb(), colours)
+                Assert.Contains(Color.Blue.ToArgb(), colours)
+            End Using
         End Using
     End Sub
 

@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 13: a reaction model page's kinetics (class, phase, bases, units and the kinetic
+' A reaction model page's kinetics (class, phase, bases, units and the kinetic
 ' parameters of a reaction) and its custom reactions (variables, rate expression and validity).
 Public Class ReactionModelTests
 
@@ -48,6 +48,18 @@ Public Class ReactionModelTests
         s.Pump()
     End Sub
 
+    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
+    Private Shared Sub PickCell(ByVal s As Session, ByVal dgv As DataGridView, ByVal row As Integer, ByVal key As Object, ByVal text As String)
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(row).Cells(key)
+        dgv.BeginEdit(True)
+        s.Pump()
+        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
+        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
+        s.Pump()
+    End Sub
+
     <Fact>
     Public Sub KineticsClassPhaseUnitsAndParameterFollowTheReaction()
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
@@ -60,6 +72,7 @@ Public Class ReactionModelTests
             Assert.Equal("LHHW", CStr(r.RxnClass.Value))
             Pick(s, p.CmbPhase, "Vapor")
             Assert.Equal("[Vapor]", RM1(s).ActivePhase.Value.ToString())
+            Assert.Equal("Vapor", CStr(r.Phase.Value))
             Pick(s, p.CmbCBasis, "Molarity")
             Assert.Equal("Molarity", CStr(r.CBasis.Value))
             Pick(s, p.CmbRBasis, "Cat-Wt")
@@ -76,6 +89,8 @@ Public Class ReactionModelTests
             p.btnKineticSummary.PerformClick()
             s.Pump()
             Assert.Equal("LHHW", CStr(p.grdKineticSummary.Rows(0).Cells("Reaction class").Value))
+            PickCell(s, p.grdKineticSummary, 0, "Reaction phase", "Liquid")
+            Assert.Equal("Liquid", CStr(r.Phase.Value))
             EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
             Assert.Equal(2.5, CDbl(r.Pre_Exp.Value), 6)
             Assert.Empty(s.Messages)
@@ -94,10 +109,9 @@ Public Class ReactionModelTests
             s.Pump()
             Pick(s, p.cmbRxnClass, "Custom")
             Assert.Equal("Custom", CStr(RM1(s).RxnParam("R1").RxnClass.Value))
-            ' The custom part shows once the page reloads the reaction as custom.
-            p.TabReactionModel.SelectedTab = p.tpgConfiguration
-            s.Pump()
-            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            ' The custom part is there at once: the page validates it when the user clicks elsewhere.
+            p.cmbRxnClass.Focus()
+            s.Control.tvwNodeTree.Focus()
             s.Pump()
             Assert.Empty(s.Messages)
             Assert.False(CBool(RM1(s).ReactionsValid.Value))
