@@ -60,6 +60,15 @@ Friend Class Utilities
   End Property
 
 
+  ''' <summary>
+  ''' True under Mono. The lines that meet Mono's WinForms differences run only when this is set, so
+  ''' Windows behaves as before: Mono's DataGrid empties the current table style when bound to a list
+  ''' with no style of its own, as the "Dummy" rebinds are, so those grids get a "Dummy" style; it
+  ''' refuses CurrentCell until its handle exists (Windows' needs only a layout); and Mono disables
+  ''' the other forms while a modal dialog is up, which the info icons leave alone.
+  ''' </summary>
+  Public Shared ReadOnly Property IsMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
   Public Shared Property IsStandAlone() As Boolean
     Get
       Return mIsStandAlone

@@ -297,8 +297,7 @@ Public Class ctlABSForm
     Public Sub EnableLabelInfo(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim lb As Label = CType(sender, Label)
         Dim item As InfoItem
-        ' Mono (not Windows) disables the form while a modal dialog is up: that change is left alone.
-        If lb.FindForm() IsNot Nothing AndAlso Not lb.FindForm().Enabled Then Exit Sub
+        If Utilities.IsMono AndAlso lb.FindForm() IsNot Nothing AndAlso Not lb.FindForm().Enabled Then Exit Sub
         ' Info must hold an InfoItem keyed by the control's Name, because a disabled control reads
         ' Pos and Info from it.
         If lb.Enabled Then
@@ -313,8 +312,7 @@ Public Class ctlABSForm
     Public Sub EnableTextBoxInfo(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim tb As TextBox = CType(sender, TextBox)
         Dim item As InfoItem
-        ' Mono (not Windows) disables the form while a modal dialog is up: that change is left alone.
-        If tb.FindForm() IsNot Nothing AndAlso Not tb.FindForm().Enabled Then Exit Sub
+        If Utilities.IsMono AndAlso tb.FindForm() IsNot Nothing AndAlso Not tb.FindForm().Enabled Then Exit Sub
         If tb.Enabled Then
             infoProvider.SetError(tb, "")
         Else

@@ -232,7 +232,7 @@ Public Class ctlBatchSep
                     CompleteControlContext()
                     tvwNodeTree.EndUpdate()
                     ' Windows' tree view selects its first node when it takes the focus; Mono's does not, and the component timer reads the selection.
-                    If tvwNodeTree.SelectedNode Is Nothing Then tvwNodeTree.SelectedNode = tvwNodeTree.Nodes(0)
+                    If Utilities.IsMono AndAlso tvwNodeTree.SelectedNode Is Nothing Then tvwNodeTree.SelectedNode = tvwNodeTree.Nodes(0)
                     Me.Cursor = Cursors.Default
                 End If
             Catch ex As BatchSepApplicationException
@@ -1336,7 +1336,6 @@ Public Class ctlBatchSep
     End Sub
 
     Private Sub CalculateScale()
-        Dim hdc As Integer
         Dim ppix, ppiy As Integer
 
         Using g As Graphics = Me.CreateGraphics()

@@ -53,8 +53,8 @@ Partial Friend Class ctlExperiment
 
                 If strColName = "measurement" Then
                     strColNameFull = "Measurement"
-                    ' c2 steps back only when a column is removed before it; stepping back
-                    ' otherwise would examine this column again without end.
+                    ' c2 steps back only when an earlier "Measurement" column is removed, because the
+                    ' columns after it then move one place left.
                     If dtTemp.Columns.Contains(strColNameFull) Then c2 = c2 - 1
                     RemoveFromTempDataTable(dtTemp, strColNameFull, c2)
                 End If

@@ -269,8 +269,7 @@ Partial Friend Class ctlNodeManager
 		'   SAME RESULT AS THE 'SetDataSource' call
 
 		grdNodes.TableStyles.Add(nodeStyle)
-		' Mono's DataGrid empties the current table style when bound to a list with no style of its own, as the "Dummy" rebinds are.
-		If Type.GetType("Mono.Runtime") IsNot Nothing Then grdNodes.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
+		If Utilities.IsMono Then grdNodes.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
 
 	End Sub
 	Friend Sub PopulateNodeTable()
@@ -293,8 +292,7 @@ Partial Friend Class ctlNodeManager
 			Else
 				' contains automatically adds a row - all rows are bound
 				' so this is the trick to use
-				' Mono's DataGrid refuses CurrentCell until its handle exists (Windows' needs only a layout).
-				If grdNodes.IsHandleCreated OrElse Type.GetType("Mono.Runtime") Is Nothing Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
+				If grdNodes.IsHandleCreated OrElse Not Utilities.IsMono Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
 				theRow = NodeTable.NewRow()
 				theRow.Item("Name") = theName
 				NodeTable.Rows.Add(theRow)
@@ -1391,8 +1389,7 @@ Partial Friend Class ctlNodeManager
 			' RowChanged and ColumnChanging return early while isInitialising is set. Adding the
 			' row here therefore doesn't run CreateNewNode, which would append the name to the
 			' model set a second time.
-			' Mono's DataGrid refuses CurrentCell until its handle exists (Windows' needs only a layout).
-			If grdNodes.IsHandleCreated OrElse Type.GetType("Mono.Runtime") Is Nothing Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
+			If grdNodes.IsHandleCreated OrElse Not Utilities.IsMono Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
 			theRow = NodeTable.NewRow()
 			theRow.Item("Name") = theName
 			NodeTable.Rows.Add(theRow)

@@ -17,7 +17,7 @@ Friend Class ctlOpStepManager
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         ' Mono's TabControl orders its pages by the designer's SetChildIndex calls; Windows keeps the order they were added in.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then tabNodeManager.TabPages.Remove(tpgMultipleBatches) : tabNodeManager.TabPages.Add(tpgMultipleBatches)
+        If Utilities.IsMono Then tabNodeManager.TabPages.Remove(tpgMultipleBatches) : tabNodeManager.TabPages.Add(tpgMultipleBatches)
 
         'Add any initialization after the InitializeComponent() call
         mNodeName = name
@@ -273,8 +273,7 @@ Friend Class ctlOpStepManager
         tStyle.MappingName = NodeName
 
         grdNodes.TableStyles.Add(tStyle)
-        ' Mono's DataGrid empties the current table style when bound to a list with no style of its own, as the "Dummy" rebinds are.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then grdNodes.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
+        If Utilities.IsMono Then grdNodes.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
 
     End Sub
 
@@ -896,8 +895,7 @@ Friend Class ctlOpStepManager
                 ' Raised for each row so the handlers in this file that check the flag do not
                 ' write back while the row is being filled.
                 isInitialising = True
-                ' Mono's DataGrid refuses CurrentCell until its handle exists (Windows' needs only a layout).
-                If grdNodes.IsHandleCreated OrElse Type.GetType("Mono.Runtime") Is Nothing Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
+                If grdNodes.IsHandleCreated OrElse Not Utilities.IsMono Then grdNodes.CurrentRowIndex = NodeTable.Rows.Count
                 theRow = NodeTable.NewRow
                 theRow.Item("Name") = name
 

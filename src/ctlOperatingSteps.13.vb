@@ -289,7 +289,7 @@ Partial Class ctlOperatingSteps
         theCombo.Items.Remove("")
         ' Mono raises the change event while the blank is still listed, and the Depends handler
         ' selects it again, leaving an index past the emptied list: no selection, as on Windows.
-        theCombo.SelectedIndex = -1
+        If Utilities.IsMono Then theCombo.SelectedIndex = -1
     End Sub
 #End Region
 

@@ -112,8 +112,7 @@ Partial Friend Class ctlOperatingSteps
 
 
         grdParms.TableStyles.Add(Style)
-        ' Mono's DataGrid empties the current table style when bound to a list with no style of its own, as the "Dummy" rebinds are.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then grdParms.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
+        If Utilities.IsMono Then grdParms.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
 
     End Sub
 

@@ -77,7 +77,7 @@ Partial Friend Class ctlReactionModel
 		InitializeComponent()
 		' Mono lays a bottom-anchored child of an AutoScroll page out against the page's scrolled extent,
 		' so the custom panel grows on every layout until it can no longer be painted.
-		If Type.GetType("Mono.Runtime") IsNot Nothing Then pnlCustom.Anchor = pnlCustom.Anchor And Not AnchorStyles.Bottom
+		If Utilities.IsMono Then pnlCustom.Anchor = pnlCustom.Anchor And Not AnchorStyles.Bottom
 		Index = nodeName
 		isInitialising = False
 	End Sub

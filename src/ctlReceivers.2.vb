@@ -10,7 +10,8 @@ Partial Class ctlReceivers
     ''' <summary>
     ''' Each configuration keeps its own side-draw table. "Pot" uses mPotSideDraws and any other
     ''' value uses mSideDraws, so changing the configuration swaps tables without discarding either
-    ''' one.
+    ''' one. Rows.Find and Rows.Contains only work when the table has a primary key, so the Name
+    ''' column must stay its key. Removing that key makes every lookup in PopulateSideDraws throw.
     ''' </summary>
     Private Property SideDraws() As DataTable
         Get

@@ -414,7 +414,6 @@ Partial Friend Class ctlReceivers
         ' removed before the new one is added.
         grdSideDraws.TableStyles.Clear()
         grdSideDraws.TableStyles.Add(Style)
-        ' Mono's DataGrid empties the current table style when bound to a list with no style of its own, as the "Dummy" rebinds are.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then grdSideDraws.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
+        If Utilities.IsMono Then grdSideDraws.TableStyles.Add(New DataGridTableStyle With {.MappingName = "Dummy"})
     End Sub
 End Class

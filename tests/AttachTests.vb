@@ -1,12 +1,12 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 11: attaching the control to a block, run mode, host events, component list, tree and help.
+' Attaching the control to a block, run mode, host events, component list, tree and help.
 ' The other host's branch of the attach (selected by the host's name literal) is not tested: the
 ' test would have to name that product.
 Public Class AttachTests
 
-    ' Job 1: standalone attach on the default block.
+    ' Standalone attach on the default block.
     <Fact>
     Public Sub StandaloneAttachBuildsTheTreeAndShowsConfiguration()
         Using s As New Session()
@@ -35,7 +35,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 1: the block's own choices: external streams, configuration, results present, data at time > 0.
+    ' The block's own choices: external streams, configuration, results present, data at time > 0.
     <Fact>
     Public Sub AttachFollowsTheBlocksSettingsAndLocksInputsWhenDataExists()
         Using s As New Session(Sub(h, blk)
@@ -58,7 +58,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 1: a block not in Normal InitMode is refused: the control disposes itself, attaches no sink, says nothing.
+    ' A block not in Normal InitMode is refused: the control disposes itself, attaches no sink, says nothing.
     <Fact>
     Public Sub AttachRefusesABlockNotInNormalInitMode()
         Using s As New Session(Sub(h, blk) CObj(blk).InitMode.Value = "Initialization")
@@ -68,7 +68,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 2: the run mode combo writes the block, the simulator mode follows and nodes are hidden.
+    ' The run mode combo writes the block, the simulator mode follows and nodes are hidden.
     <Fact>
     Public Sub RunModeComboSetsTheRunModeAndHidesNodes()
         Using s As New Session(Sub(h, blk)
@@ -139,7 +139,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 3: a user change in the host reaches the open page; ReInit moves the results icons; a
+    ' A user change in the host reaches the open page; ReInit moves the results icons; a
     ' units-set change reloads the open page; changes the handler must ignore are ignored.
     <Fact>
     Public Sub HostVariableChangesReachTheOpenPage()
@@ -178,7 +178,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 3: a step locks the inputs; rewind unlocks them and reloads the open page.
+    ' A step locks the inputs; rewind unlocks them and reloads the open page.
     <Fact>
     Public Sub RunLocksTheInputsAndRewindUnlocksThem()
         Using s As New Session()
@@ -201,7 +201,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 3: results follow each step when the Advanced page asks for it, otherwise only at the pause.
+    ' Results follow each step when the Advanced page asks for it, otherwise only at the pause.
     <Fact>
     Public Sub StepCompleteUpdatesResultsOnlyWhenAsked()
         Using s As New Session()
@@ -230,7 +230,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 3: the block's user events: initialisation locks and unlocks, batch ends refresh results,
+    ' The block's user events: initialisation locks and unlocks, batch ends refresh results,
     ' a restart at time zero rewinds; an unknown event changes nothing.
     <Fact>
     Public Sub UserEventsLockRefreshAndRewind()
@@ -269,7 +269,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 4: the timer sees the component list change and re-initialises Species and the open page;
+    ' The timer sees the component list change and re-initialises Species and the open page;
     ' an empty list is left alone; a property method change re-initialises Species only.
     <Fact>
     Public Sub ComponentListChangeReinitialisesSpeciesAndTheOpenPage()
@@ -297,7 +297,7 @@ Public Class AttachTests
         End Using
     End Sub
 
-    ' Job 5: selecting a node shows and reloads its page; a field's description shows in the help
+    ' Selecting a node shows and reloads its page; a field's description shows in the help
     ' box; F1 asks the host for the page's help topic.
     <Fact>
     Public Sub TreeSelectionShowsThePageAndHelp()

@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 13: the Experiments and Fitting Cases child pages in run mode Fitting: doses, the
+' The Experiments and Fitting Cases child pages in run mode Fitting: doses, the
 ' measurements grid and its buttons, and a fitting case's parameters, experiments and results.
 Public Class ExperimentFittingTests
 

@@ -1,6 +1,6 @@
 Imports BatchSep
 
-' Issue 12: the input pages Species, Configuration, Pot Geometry, OverHead and Heat Transfer with
+' The input pages Species, Configuration, Pot Geometry, OverHead and Heat Transfer with
 ' its device pages. Each test loads a value set in the block, makes user edits that must reach the
 ' block and the tree, and one harmless mistake the page checks.
 Public Class InputPageTests
@@ -78,7 +78,7 @@ Public Class InputPageTests
         Return CType(items, IEnumerable).Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
     End Function
 
-    ' Species job 1: the property option radios write Prop.PropOption and show the matching panel;
+    ' Species: the property option radios write Prop.PropOption and show the matching panel;
     ' Simple under a column configuration is refused after the warning.
     <Fact>
     Public Sub SpeciesPropertyOptionSwitchesPanelsAndRefusesSimpleForAColumn()
@@ -107,7 +107,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Species job 4: Rigorous follows Default, a Simple list edited earlier is kept, the OPSET shows;
+    ' Species: Rigorous follows Default, a Simple list edited earlier is kept, the OPSET shows;
     ' a single component makes the page invalid.
     <Fact>
     Public Sub SpeciesKeepsTheComponentListsInStep()
@@ -128,7 +128,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Species job 5: the simple properties grid reads and writes the block's component data.
+    ' Species: the simple properties grid reads and writes the block's component data.
     <Fact>
     Public Sub SpeciesSimplePropertiesGridReadsAndWritesTheBlock()
         Using s As New Session(Sub(h, blk)
@@ -150,7 +150,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Species job 5 (precipitation): a solid component needs its solubility row; the row the user
+    ' Species (precipitation): a solid component needs its solubility row; the row the user
     ' adds reaches the precipitating set and the solid's name.
     <Fact>
     Public Sub SpeciesPrecipitationGridNeedsARowForEachSolid()
@@ -176,7 +176,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Species job 6: copy with headers puts the rigorous component grid on the clipboard.
+    ' Species: copy with headers puts the rigorous component grid on the clipboard.
     <Fact>
     Public Sub SpeciesCopiesTheComponentGrid()
         Using s As New Session()
@@ -195,7 +195,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration job 1: the radios switch the block's configuration and re-arm the guard.
+    ' Configuration: the radios switch the block's configuration and re-arm the guard.
     <Fact>
     Public Sub ConfigurationSwitchWritesTheBlock()
         Using s As New Session(Sub(h, blk)
@@ -218,7 +218,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration jobs 2 and 6: reactions present, the column reaction model, location and
+    ' Configuration: reactions present, the column reaction model, location and
     ' solid catalyst; unticking clears the model.
     <Fact>
     Public Sub ConfigurationReactionsNeedAModelAndNoCatalystInAllStages()
@@ -259,7 +259,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration job 3: simulate an experiment (which must be named) or run the operating steps.
+    ' Configuration: simulate an experiment (which must be named) or run the operating steps.
     <Fact>
     Public Sub ConfigurationSimulateExperimentNeedsAnExperiment()
         Using s As New Session(Sub(h, blk)
@@ -286,7 +286,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration job 4: stages, model detail and the thermal spec; a field left empty keeps the block.
+    ' Configuration: stages, model detail and the thermal spec; a field left empty keeps the block.
     <Fact>
     Public Sub ConfigurationStagesModelDetailAndThermalSpec()
         Using s As New Session(Sub(h, blk)
@@ -328,7 +328,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Configuration job 5: valid phases (free water is offered with an overhead, not for a pot
+    ' Configuration: valid phases (free water is offered with an overhead, not for a pot
     ' alone), key components, then mass transfer and venting of a shortcut pot.
     <Fact>
     Public Sub ConfigurationPhasesTabKeyComponentsMassTransferAndVenting()
@@ -376,7 +376,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Pot Geometry jobs 1-3: orientation, heads, the spec's third dimension computed into the
+    ' Pot Geometry: orientation, heads, the spec's third dimension computed into the
     ' block, vessel ID; a volume too small for the heads is refused.
     <Fact>
     Public Sub PotGeometryComputesTheThirdDimension()
@@ -431,7 +431,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Pot Geometry jobs 4 and 5: a vessel exported to a library file is imported back; an export
+    ' Pot Geometry: a vessel exported to a library file is imported back; an export
     ' without a vessel ID is refused.
     <Fact>
     Public Sub PotGeometryExportsAndImportsAVessel()
@@ -494,7 +494,7 @@ Public Class InputPageTests
         End Try
     End Sub
 
-    ' OverHead jobs 1 and 2: condenser type and partial spec against an empty initial charge, and
+    ' OverHead: condenser type and partial spec against an empty initial charge, and
     ' the second condenser tab that follows the type.
     <Fact>
     Public Sub OverheadCondenserSpecsAndSecondCondenser()
@@ -533,7 +533,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' OverHead jobs 3-5: reflux spec with its value fields, the reflux drum and the level controllers.
+    ' OverHead: reflux spec with its value fields, the reflux drum and the level controllers.
     <Fact>
     Public Sub OverheadRefluxSpecDrumAndLevelControllers()
         Using s As New Session(Sub(h, blk)
@@ -574,7 +574,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Heat Transfer job 1 and geometry: ticking a device adds its page, unticking removes it and
+    ' Heat Transfer: ticking a device adds its page, unticking removes it and
     ' makes its validity flag True; jacket heights are checked against each other.
     <Fact>
     Public Sub HeatTransferDevicesAddAndRemoveTheirPages()
@@ -615,7 +615,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Heat Transfer jobs 4-6: heat loss and heat capacity of the pot, and the column's side duties grid.
+    ' Heat Transfer: heat loss and heat capacity of the pot, and the column's side duties grid.
     <Fact>
     Public Sub HeatTransferHeatLossHeatCapacityAndSideDuties()
         Using s As New Session(Sub(h, blk) CObj(blk).TAmb.Value = 20.0)
@@ -650,7 +650,7 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Heat Transfer job 7: the process-side film coefficient, fixed or by correlation.
+    ' Heat Transfer: the process-side film coefficient, fixed or by correlation.
     <Fact>
     Public Sub HeatTransferFilmCoefficientFixedOrCalculated()
         Using s As New Session(Sub(h, blk) CObj(blk).Pot.HeatTransfer.FilmHTCOptPot.Value = "Sieder-Tate correlation")

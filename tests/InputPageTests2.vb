@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 12: the input pages Pressure/Holdups, Efficiencies, Receivers, Initial Conditions, External
+' The input pages Pressure/Holdups, Efficiencies, Receivers, Initial Conditions, External
 ' Charge Streams, Final Conditions, Advanced and Solver options. Each test loads values set in the
 ' block, makes user edits that must reach the block and the tree, and one harmless mistake the page
 ' checks. The embedded-only "Solver Options" page is not tested: it is shown only under the other

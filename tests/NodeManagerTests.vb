@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 13: the node managers (Controllers, Internals, Material Addition, Operating Steps, Reaction
+' The node managers (Controllers, Internals, Material Addition, Operating Steps, Reaction
 ' Models, Experiments, Fitting Cases) and their child pages, through the tree and the pages' buttons.
 Public Class NodeManagerTests
 

@@ -1,7 +1,7 @@
 Imports AspenCustomModelerLibrary
 Imports BatchSep
 
-' Issue 13: a reaction model page's kinetics (class, phase, bases, units and the kinetic
+' A reaction model page's kinetics (class, phase, bases, units and the kinetic
 ' parameters of a reaction) and its custom reactions (variables, rate expression and validity).
 Public Class ReactionModelTests
 

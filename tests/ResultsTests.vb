@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports BatchSep
 
-' Issue 14: results pages, per-row units and basis, copying a results grid, plots and reporting.
+' Results pages, per-row units and basis, copying a results grid, plots and reporting.
 ' Values are put into the block's result variables in base units, as a run leaves them, then the
 ' host's results event is raised; the pages' own code reads and converts them.
 Public Class ResultsTests

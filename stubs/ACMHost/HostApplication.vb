@@ -138,8 +138,8 @@ Namespace AspenCustomModelerLibrary
     Public Class SimulationOptions
         Public Property Integrator As String = "ImplicitEuler"
         Public Property EstimationSolver As String = "2"
-        Public Property EstimationPrintlevel As String = "2"
-        Public ReadOnly OpenNLPEstSolverParameters As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase) From {{"PrintLevel", "2"}}
+        Public Property EstimationPrintlevel As String = "Medium"
+        Public ReadOnly OpenNLPEstSolverParameters As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase) From {{"PrintLevel", "Errors Only"}}
     End Class
 
     Public Class OutputLogger
@@ -268,12 +268,6 @@ Namespace AspenCustomModelerLibrary
             Next
             If depth <> 0 OrElse quotes Mod 2 <> 0 Then Throw New HostException("Type " & typeName & " failed to compile")
         End Sub
-
-        Public Function TypeText(ByVal typeName As String) As String
-            Dim text As String = Nothing
-            mTypes.TryGetValue(typeName, text)
-            Return text
-        End Function
 
         ''' <summary>Rewinds to time zero: stops a run and tells the sinks (OnRewindorCopyValues).</summary>
         Public Sub Reset()

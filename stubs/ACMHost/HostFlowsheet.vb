@@ -1,6 +1,7 @@
 ' Stand-in for the host's flowsheet: its blocks, the reaction-model structures, physical
 ' properties (components, component lists and their OPSET option), forms, tasks and library
-' scripts. Library scripts, forms and plots can't be had: those calls are recorded and return.
+' scripts. Library scripts, forms, plots and the properties file editor and import can't be had:
+' those calls are recorded and return.
 Imports System.Collections.Generic
 
 Namespace AspenCustomModelerLibrary
@@ -9,13 +10,13 @@ Namespace AspenCustomModelerLibrary
         Private ReadOnly mApp As AspenCustomModeler
         Private ReadOnly mBlocks As New List(Of ModelObject)
         Private ReadOnly mContainers As New HostSet
-        Private ReadOnly mProperties As New PhysicalProperties
-        Private mIncrementalUpdate As Boolean = True
+        Private ReadOnly mProperties As PhysicalProperties
         Friend ReadOnly FormNames As New HostSet
         Public ReadOnly TaskList As New HostSet
 
         Friend Sub New(ByVal app As AspenCustomModeler)
             mApp = app
+            mProperties = New PhysicalProperties(app)
             mContainers.AddValues(New StructureContainer(app, "Reactions"))
         End Sub
 
@@ -43,22 +44,6 @@ Namespace AspenCustomModelerLibrary
             If mBlocks.RemoveAll(Function(b) String.Equals(b.Name, CStr(name), StringComparison.OrdinalIgnoreCase)) > 0 Then
                 mApp.Notify(Sub(s) s.OnDeletedBlock(CStr(name)))
             End If
-        End Sub
-
-        ''' <summary>
-        ''' Connects the stream <paramref name="streamName"/> to a block's port (e.g. "B1.In_Charge"):
-        ''' the port's Connection collection and its ConnectionSet list the stream, and the event
-        ''' sinks hear OnStreamConnected.
-        ''' </summary>
-        Public Sub ConnectStream(ByVal port As Object, ByVal streamName As Object)
-            Dim p As ModelObject = CType(Resolve(port), ModelObject)
-            Dim name As String = CStr(streamName)
-            CType(p.Member("Connection", New Object() {}), HostSet).AddValues(name)
-            Dim names As Variable = CType(p.Member("ConnectionSet", New Object() {}), Variable)
-            Dim s As HostSet = CType(names.Value(), HostSet)
-            s.AddValues(name)
-            names.Value() = s
-            mApp.Notify(Sub(sink) sink.OnStreamConnected(name))
         End Sub
 
         ''' <summary>A full path: a block name or "Reactions" first, then the path inside it.</summary>
@@ -129,18 +114,11 @@ Namespace AspenCustomModelerLibrary
             TaskList.RemoveValues(CStr(name))
         End Sub
 
-        Public ReadOnly Property IncrementalUpdate As Boolean
-            Get
-                Return mIncrementalUpdate
-            End Get
-        End Property
-
+        ''' + "'''" + ''' <summary>The stand-in applies every write at once, so holding incremental updates back changes nothing.</summary>
         Public Sub DisableIncrementalUpdate()
-            mIncrementalUpdate = False
         End Sub
 
         Public Sub EnableIncrementalUpdate()
-            mIncrementalUpdate = True
         End Sub
     End Class
 
@@ -194,10 +172,10 @@ Namespace AspenCustomModelerLibrary
     Public Class PhysicalProperties
         Private ReadOnly mComponents As New HostSet
         Private ReadOnly mLists As New Dictionary(Of String, ComponentListObject)(StringComparer.OrdinalIgnoreCase)
-        Public ReadOnly ImportedFiles As New List(Of String)
-        Public Property EmbeddedFileEdits As Integer
+        Private ReadOnly mApp As AspenCustomModeler
 
-        Friend Sub New()
+        Friend Sub New(ByVal app As AspenCustomModeler)
+            mApp = app
             AddComponentList("Default")
         End Sub
 
@@ -237,12 +215,13 @@ Namespace AspenCustomModelerLibrary
             Return l
         End Function
 
+        ''' <summary>The host's properties editor and file import can't be had: the calls are recorded and return.</summary>
         Public Sub EditEmbeddedPropertiesFile()
-            EmbeddedFileEdits += 1
+            mApp.Record("EditEmbeddedPropertiesFile")
         End Sub
 
         Public Sub ImportPropertiesFile(ByVal path As Object)
-            ImportedFiles.Add(CStr(path))
+            mApp.Record("ImportPropertiesFile", path)
         End Sub
     End Class
 

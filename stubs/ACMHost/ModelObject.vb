@@ -188,6 +188,43 @@ Namespace AspenCustomModelerLibrary
             Next
         End Sub
 
+        ''' <summary>
+        ''' The sets the block's model keeps from others (Nothing for any other name): AllChargeStreams
+        ''' holds ChargeStreams and, with UseExternalStreams, ExternalChargeStreams; DefaultControllers the
+        ''' drum level controllers (DrumLevel, or DrumLevel1 and DrumLevel2 with two liquids) while a reflux
+        ''' drum is required and pressures are calculated; Controllers holds UserControllers and DefaultControllers.
+        ''' </summary>
+        Friend Function DerivedSet(ByVal name As String) As HostSet
+            Dim s As HostSet
+            Select Case name.ToLowerInvariant()
+                Case "allchargestreams"
+                    s = CType(Member("ChargeStreams", New Object() {}), Variable).Value()
+                    If CBool(Member("UseExternalStreams", New Object() {}).Value()) Then
+                        For Each e As Object In CType(Member("ExternalChargeStreams", New Object() {}), Variable).Value()
+                            s.AddValues(e)
+                        Next
+                    End If
+                Case "defaultcontrollers"
+                    s = New HostSet
+                    If CStr(Member("RefluxDrum", New Object() {}).Value()) = "Yes" AndAlso CStr(Member("PressureHoldups", New Object() {}).Value()) = "Calculated" Then
+                        If CStr(Member("ValidPhases", New Object() {}).Value()) = "Vapor-Liquid" Then
+                            s.AddValues("DrumLevel")
+                        Else
+                            s.AddValues("DrumLevel1")
+                            s.AddValues("DrumLevel2")
+                        End If
+                    End If
+                Case "controllers"
+                    s = CType(Member("UserControllers", New Object() {}), Variable).Value()
+                    For Each e As Object In DerivedSet("DefaultControllers")
+                        s.AddValues(e)
+                    Next
+                Case Else
+                    Return Nothing
+            End Select
+            Return s
+        End Function
+
         ''' <summary>The host moved simulated time: a block with CurrentTime shows it.</summary>
         Friend Sub SetTime(ByVal time As Double)
             If mTemplate.Child("CurrentTime", 0) IsNot Nothing Then SetMember("CurrentTime", New Object() {}, time)

@@ -65,8 +65,9 @@ Namespace AspenCustomModelerLibrary
         ''' </summary>
         Public Property Value(Optional ByVal unit As Object = Nothing) As Object
             Get
-                If IsSet AndAlso HostSet.IsNumericKey(unit) Then Return CType(mValue, HostSet)(unit)
-                If IsSet Then Return New HostSet(CType(mValue, IEnumerable))
+                Dim held As Object = If(Derived(), mValue)
+                If IsSet AndAlso HostSet.IsNumericKey(unit) Then Return CType(held, HostSet)(unit)
+                If IsSet Then Return New HostSet(CType(held, IEnumerable))
                 If Decl.Type = "real" Then Return UnitTable.FromBase(CDbl(mValue), Decl.BaseUnit, UnitName(unit))
                 Return mValue
             End Get
@@ -77,6 +78,14 @@ Namespace AspenCustomModelerLibrary
                 mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Value"))
             End Set
         End Property
+
+        ''' <summary>A set of the block that its model keeps from other sets (ModelObject.DerivedSet), or Nothing.</summary>
+        Private Function Derived() As HostSet
+            Dim dot As Integer = mPath.IndexOf("."c)
+            If Not IsSet OrElse dot < 0 OrElse Decl.Path.Contains(".") Then Return Nothing
+            Dim block As ModelObject = TryCast(mApp.Simulation.Flowsheet.Resolve(mPath.Substring(0, dot)), ModelObject)
+            Return If(block Is Nothing, Nothing, block.DerivedSet(Decl.Path))
+        End Function
 
         Private Function Coerce(ByVal v As Object, ByVal unit As String) As Object
             Select Case Decl.Type
@@ -226,13 +235,6 @@ Namespace AspenCustomModelerLibrary
             Set(ByVal v As String)
                 mSpec = v
             End Set
-        End Property
-
-        ''' <summary>No selection list is attached to a variable in the stand-in.</summary>
-        Public ReadOnly Property SelectList As Object
-            Get
-                Return Nothing
-            End Get
         End Property
 
         Public Function ConvertToBaseUOM(ByVal value As Object, ByVal unit As Object) As Double

@@ -128,8 +128,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public Property Fill As Color = Color.Empty
         Public Property FillStopColor As Color = Color.Empty
         Public Property FillGradientStyle As Infragistics.UltraChart.Shared.Styles.GradientStyle
-        Public Property Stroke As Color = Color.Empty
-        Public Property StrokeWidth As Integer = 1
     End Class
 
     Public Class GradientEffect
@@ -190,7 +188,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
 
     Public Class AxisMarginValue
         Public Property Value As Double
-        Public Property MarginType As Infragistics.UltraChart.Shared.Styles.MeasureType = Infragistics.UltraChart.Shared.Styles.MeasureType.Pixels
     End Class
 
     Public Class AxisMargin
@@ -205,7 +202,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public ReadOnly Property MinorGridLines As New GridlinesAppearance()
         Public ReadOnly Property Margin As New AxisMargin()
         Public Property LineThickness As Integer = 1
-        Public Property LineColor As Color = Color.Black
         Public Property TickmarkStyle As Infragistics.UltraChart.Shared.Styles.AxisTickStyle
         Public Property TickmarkInterval As Double
         Public Property Visible As Boolean = True
@@ -287,7 +283,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public Property DataSource As Object
         Public Property ValueXColumn As String
         Public Property ValueYColumn As String
-        Public Property LabelColumn As String
 
         ''' <summary>The numeric (x, y) pairs of the bound table; rows whose x or y is empty or not a number are left out.</summary>
         Friend Function Points() As List(Of PointF)

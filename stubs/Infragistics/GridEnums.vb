@@ -12,8 +12,6 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Enum UltraGridAction
         Copy = 1
         Paste
-        Cut
-        Undo
         DeleteRows
         CommitRow
         EnterEditMode
@@ -25,9 +23,6 @@ Namespace Infragistics.Win.UltraWinGrid
         NextCell
         NextCellByTab
         PrevCell
-        PrevCellByTab
-        FirstRowInGrid
-        LastRowInGrid
         ' src passes the raw value 44 right after adding a row; this stand-in takes it as a commit.
         UpdateRow = 44
     End Enum

@@ -62,12 +62,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class BeforeExitEditModeEventArgs
         Inherits System.ComponentModel.CancelEventArgs
-        Public Sub New(forceExit As Boolean, cancellingEditOperation As Boolean)
-            Me.ForceExit = forceExit
-            Me.CancellingEditOperation = cancellingEditOperation
-        End Sub
-        Public ReadOnly Property ForceExit As Boolean
-        Public ReadOnly Property CancellingEditOperation As Boolean
     End Class
 
     Public Class AfterSelectChangeEventArgs
@@ -115,28 +109,15 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Property Action As ErrorAction = ErrorAction.Stop
     End Class
 
-    Public Class DataErrorInfo
-        Public Sub New(cell As UltraGridCell, ex As Exception)
-            Me.Cell = cell
-            Me.Exception = ex
-        End Sub
-        Public ReadOnly Property Cell As UltraGridCell
-        Public ReadOnly Property Exception As Exception
-    End Class
-
     Public Class ErrorEventArgs
         Inherits System.ComponentModel.CancelEventArgs
 
-        Public Sub New(errorType As ErrorType, errorText As String, dataInfo As DataErrorInfo, multiInfo As MultiCellOperationErrorInfo)
+        Public Sub New(errorType As ErrorType, multiInfo As MultiCellOperationErrorInfo)
             Me.ErrorType = errorType
-            Me.ErrorText = errorText
-            Me.DataErrorInfo = dataInfo
             Me.MultiCellOperationErrorInfo = multiInfo
         End Sub
 
         Public ReadOnly Property ErrorType As ErrorType
-        Public Property ErrorText As String
-        Public ReadOnly Property DataErrorInfo As DataErrorInfo
         Public ReadOnly Property MultiCellOperationErrorInfo As MultiCellOperationErrorInfo
     End Class
 

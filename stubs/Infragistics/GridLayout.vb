@@ -670,12 +670,6 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Sub SetCustomizedString(name As String, value As String)
             mStrings(name) = value
         End Sub
-
-        Public Function GetCustomizedString(name As String) As String
-            Dim s As String = Nothing
-            mStrings.TryGetValue(name, s)
-            Return s
-        End Function
     End Class
 
 End Namespace

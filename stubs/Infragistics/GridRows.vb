@@ -33,12 +33,6 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
-        Public ReadOnly Property ListObject As Object
-            Get
-                Return mDataRow
-            End Get
-        End Property
-
         Public ReadOnly Property Cells As CellsCollection
             Get
                 Return mCells
@@ -73,12 +67,6 @@ Namespace Infragistics.Win.UltraWinGrid
         Public ReadOnly Property IsUnmodifiedTemplateAddRow As Boolean
             Get
                 Return mDataRow Is Nothing
-            End Get
-        End Property
-
-        Public ReadOnly Property IsDataRow As Boolean
-            Get
-                Return mDataRow IsNot Nothing
             End Get
         End Property
 
@@ -145,7 +133,6 @@ Namespace Infragistics.Win.UltraWinGrid
         Private mAppearance As Infragistics.Win.Appearance
         Private mStyle As ColumnStyle
         Private mValueList As ValueList
-        Friend PendingValue As Object
 
         Friend Sub New(row As UltraGridRow, column As UltraGridColumn)
             mRow = row
@@ -174,7 +161,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Property Value As Object
             Get
                 Dim dr = mRow.DataRow
-                If dr Is Nothing Then Return If(PendingValue, DBNull.Value)
+                If dr Is Nothing Then Return DBNull.Value
                 If dr.RowState = DataRowState.Deleted OrElse dr.RowState = DataRowState.Detached Then Return DBNull.Value
                 Return dr(mColumn.Key)
             End Get

@@ -38,7 +38,6 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Event BeforeEnterEditMode As CancelEventHandler
         Public Event AfterEnterEditMode As EventHandler
         Public Event BeforeExitEditMode As BeforeExitEditModeEventHandler
-        Public Event AfterExitEditMode As EventHandler
         Public Event BeforeCellListDropDown As CancelableCellEventHandler
         Public Event AfterCellListCloseUp As CellEventHandler
         Public Event BeforeColumnChooserDisplayed As BeforeColumnChooserDisplayedEventHandler
@@ -171,12 +170,8 @@ Namespace Infragistics.Win.UltraWinGrid
                     MoveCurrent(1, 0, False)
                 Case UltraGridAction.NextCell, UltraGridAction.NextCellByTab
                     MoveCurrent(0, 1, True)
-                Case UltraGridAction.PrevCell, UltraGridAction.PrevCellByTab
+                Case UltraGridAction.PrevCell
                     MoveCurrent(0, -1, True)
-                Case UltraGridAction.FirstRowInGrid
-                    If mRows.Count > 0 Then ActiveRow = mRows(0)
-                Case UltraGridAction.LastRowInGrid
-                    If mRows.Count > 0 Then ActiveRow = mRows(mRows.Count - 1)
             End Select
             RaiseEvent AfterPerformAction(Me, New AfterUltraGridPerformActionEventArgs(action))
             Return True
@@ -536,7 +531,7 @@ Namespace Infragistics.Win.UltraWinGrid
             Try
                 If Not SameValue(cell.Value, newValue) Then WriteCell(cell, newValue)
             Catch ex As Exception
-                Dim ee As New ErrorEventArgs(ErrorType.Data, ex.Message, New DataErrorInfo(cell, ex), Nothing)
+                Dim ee As New ErrorEventArgs(ErrorType.Data, Nothing)
                 RaiseEvent [Error](Me, ee)
                 If Not ee.Cancel Then MessageBox.Show(Me, "Unable to update the data value: " & ex.Message, "Data Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 InvalidateLater()
@@ -627,7 +622,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
             If mEditCell IsNot Nothing AndAlso IsCurrentCellInEditMode Then
-                Dim be As New BeforeExitEditModeEventArgs(False, False)
+                Dim be As New BeforeExitEditModeEventArgs()
                 RaiseEvent BeforeExitEditMode(Me, be)
                 If be.Cancel Then
                     e.Cancel = True
@@ -639,15 +634,12 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
             MyBase.OnCellEndEdit(e)
-            Dim wasEditing = mEditCell IsNot Nothing
             UnhookEditor()
             mEditCell = Nothing
-            If wasEditing Then RaiseEvent AfterExitEditMode(Me, EventArgs.Empty)
         End Sub
 
         Protected Overrides Sub OnDataError(displayErrorDialogIfNoHandler As Boolean, e As DataGridViewDataErrorEventArgs)
-            Dim cell = CellAt(e.RowIndex, e.ColumnIndex)
-            Dim ee As New ErrorEventArgs(ErrorType.Data, If(e.Exception?.Message, ""), New DataErrorInfo(cell, e.Exception), Nothing)
+            Dim ee As New ErrorEventArgs(ErrorType.Data, Nothing)
             RaiseEvent [Error](Me, ee)
             e.ThrowException = False
             e.Cancel = False
@@ -1006,7 +998,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     End If
                     If err IsNot Nothing Then
                         Dim info As New MultiCellOperationErrorInfo(MultiCellOperation.Paste, cell, err)
-                        Dim ee As New ErrorEventArgs(ErrorType.MultiCellOperation, err.Message, Nothing, info)
+                        Dim ee As New ErrorEventArgs(ErrorType.MultiCellOperation, info)
                         RaiseEvent [Error](Me, ee)
                         If info.Action = MultiCellOperationErrorInfo.ErrorAction.Stop Then
                             If Not ee.Cancel Then MessageBox.Show(Me, "Paste stopped: " & err.Message, "Paste", MessageBoxButtons.OK, MessageBoxIcon.Warning)

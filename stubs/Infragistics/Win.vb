@@ -41,13 +41,6 @@ Namespace Infragistics.Win
         Right
     End Enum
 
-    Public Enum VAlign
-        [Default] = 0
-        Top
-        Middle
-        Bottom
-    End Enum
-
     Public Enum TextTrimming
         [Default] = 0
         None
@@ -99,7 +92,6 @@ Namespace Infragistics.Win
         Public Property BorderColor As Color = Color.Empty
         Public Property Image As Object
         Public Property TextHAlign As HAlign
-        Public Property TextVAlign As VAlign
         Public Property TextTrimming As TextTrimming
 
         Public Property TextHAlignAsString As String
@@ -204,7 +196,6 @@ Namespace Infragistics.Win
 
         Public Property Key As String
         Public Property Tag As Object
-        Public Property SortStyle As Integer
 
         Public ReadOnly Property ValueListItems As ValueListItemsCollection
             Get

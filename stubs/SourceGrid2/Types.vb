@@ -108,22 +108,14 @@ Namespace SourceGrid2
 
     Public Structure SortStatus
         Private ReadOnly mMode As GridSortMode
-        Private ReadOnly mEnableSort As Boolean
 
         Public Sub New(ByVal p_Mode As GridSortMode, ByVal p_EnableSort As Boolean)
             mMode = p_Mode
-            mEnableSort = p_EnableSort
         End Sub
 
         Public ReadOnly Property Mode As GridSortMode
             Get
                 Return mMode
-            End Get
-        End Property
-
-        Public ReadOnly Property EnableSort As Boolean
-            Get
-                Return mEnableSort
             End Get
         End Property
     End Structure
