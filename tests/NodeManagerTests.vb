@@ -416,4 +416,61 @@ Public Class NodeManagerTests
         End Using
     End Sub
 
+    ' Sets the host keeps from others: a charge stream and a controller made in their managers can be
+    ' chosen in an operating step and the controller shows in Controller Results; a required reflux
+    ' drum with two liquids brings its level controllers.
+    <Fact>
+    Public Sub StreamAndControllerFromManagersReachStepsResultsAndDrumLevels()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "OpSteps", {"S1"})
+                                   SetValue(b, "OpStep(""S1"").Index", 1)
+                                   SetValue(b, "ValidPhases", "Vapor-Liquid-Liquid")
+                               End Sub)
+            Dim c = CType(s.Open("Controllers"), ctlNodeManager)
+            NameDialog(s, c, c.btnNew, "PID1")
+            Dim m = CType(s.Open("Material Addition"), ctlNodeManager)
+            NameDialog(s, m, m.btnNew, "FEED")
+            s.Open("Operating Steps")
+            Dim p = CType(s.Open("S1"), ctlOperatingSteps)
+            p.tabOpSteps.SelectedTab = p.tpgChangedParameters
+            s.Pump()
+            For Each place In {"Controller", "Charge stream"}
+                p.cmbLoc.SelectedItem = place
+                s.Pump()
+                Assert.Equal(If(place = "Controller", "PID1", "FEED"), String.Join("|", p.cmbDepends.Items.Cast(Of String)()))
+            Next
+            Dim res = CType(s.Open("Controller Results"), ctlControllerResults)
+            Assert.Equal("PID1", res.grdControllerResults(1, 0).Value)
+            Dim oh = CType(s.Open("OverHead"), ctlOverhead)
+            Assert.False(oh.txtSetPointL2.Enabled)
+            oh.chkRefluxDrumRequired.Checked = True
+            s.Pump()
+            Assert.True(oh.txtSetPointL2.Enabled)
+            Assert.Equal("[PID1, DrumLevel1, DrumLevel2]", SetText(s, "Controllers"))
+        End Using
+    End Sub
+
+    ' Lists the pages load from the block: units of the heat transfer, initial condition and step
+    ' duration fields, and the solver options' print levels shown as one of their choices.
+    <Fact>
+    Public Sub UnitAndChoiceListsLoadFromTheBlock()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "OpSteps", {"S1"})
+                                   SetValue(b, "OpStep(""S1"").Index", 1)
+                               End Sub)
+            Dim ht = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            For Each cmb In {ht.cmbAmbientUOM, ht.cmbScaleResistanceUOM, ht.cmbAgitatorRotationRateUOM}
+                Assert.NotEqual(0, cmb.Items.Count)
+            Next
+            Dim ic = CType(s.Open("Initial Conditions"), ctlInitialConditions)
+            Assert.Contains("bar", ic.cmbPressureUOM.Items.Cast(Of String)())
+            Assert.Contains("C", ic.cmbTemperatureUOM.Items.Cast(Of String)())
+            s.Open("Operating Steps")
+            Dim p = CType(s.Open("S1"), ctlOperatingSteps)
+            Assert.Contains("min", p.cmbDurationUOM.Items.Cast(Of String)())
+            Dim so = s.Open("Solver options")
+            Assert.Equal("Medium", CType(Controls(so).First(Function(k) k.Name = "cmbReportingLevel"), ComboBox).SelectedItem)
+        End Using
+    End Sub
+
 End Class

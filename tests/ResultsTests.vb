@@ -37,7 +37,7 @@ Public Class ResultsTests
     Public Sub ChargeStreamResultsShowEachStreamInItsRowUnits()
         Using s As New Session(Sub(h, blk)
                                    Dim b As Object = blk
-                                   b.AllChargeStreams.Value = New String() {"S1", "S2"}
+                                   b.ChargeStreams.Value = New String() {"S1", "S2"}
                                End Sub)
             Dim b As Object = s.Block
             b.Charge("S1").T.Value = 50.0
@@ -193,7 +193,7 @@ Public Class ResultsTests
             Dim page = CType(s.Open("Controller Results"), ctlControllerResults)
             ' No controllers: an empty grid.
             Assert.Equal(0, page.grdControllerResults.RowsCount)
-            b.Controllers.Value = New String() {"TC1", "PC1"}
+            b.UserControllers.Value = New String() {"TC1", "PC1"}
             b.Cont("TC1").SP.Value = 50.0
             b.Cont("TC1").PV.Value = 48.0
             b.Cont("PC1").OP.Value = 0.3
@@ -373,7 +373,7 @@ Public Class ResultsTests
     Public Sub ResultsGridIsSelectedAndCopiedAsText()
         Using s As New Session()
             Dim b As Object = s.Block
-            b.Controllers.Value = New String() {"TC1", "PC1"}
+            b.UserControllers.Value = New String() {"TC1", "PC1"}
             b.Cont("TC1").SP.Value = 50.0
             b.Cont("TC1").PV.Value = 48.0
             b.Cont("PC1").SP.Value = 2.0

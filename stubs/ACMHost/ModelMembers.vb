@@ -118,17 +118,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [aReCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("aReCoolCoils", keys)
         End Function
-        Public Function [aReCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("aReCoolExtHX", keys)
-        End Function
         Public Function [aReCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("aReCoolJacket", keys)
         End Function
         Public Function [aReHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("aReHeatCoils", keys)
-        End Function
-        Public Function [aReHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("aReHeatExtHX", keys)
         End Function
         Public Function [aReHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("aReHeatJacket", keys)
@@ -166,17 +160,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [bPrCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrCoolCoils", keys)
         End Function
-        Public Function [bPrCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("bPrCoolExtHX", keys)
-        End Function
         Public Function [bPrCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrCoolJacket", keys)
         End Function
         Public Function [bPrHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrHeatCoils", keys)
-        End Function
-        Public Function [bPrHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("bPrHeatExtHX", keys)
         End Function
         Public Function [bPrHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("bPrHeatJacket", keys)
@@ -541,17 +529,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [DHydCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydCoolCoils", keys)
         End Function
-        Public Function [DHydCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("DHydCoolExtHX", keys)
-        End Function
         Public Function [DHydCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydCoolJacket", keys)
         End Function
         Public Function [DHydHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydHeatCoils", keys)
-        End Function
-        Public Function [DHydHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("DHydHeatExtHX", keys)
         End Function
         Public Function [DHydHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DHydHeatJacket", keys)
@@ -604,17 +586,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [DNussCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussCoolCoils", keys)
         End Function
-        Public Function [DNussCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("DNussCoolExtHX", keys)
-        End Function
         Public Function [DNussCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussCoolJacket", keys)
         End Function
         Public Function [DNussHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussHeatCoils", keys)
-        End Function
-        Public Function [DNussHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("DNussHeatExtHX", keys)
         End Function
         Public Function [DNussHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("DNussHeatJacket", keys)
@@ -826,15 +802,6 @@ Namespace AspenCustomModelerLibrary
         Public Function [False](ByVal ParamArray keys As Object()) As Object
             Return Member("False", keys)
         End Function
-        Public Function [FBoilupCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("FBoilupCoolCoils", keys)
-        End Function
-        Public Function [FBoilupCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("FBoilupCoolExtHX", keys)
-        End Function
-        Public Function [FBoilupCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("FBoilupCoolJacket", keys)
-        End Function
         Public Function [FBoilupHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FBoilupHeatCoils", keys)
         End Function
@@ -850,9 +817,6 @@ Namespace AspenCustomModelerLibrary
         Public Function [fCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("fCoolCoils", keys)
         End Function
-        Public Function [fCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("fCoolExtHX", keys)
-        End Function
         Public Function [fCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("fCoolJacket", keys)
         End Function
@@ -861,9 +825,6 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [fHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("fHeatCoils", keys)
-        End Function
-        Public Function [fHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("fHeatExtHX", keys)
         End Function
         Public Function [fHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("fHeatJacket", keys)
@@ -945,15 +906,6 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [Fm](ByVal ParamArray keys As Object()) As Object
             Return Member("Fm", keys)
-        End Function
-        Public Function [FmBoilupCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmBoilupCoolCoils", keys)
-        End Function
-        Public Function [FmBoilupCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmBoilupCoolExtHX", keys)
-        End Function
-        Public Function [FmBoilupCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmBoilupCoolJacket", keys)
         End Function
         Public Function [FmBoilupHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FmBoilupHeatCoils", keys)
@@ -1042,15 +994,6 @@ Namespace AspenCustomModelerLibrary
         Public Function [FmRReflux2](ByVal ParamArray keys As Object()) As Object
             Return Member("FmRReflux2", keys)
         End Function
-        Public Function [FmSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmSteamCoolCoils", keys)
-        End Function
-        Public Function [FmSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmSteamCoolExtHX", keys)
-        End Function
-        Public Function [FmSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("FmSteamCoolJacket", keys)
-        End Function
         Public Function [FmSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("FmSteamHeatCoils", keys)
         End Function
@@ -1081,23 +1024,8 @@ Namespace AspenCustomModelerLibrary
         Public Function [fPot](ByVal ParamArray keys As Object()) As Object
             Return Member("fPot", keys)
         End Function
-        Public Function [FracVapCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("FracVapCoolCoils", keys)
-        End Function
-        Public Function [FracVapCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("FracVapCoolExtHX", keys)
-        End Function
-        Public Function [FracVapCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("FracVapCoolJacket", keys)
-        End Function
-        Public Function [FracVapHeatCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("FracVapHeatCoils", keys)
-        End Function
         Public Function [FracVapHeatExtHX](ByVal ParamArray keys As Object()) As Object
             Return Member("FracVapHeatExtHX", keys)
-        End Function
-        Public Function [FracVapHeatJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("FracVapHeatJacket", keys)
         End Function
         Public Function [FRDist](ByVal ParamArray keys As Object()) As Object
             Return Member("FRDist", keys)
@@ -1174,17 +1102,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [HFilmFixCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixCoolCoils", keys)
         End Function
-        Public Function [HFilmFixCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("HFilmFixCoolExtHX", keys)
-        End Function
         Public Function [HFilmFixCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixCoolJacket", keys)
         End Function
         Public Function [HFilmFixHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixHeatCoils", keys)
-        End Function
-        Public Function [HFilmFixHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("HFilmFixHeatExtHX", keys)
         End Function
         Public Function [HFilmFixHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("HFilmFixHeatJacket", keys)
@@ -1444,17 +1366,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [KMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedCoolCoils", keys)
         End Function
-        Public Function [KMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("KMedCoolExtHX", keys)
-        End Function
         Public Function [KMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedCoolJacket", keys)
         End Function
         Public Function [KMedHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedHeatCoils", keys)
-        End Function
-        Public Function [KMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("KMedHeatExtHX", keys)
         End Function
         Public Function [KMedHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("KMedHeatJacket", keys)
@@ -1608,15 +1524,6 @@ Namespace AspenCustomModelerLibrary
         End Function
         Public Function [MaxDuration](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxDuration", keys)
-        End Function
-        Public Function [MaxDutyCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("MaxDutyCoolCoils", keys)
-        End Function
-        Public Function [MaxDutyCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("MaxDutyCoolExtHX", keys)
-        End Function
-        Public Function [MaxDutyCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("MaxDutyCoolJacket", keys)
         End Function
         Public Function [MaxDutyHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MaxDutyHeatCoils", keys)
@@ -1834,17 +1741,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [MucCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MucCoolCoils", keys)
         End Function
-        Public Function [MucCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("MucCoolExtHX", keys)
-        End Function
         Public Function [MucCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("MucCoolJacket", keys)
         End Function
         Public Function [MucHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("MucHeatCoils", keys)
-        End Function
-        Public Function [MucHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("MucHeatExtHX", keys)
         End Function
         Public Function [MucHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("MucHeatJacket", keys)
@@ -2386,15 +2287,6 @@ Namespace AspenCustomModelerLibrary
         Public Function [PropOption](ByVal ParamArray keys As Object()) As Object
             Return Member("PropOption", keys)
         End Function
-        Public Function [PSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("PSteamCoolCoils", keys)
-        End Function
-        Public Function [PSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("PSteamCoolExtHX", keys)
-        End Function
-        Public Function [PSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("PSteamCoolJacket", keys)
-        End Function
         Public Function [PSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("PSteamHeatCoils", keys)
         End Function
@@ -2601,17 +2493,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [RhomMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedCoolCoils", keys)
         End Function
-        Public Function [RhomMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("RhomMedCoolExtHX", keys)
-        End Function
         Public Function [RhomMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedCoolJacket", keys)
         End Function
         Public Function [RhomMedHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedHeatCoils", keys)
-        End Function
-        Public Function [RhomMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("RhomMedHeatExtHX", keys)
         End Function
         Public Function [RhomMedHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("RhomMedHeatJacket", keys)
@@ -3039,15 +2925,6 @@ Namespace AspenCustomModelerLibrary
         Public Function [True](ByVal ParamArray keys As Object()) As Object
             Return Member("True", keys)
         End Function
-        Public Function [TSteamCoolCoils](ByVal ParamArray keys As Object()) As Object
-            Return Member("TSteamCoolCoils", keys)
-        End Function
-        Public Function [TSteamCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("TSteamCoolExtHX", keys)
-        End Function
-        Public Function [TSteamCoolJacket](ByVal ParamArray keys As Object()) As Object
-            Return Member("TSteamCoolJacket", keys)
-        End Function
         Public Function [TSteamHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("TSteamHeatCoils", keys)
         End Function
@@ -3219,17 +3096,11 @@ Namespace AspenCustomModelerLibrary
         Public Function [ViscMedCoolCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedCoolCoils", keys)
         End Function
-        Public Function [ViscMedCoolExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("ViscMedCoolExtHX", keys)
-        End Function
         Public Function [ViscMedCoolJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedCoolJacket", keys)
         End Function
         Public Function [ViscMedHeatCoils](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedHeatCoils", keys)
-        End Function
-        Public Function [ViscMedHeatExtHX](ByVal ParamArray keys As Object()) As Object
-            Return Member("ViscMedHeatExtHX", keys)
         End Function
         Public Function [ViscMedHeatJacket](ByVal ParamArray keys As Object()) As Object
             Return Member("ViscMedHeatJacket", keys)

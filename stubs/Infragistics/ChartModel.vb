@@ -6,7 +6,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
 
     Public Enum ChartType
         ColumnChart = 0
-        LineChart
         ScatterChart
         CompositeChart
     End Enum
@@ -14,16 +13,12 @@ Namespace Infragistics.UltraChart.Shared.Styles
     Public Enum AxisNumber
         X_Axis = 0
         Y_Axis
-        Z_Axis
         X2_Axis
-        Y2_Axis
-        Z2_Axis
     End Enum
 
     Public Enum AxisDataType
         [String] = 0
         Numeric
-        Time
     End Enum
 
     Public Enum AxisRangeType
@@ -35,7 +30,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         Horizontal = 0
         VerticalLeftFacing
         VerticalRightFacing
-        Custom
     End Enum
 
     Public Enum MeasureType
@@ -47,8 +41,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         None = 0
         SolidFill
         Gradient
-        Hatch
-        Image
     End Enum
 
     Public Enum GradientStyle
@@ -56,9 +48,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         Horizontal
         Vertical
         ForwardDiagonal
-        BackwardDiagonal
-        Circular
-        Elliptical
     End Enum
 
     Public Enum SymbolIcon
@@ -82,22 +71,14 @@ Namespace Infragistics.UltraChart.Shared.Styles
     Public Enum AxisLabelLayoutBehaviors
         None = 0
         Auto
-        UseCollection
     End Enum
 
     Public Enum AxisTickStyle
         Smart = 0
-        Percentage
-        DataInterval
     End Enum
 
     Public Enum ColorModels
         LinearRange = 0
-        CustomLinear
-        CustomRandom
-        PureRandom
-        CustomSkin
-        Grayscale
     End Enum
 
 End Namespace
@@ -107,7 +88,6 @@ Namespace Infragistics.UltraChart.Core.Layers
     Public Enum SetLabelAxisType
         [Default] = 0
         GroupBySeries
-        ContinuousData
     End Enum
 
 End Namespace

@@ -4,7 +4,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Enum Activation
         AllowEdit = 0
-        ActivateOnly
         NoEdit
         Disabled
     End Enum
@@ -32,12 +31,8 @@ Namespace Infragistics.Win.UltraWinGrid
         None = 0
         Copy = 1
         CopyWithHeaders = 2
-        Cut = 4
-        Delete = 8
         Paste = 16
         Undo = 32
-        Redo = 64
-        All = 127
     End Enum
 
     Public Enum AutoFitStyle
@@ -48,7 +43,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Enum AllowAddNew
         [Default] = 0
-        No
         Yes
         TemplateOnBottom
         TemplateOnTop
@@ -58,32 +52,23 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Enum ButtonDisplayStyle
         [Default] = 0
-        OnMouseEnter
         Always
-        OnCellActivate
-        OnRowActivate
     End Enum
 
     Public Enum FixedHeaderIndicator
         [Default] = 0
         Button
         None
-        InSwapDropDown
     End Enum
 
     Public Enum SummaryType
         Average = 0
         Count
-        Formula
-        Maximum
-        Minimum
         Sum
-        Custom
     End Enum
 
     Public Enum CellClickAction
         [Default] = 0
-        Edit
         RowSelect
         CellSelect
         EditAndSelectText
@@ -98,87 +83,63 @@ Namespace Infragistics.Win.UltraWinGrid
         DropDownValidate
         CheckBox
         SpinButtons
-        Button
-        EditButton
     End Enum
 
     Public Enum MultiCellOperation
         Copy = 0
-        Cut
-        Delete
         Paste
-        Undo
-        Redo
     End Enum
 
     Public Enum ErrorType
         Generic = 0
         Data
         MultiCellOperation
-        Printing
-        Export
     End Enum
 
     Public Enum RowSelectorHeaderStyle
         [Default] = 0
-        None
-        ExtendFirstColumn
-        SeparateElement
         ColumnChooserButton
     End Enum
 
     Public Enum UpdateMode
         OnRowChange = 0
         OnCellChange
-        OnUpdate
-        OnRowChangeOrLostFocus
         OnCellChangeOrLostFocus
     End Enum
 
     Public Enum ViewStyleBand
         Vertical = 0
-        Horizontal
         OutlookGroupBy
     End Enum
 
     Public Enum HeaderClickAction
         [Default] = 0
         [Select]
-        SortSingle
         SortMulti
-        ExternalSortSingle
-        ExternalSortMulti
     End Enum
 
     Public Enum AllowColMoving
         [Default] = 0
         NotAllowed
-        WithinBand
-        WithinGroup
     End Enum
 
     Public Enum ScrollStyle
         [Default] = 0
         Immediate
-        Deferred
     End Enum
 
     Public Enum ScrollBounds
         [Default] = 0
-        ScrollToLastItem
         ScrollToFill
     End Enum
 
     Public Enum AllowRowSummaries
         [Default] = 0
-        [False]
         [True]
-        SingleSummary
     End Enum
 
     Public Enum TipStyle
         [Default] = 0
-        Show
         Hide
     End Enum
 

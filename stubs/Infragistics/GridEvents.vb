@@ -94,7 +94,6 @@ Namespace Infragistics.Win.UltraWinGrid
             [Stop] = 0
             [Continue]
             SkipCell
-            Revert
         End Enum
 
         Public Sub New(operation As MultiCellOperation, errorCell As UltraGridCell, ex As Exception)

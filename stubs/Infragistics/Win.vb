@@ -10,52 +10,35 @@ Namespace Infragistics.Win
 
     Public Enum UIElementBorderStyle
         [Default] = 0
-        None
         Solid
         Dotted
-        Dashed
-        Inset
-        Raised
     End Enum
 
     Public Enum GradientStyle
         [Default] = 0
-        None
         Horizontal
         Vertical
         ForwardDiagonal
-        BackwardDiagonal
     End Enum
 
     Public Enum GradientAlignment
         [Default] = 0
         Element
-        Client
-        Form
     End Enum
 
     Public Enum HAlign
         [Default] = 0
         Left
-        Center
-        Right
     End Enum
 
     Public Enum TextTrimming
         [Default] = 0
-        None
-        Character
-        Word
         EllipsisCharacter
-        EllipsisWord
-        EllipsisPath
     End Enum
 
     Public Enum HeaderStyle
         [Default] = 0
-        Standard
         WindowsXPCommand
-        XPThemed
     End Enum
 
     ''' <summary>Colours and image of a grid part. Setting a property calls Changed.</summary>

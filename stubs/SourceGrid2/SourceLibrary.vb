@@ -11,7 +11,6 @@ Namespace SourceLibrary.Drawing
         MiddleCenter = 32
         MiddleRight = 64
         BottomLeft = 256
-        BottomCenter = 512
         BottomRight = 1024
     End Enum
 
