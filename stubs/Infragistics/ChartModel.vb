@@ -6,7 +6,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
 
     Public Enum ChartType
         ColumnChart = 0
-        LineChart
         ScatterChart
         CompositeChart
     End Enum
@@ -14,16 +13,12 @@ Namespace Infragistics.UltraChart.Shared.Styles
     Public Enum AxisNumber
         X_Axis = 0
         Y_Axis
-        Z_Axis
         X2_Axis
-        Y2_Axis
-        Z2_Axis
     End Enum
 
     Public Enum AxisDataType
         [String] = 0
         Numeric
-        Time
     End Enum
 
     Public Enum AxisRangeType
@@ -35,7 +30,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         Horizontal = 0
         VerticalLeftFacing
         VerticalRightFacing
-        Custom
     End Enum
 
     Public Enum MeasureType
@@ -47,8 +41,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         None = 0
         SolidFill
         Gradient
-        Hatch
-        Image
     End Enum
 
     Public Enum GradientStyle
@@ -56,9 +48,6 @@ Namespace Infragistics.UltraChart.Shared.Styles
         Horizontal
         Vertical
         ForwardDiagonal
-        BackwardDiagonal
-        Circular
-        Elliptical
     End Enum
 
     Public Enum SymbolIcon
@@ -82,22 +71,14 @@ Namespace Infragistics.UltraChart.Shared.Styles
     Public Enum AxisLabelLayoutBehaviors
         None = 0
         Auto
-        UseCollection
     End Enum
 
     Public Enum AxisTickStyle
         Smart = 0
-        Percentage
-        DataInterval
     End Enum
 
     Public Enum ColorModels
         LinearRange = 0
-        CustomLinear
-        CustomRandom
-        PureRandom
-        CustomSkin
-        Grayscale
     End Enum
 
 End Namespace
@@ -107,7 +88,6 @@ Namespace Infragistics.UltraChart.Core.Layers
     Public Enum SetLabelAxisType
         [Default] = 0
         GroupBySeries
-        ContinuousData
     End Enum
 
 End Namespace
@@ -128,8 +108,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public Property Fill As Color = Color.Empty
         Public Property FillStopColor As Color = Color.Empty
         Public Property FillGradientStyle As Infragistics.UltraChart.Shared.Styles.GradientStyle
-        Public Property Stroke As Color = Color.Empty
-        Public Property StrokeWidth As Integer = 1
     End Class
 
     Public Class GradientEffect
@@ -190,7 +168,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
 
     Public Class AxisMarginValue
         Public Property Value As Double
-        Public Property MarginType As Infragistics.UltraChart.Shared.Styles.MeasureType = Infragistics.UltraChart.Shared.Styles.MeasureType.Pixels
     End Class
 
     Public Class AxisMargin
@@ -205,7 +182,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public ReadOnly Property MinorGridLines As New GridlinesAppearance()
         Public ReadOnly Property Margin As New AxisMargin()
         Public Property LineThickness As Integer = 1
-        Public Property LineColor As Color = Color.Black
         Public Property TickmarkStyle As Infragistics.UltraChart.Shared.Styles.AxisTickStyle
         Public Property TickmarkInterval As Double
         Public Property Visible As Boolean = True
@@ -287,7 +263,6 @@ Namespace Infragistics.UltraChart.Resources.Appearance
         Public Property DataSource As Object
         Public Property ValueXColumn As String
         Public Property ValueYColumn As String
-        Public Property LabelColumn As String
 
         ''' <summary>The numeric (x, y) pairs of the bound table; rows whose x or y is empty or not a number are left out.</summary>
         Friend Function Points() As List(Of PointF)

@@ -10,59 +10,35 @@ Namespace Infragistics.Win
 
     Public Enum UIElementBorderStyle
         [Default] = 0
-        None
         Solid
         Dotted
-        Dashed
-        Inset
-        Raised
     End Enum
 
     Public Enum GradientStyle
         [Default] = 0
-        None
         Horizontal
         Vertical
         ForwardDiagonal
-        BackwardDiagonal
     End Enum
 
     Public Enum GradientAlignment
         [Default] = 0
         Element
-        Client
-        Form
     End Enum
 
     Public Enum HAlign
         [Default] = 0
         Left
-        Center
-        Right
-    End Enum
-
-    Public Enum VAlign
-        [Default] = 0
-        Top
-        Middle
-        Bottom
     End Enum
 
     Public Enum TextTrimming
         [Default] = 0
-        None
-        Character
-        Word
         EllipsisCharacter
-        EllipsisWord
-        EllipsisPath
     End Enum
 
     Public Enum HeaderStyle
         [Default] = 0
-        Standard
         WindowsXPCommand
-        XPThemed
     End Enum
 
     ''' <summary>Colours and image of a grid part. Setting a property calls Changed.</summary>
@@ -99,7 +75,6 @@ Namespace Infragistics.Win
         Public Property BorderColor As Color = Color.Empty
         Public Property Image As Object
         Public Property TextHAlign As HAlign
-        Public Property TextVAlign As VAlign
         Public Property TextTrimming As TextTrimming
 
         Public Property TextHAlignAsString As String
@@ -204,7 +179,6 @@ Namespace Infragistics.Win
 
         Public Property Key As String
         Public Property Tag As Object
-        Public Property SortStyle As Integer
 
         Public ReadOnly Property ValueListItems As ValueListItemsCollection
             Get
