@@ -528,6 +528,10 @@ Public Class InputPageTests
             Assert.Equal("Condenser type = Partial when Initial condition = Empty", page.ErrProvider.GetError(page.cmbCondenserType))
             Pick(s, page.cmbCondenserType, "Partial, with 2nd condenser")
             Assert.True(page.tpgCondenser2.Enabled)
+            ' Each condenser's degree-of-subcooling units combo sets its own condenser's units.
+            Pick(s, page.cmbDegreeSubcoolingUOM, "delta F")
+            Assert.Equal("delta F", CStr(b.Condenser.Subcooling.Units))
+            Assert.Equal("delta K", CStr(b.Condenser2(1).Subcooling.Units))
             page.tabOverheadTabs.SelectedTab = page.tpgCondenser2
             Pick(s, page.cmbCondenserType2, "Partial")
             Pick(s, page.cmbPartialCondenserSpec2, "Temperature")
