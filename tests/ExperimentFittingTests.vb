@@ -61,18 +61,6 @@ Public Class ExperimentFittingTests
         s.Pump()
     End Sub
 
-    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
-    Private Shared Sub PickCell(ByVal s As Session, ByVal dgv As DataGridView, ByVal row As Integer, ByVal key As Object, ByVal text As String)
-        dgv.Focus()
-        dgv.CurrentCell = dgv.Rows(row).Cells(key)
-        dgv.BeginEdit(True)
-        s.Pump()
-        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
-        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
-        s.Pump()
-    End Sub
-
     ''' <summary>Selects whole rows as a click on their row selectors does.</summary>
     Private Shared Sub SelectRows(ByVal s As Session, ByVal dgv As DataGridView, ByVal ParamArray rows As Integer())
         dgv.ClearSelection()
@@ -124,8 +112,8 @@ Public Class ExperimentFittingTests
                                End Sub)
             Dim p = OpenExperiment(s, Function(x) x.tpgDoses)
             Dim g As DataGridView = p.grdDoses.Grid
-            PickCell(s, g, g.RowCount - 1, "Material", "FEED")
-            PickCell(s, g, g.RowCount - 1, "Material", "ACID")
+            s.PickCell(g, g.RowCount - 1, "Material", "FEED")
+            s.PickCell(g, g.RowCount - 1, "Material", "ACID")
             Assert.Equal(2, CInt(Value(s, E1 & "NDoses")))
             Assert.Equal("FEED", CStr(Value(s, E1 & "DosesBS(1).Material")))
             Assert.Equal("ACID", CStr(Value(s, E1 & "DosesBS(2).Material")))
@@ -147,9 +135,9 @@ Public Class ExperimentFittingTests
                                End Sub)
             Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
             Dim g As DataGridView = p.grdMeasurements
-            PickCell(s, g, 0, "New measurement", "Temperature")
+            s.PickCell(g, 0, "New measurement", "Temperature")
             Dim col As Integer = MeasColumn(g, "Temperature")
-            If CStr(g.Rows(4).Cells(col).Value) = "" Then PickCell(s, g, 4, col, "C")
+            If CStr(g.Rows(4).Cells(col).Value) = "" Then s.PickCell(g, 4, col, "C")
             EditCell(s, g, g.RowCount - 1, "Time", "1")
             EditCell(s, g, 6, col, "20")
             EditCell(s, g, g.RowCount - 1, "Time", "2")
@@ -175,8 +163,8 @@ Public Class ExperimentFittingTests
                                End Sub)
             Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
             Dim g As DataGridView = p.grdMeasurements
-            PickCell(s, g, 0, "New measurement", "Temperature")
-            PickCell(s, g, 0, "New measurement", "Pressure")
+            s.PickCell(g, 0, "New measurement", "Temperature")
+            s.PickCell(g, 0, "New measurement", "Pressure")
             Assert.Equal("[p, t]", Value(s, E1 & "MeasurementSet").ToString())
             Assert.Equal("Pressure", CStr(Value(s, E1 & "Measurements(""p"").Measurement")))
             Assert.Equal("New measurement", CStr(g.Rows(0).Cells("New measurement").Value))

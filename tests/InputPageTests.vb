@@ -36,19 +36,6 @@ Public Class InputPageTests
         s.Pump()
     End Sub
 
-    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
-    Private Shared Sub PickCell(ByVal s As Session, ByVal g As ctlARMGridInf, ByVal row As Integer, ByVal key As String, ByVal text As String)
-        Dim dgv As DataGridView = g.Grid
-        dgv.Focus()
-        dgv.CurrentCell = dgv.Rows(row).Cells(key)
-        dgv.BeginEdit(True)
-        s.Pump()
-        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
-        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
-        s.Pump()
-    End Sub
-
     ''' <summary>Records and closes the message boxes a dialog raises while the Answer handles it
     ''' (the session's own watcher is busy in that Answer).</summary>
     Private Shared Function WatchMessages(ByVal s As Session) As Timer
@@ -165,8 +152,8 @@ Public Class InputPageTests
             Assert.Equal(Invalid, s.Node("Species").ImageIndex)
 
             Dim g = page.grdPrecipitation
-            PickCell(s, g, g.Grid.RowCount - 1, "Dissolved component", "WATER")
-            PickCell(s, g, RowOf(g, "WATER"), "Precipitated solid", "ETHANOL")
+            s.PickCell(g.Grid, g.Grid.RowCount - 1, "Dissolved component", "WATER")
+            s.PickCell(g.Grid, RowOf(g, "WATER"), "Precipitated solid", "ETHANOL")
             EditCell(s, g, RowOf(g, "WATER"), "A", "1.5")
             Assert.Equal({"WATER"}, Names(b.Prop.PrecipitatingComps.Value))
             Assert.Equal("ETHANOL", CStr(b.Resolve("Prop.PrecipitatedSolid(""WATER"")").Value))

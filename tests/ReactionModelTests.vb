@@ -48,18 +48,6 @@ Public Class ReactionModelTests
         s.Pump()
     End Sub
 
-    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
-    Private Shared Sub PickCell(ByVal s As Session, ByVal dgv As DataGridView, ByVal row As Integer, ByVal key As Object, ByVal text As String)
-        dgv.Focus()
-        dgv.CurrentCell = dgv.Rows(row).Cells(key)
-        dgv.BeginEdit(True)
-        s.Pump()
-        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
-        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
-        s.Pump()
-    End Sub
-
     <Fact>
     Public Sub KineticsClassPhaseUnitsAndParameterFollowTheReaction()
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
@@ -89,7 +77,7 @@ Public Class ReactionModelTests
             p.btnKineticSummary.PerformClick()
             s.Pump()
             Assert.Equal("LHHW", CStr(p.grdKineticSummary.Rows(0).Cells("Reaction class").Value))
-            PickCell(s, p.grdKineticSummary, 0, "Reaction phase", "Liquid")
+            s.PickCell(p.grdKineticSummary, 0, "Reaction phase", "Liquid")
             Assert.Equal("Liquid", CStr(r.Phase.Value))
             EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
             Assert.Equal(2.5, CDbl(r.Pre_Exp.Value), 6)

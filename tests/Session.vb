@@ -69,6 +69,18 @@ Friend NotInheritable Class Session
         Pump()
     End Sub
 
+    ''' <summary>Picks an item from a grid cell's drop-down list as a user does (open, choose, Enter).</summary>
+    Public Sub PickCell(ByVal dgv As DataGridView, ByVal row As Integer, ByVal key As Object, ByVal text As String)
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(row).Cells(key)
+        dgv.BeginEdit(True)
+        Pump()
+        Dim list As ListBox = dgv.Controls.OfType(Of ListBox)().Single()
+        list.SelectedItem = list.Items.Cast(Of Object)().First(Function(i) i.ToString() = text)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Enter)})
+        Pump()
+    End Sub
+
     Public Sub Pump()
         For i As Integer = 1 To 5
             Application.DoEvents()
