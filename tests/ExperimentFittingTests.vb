@@ -152,18 +152,7 @@ Public Class ExperimentFittingTests
             EditCell(s, g, g.RowCount - 1, "Time", "1")
             Assert.Contains("Time value should be unique", s.Messages)
             Assert.Equal(2, CInt(Value(s, E1 & "Npts")))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub SecondMeasurementColumnFromTheNewMeasurementHeader()
-        Using s As New Session(Sub(h, b)
-                                   SetValue(b, "ABSRunMode", "Fitting")
-                                   SetValue(b, "ExperimentsSet", {"E1"})
-                               End Sub)
-            Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
-            Dim g As DataGridView = p.grdMeasurements
-            s.PickCell(g, 0, "New measurement", "Temperature")
+            ' The placeholder column stays last and offers the next measurement.
             s.PickCell(g, 0, "New measurement", "Pressure")
             Assert.Equal("[p, t]", Value(s, E1 & "MeasurementSet").ToString())
             Assert.Equal("Pressure", CStr(Value(s, E1 & "Measurements(""p"").Measurement")))
