@@ -429,6 +429,7 @@ ExitSub:
 
             ' The flag is raised only around initialising condenser 2 and its tooltips.
             isInitialising = True
+            EnableSubcooled2(True)
             InitialiseCondenser2()
             ApplyToolTips(tpgCondenser2, "")
             isInitialising = False

@@ -520,6 +520,13 @@ Public Class InputPageTests
             Assert.Equal("delta F", CStr(b.Condenser.Subcooling.Units))
             Assert.Equal("delta K", CStr(b.Condenser2(1).Subcooling.Units))
             page.tabOverheadTabs.SelectedTab = page.tpgCondenser2
+            ' After Total, condenser 2's subcooling spec shows again, with only the chosen spec's row.
+            Assert.True(page.cmbSubcooledSpec2.Visible)
+            Pick(s, page.cmbSubcooledSpec2, "Degree of subcooling")
+            Assert.True(page.txtDegreeSubcooling2.Visible)
+            Assert.False(page.txtTSub2.Visible)
+            s.Type(page.txtDegreeSubcooling2, "5")
+            Assert.Equal(5.0, CDbl(b.Condenser2(1).Subcooling.Value), 6)
             Pick(s, page.cmbCondenserType2, "Partial")
             Pick(s, page.cmbPartialCondenserSpec2, "Temperature")
             s.Type(page.txtTemperature2, "20")
