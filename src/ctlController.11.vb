@@ -16,6 +16,9 @@ Partial Friend Class ctlController
         Dim hasDrum As Boolean = (ControlContext.RefluxDrum.value = "Yes")
         Dim ht As Object = ControlContext.Pot.HeatTransfer
         Dim item As String
+        Dim wasInitialising As Boolean = Utils.IsInitialising
+        ' The removal is initialisation: the selections it shifts must not write the PV type.
+        Utils.IsInitialising = True
 
         For i As Integer = cmbPVType.Items.Count - 1 To 0 Step -1
             item = cmbPVType.Items(i).ToString
@@ -32,6 +35,7 @@ Partial Friend Class ctlController
             If item.StartsWith("External exchanger cooling ") AndAlso Not ht.ExtHXCooling.value Then keep = False
             If Not keep Then cmbPVType.Items.RemoveAt(i)
         Next
+        Utils.IsInitialising = wasInitialising
     End Sub
 
     ''' <summary>

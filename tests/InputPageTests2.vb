@@ -489,4 +489,22 @@ Public Class InputPageTests2
         End Using
     End Sub
 
+    ' Controller page: the PV type chosen stays over reopenings, while the types the column lacks
+    ' are taken off its list.
+    <Fact>
+    Public Sub ControllerPVTypeStaysAsChosenOverReopenings()
+        Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
+            s.Open("Controllers")
+            Dim c As ctlController = CType(s.Open("PIC1"), ctlController)
+            Pick(s, c.cmbPVType, "Reflux ratio")
+            For i As Integer = 1 To 3
+                s.Open("Controllers")
+                s.Open("PIC1")
+            Next
+            Assert.Equal("Reflux ratio", CStr(Value(s, "ContParam(""PIC1"").PVType")))
+            Assert.Equal("Reflux ratio", CStr(c.cmbPVType.SelectedItem))
+            Assert.DoesNotContain("Drum liquid level", c.cmbPVType.Items.Cast(Of String)())
+        End Using
+    End Sub
+
 End Class
