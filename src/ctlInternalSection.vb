@@ -33,6 +33,7 @@ Partial Class ctlInternalSection
 
             ' The flag is cleared again only at the end of the enabled path.
             isInitialising = True
+            If Utilities.IsMono Then nudStartStage.TextAlign = HorizontalAlignment.Left : nudEndStage.TextAlign = HorizontalAlignment.Left
 
             'Code added to trap a startup problem
             Dim anObject As Object

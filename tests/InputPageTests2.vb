@@ -467,6 +467,13 @@ Public Class InputPageTests2
             Assert.Equal("Packing", page.cboSectionType.Text)
             Assert.Equal(2, CInt(page.nudStartStage.Value))
             Assert.Equal(9, CInt(page.nudEndStage.Value))
+            ' The stage numbers show on screen: dark pixels in the boxes' text part.
+            For Each n As NumericUpDown In {page.nudStartStage, page.nudEndStage}
+                Using shot As New Bitmap(n.Width - 20, n.Height - 4), g As Graphics = Graphics.FromImage(shot)
+                    g.CopyFromScreen(n.PointToScreen(New Point(2, 2)), Point.Empty, shot.Size)
+                    Assert.Contains(Enumerable.Range(0, shot.Width * shot.Height), Function(i) shot.GetPixel(i Mod shot.Width, i \ shot.Width).GetBrightness() < 0.4)
+                End Using
+            Next
             Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
 
             Pick(s, page.cboSectionType, "Tray")
