@@ -68,9 +68,24 @@ Partial Friend Class ctlPotResults
         If ht.CoilsCooling.value Then InitialiseCoilsCoolingGrid()
         If ht.ExtHXHeating.value Then InitialiseExtHXHeatingGrid()
         If ht.ExtHXCooling.value Then InitialiseExtHXCoolingGrid()
+        ArrangeDeviceGrids(grdJacketHeat, grdJacketCool, ht.JacketHeating.value, ht.JacketCooling.value)
+        ArrangeDeviceGrids(grdCoilsHeat, grdCoilsCool, ht.CoilsHeating.value, ht.CoilsCooling.value)
+        ArrangeDeviceGrids(grdExtHXHeat, grdExtHXCool, ht.ExtHXHeating.value, ht.ExtHXCooling.value)
         isInitialising = False
 
         UpdateResults()
+    End Sub
+
+    ''' <summary>
+    ''' Shows only the device's grids that are switched on; with both, heating sits above, sized to
+    ''' its rows, and cooling fills the rest of the page.
+    ''' </summary>
+    Private Sub ArrangeDeviceGrids(ByVal heat As ResultsGrid, ByVal cool As ResultsGrid, ByVal heatOn As Boolean, ByVal coolOn As Boolean)
+        heat.Visible = heatOn
+        cool.Visible = coolOn
+        heat.Dock = If(coolOn, DockStyle.Top, DockStyle.Fill)
+        heat.Height = heat.Rows.Sum(Function(r) r.Height) + heat.Height - heat.ClientSize.Height
+        heat.SendToBack()
     End Sub
 
     ''' <summary>
@@ -99,6 +114,7 @@ Partial Friend Class ctlPotResults
         Dim ht As Object = ControlContext.Pot.HeatTransfer
         If ControlContext.configuration.value = "Pot" And ControlContext.Pot.ModelDetail.value = "Shortcut" Then
             tabPotResults.TabPages.Remove(tpgHoldup)
+            If Utilities.IsMono Then tabPotResults.SelectedIndex = -1 : tabPotResults.SelectedIndex = 0
         Else
             tabPotResults.TabPages.Remove(tpgMain)
         End If

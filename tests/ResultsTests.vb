@@ -468,6 +468,36 @@ Public Class ResultsTests
         End Using
     End Sub
 
+    ' Pot results device tabs show only the grids switched on, heating above cooling; a shortcut
+    ' pot's results open on the Main page with its grids.
+    <Fact>
+    Public Sub PotResultsShowOnlyTheDeviceGridsSwitchedOnAndTheShortcutMainPage()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Pot.HeatTransfer.JacketHeating.Value = True
+                                   b.Pot.HeatTransfer.JacketCooling.Value = True
+                                   b.Pot.HeatTransfer.CoilsHeating.Value = True
+                               End Sub)
+            Dim page = CType(s.Open("Pot Results"), ctlPotResults)
+            page.tabPotResults.SelectedTab = page.tpgJacket
+            s.Pump()
+            Assert.True(page.grdJacketHeat.Visible AndAlso page.grdJacketCool.Visible)
+            Assert.True(page.grdJacketHeat.Bottom <= page.grdJacketCool.Top)
+            page.tabPotResults.SelectedTab = page.tpgCoils
+            s.Pump()
+            Assert.True(page.grdCoilsHeat.Visible)
+            Assert.False(page.grdCoilsCool.Visible)
+        End Using
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Configuration.Value = "Pot"
+                                   b.Pot.ModelDetail.Value = "Shortcut"
+                               End Sub)
+            Dim page = CType(s.Open("Pot Results"), ctlPotResults)
+            Assert.True(page.grdConditions.Visible)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ProfileResultsShowStagesNowAndAtTheEndOfAStep()
         Using s As New Session()
