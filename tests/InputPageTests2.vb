@@ -467,6 +467,13 @@ Public Class InputPageTests2
             Assert.Equal("Packing", page.cboSectionType.Text)
             Assert.Equal(2, CInt(page.nudStartStage.Value))
             Assert.Equal(9, CInt(page.nudEndStage.Value))
+            ' The stage numbers show on screen: dark pixels in the boxes' text part.
+            For Each n As NumericUpDown In {page.nudStartStage, page.nudEndStage}
+                Using shot As New Bitmap(n.Width - 20, n.Height - 4), g As Graphics = Graphics.FromImage(shot)
+                    g.CopyFromScreen(n.PointToScreen(New Point(2, 2)), Point.Empty, shot.Size)
+                    Assert.Contains(Enumerable.Range(0, shot.Width * shot.Height), Function(i) shot.GetPixel(i Mod shot.Width, i \ shot.Width).GetBrightness() < 0.4)
+                End Using
+            Next
             Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
 
             Pick(s, page.cboSectionType, "Tray")
@@ -486,6 +493,24 @@ Public Class InputPageTests2
             Spin(s, page.nudEndStage, 9)
             Assert.True(CBool(Value(s, "InternalsSecValid(1)")))
             Assert.Equal(Valid, s.Node("1").ImageIndex)
+        End Using
+    End Sub
+
+    ' Controller page: the PV type chosen stays over reopenings, while the types the column lacks
+    ' are taken off its list.
+    <Fact>
+    Public Sub ControllerPVTypeStaysAsChosenOverReopenings()
+        Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
+            s.Open("Controllers")
+            Dim c As ctlController = CType(s.Open("PIC1"), ctlController)
+            Pick(s, c.cmbPVType, "Reflux ratio")
+            For i As Integer = 1 To 3
+                s.Open("Controllers")
+                s.Open("PIC1")
+            Next
+            Assert.Equal("Reflux ratio", CStr(Value(s, "ContParam(""PIC1"").PVType")))
+            Assert.Equal("Reflux ratio", CStr(c.cmbPVType.SelectedItem))
+            Assert.DoesNotContain("Drum liquid level", c.cmbPVType.Items.Cast(Of String)())
         End Using
     End Sub
 
