@@ -26,6 +26,14 @@ Partial Friend Class ctlExperiment
     End Sub
 
     ''' <summary>
+    ''' Called by the node manager's Copy once the target's row is added: the values under this
+    ''' route are copied to the target's route.
+    ''' </summary>
+    Public Overrides Sub Copy(ByVal target As ATNodeControl)
+        CopyRouteValues(ControlContext, Route, target.Route)
+    End Sub
+
+    ''' <summary>
     ''' Copies every variable found under oldRoute to the same relative name under newRoute, units
     ''' first so the value is written in the source's units. Also used by ctlFittingCase.Rename.
     ''' </summary>

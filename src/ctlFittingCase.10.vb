@@ -28,6 +28,14 @@ Partial Friend Class ctlFittingCase
 
     End Sub
 
+    ''' <summary>
+    ''' Called by the node manager's Copy once the target's row is added: the values under this
+    ''' route are copied to the target's route.
+    ''' </summary>
+    Public Overrides Sub Copy(ByVal target As ATNodeControl)
+        ctlExperiment.CopyRouteValues(ControlContext, Route, target.Route)
+    End Sub
+
 #End Region
 
 End Class
