@@ -584,6 +584,7 @@ Partial Friend Class ctlNodeManager
 						RejectRow = False
 					Catch ex As BatchSepBadACMName
 						DoingRename = False
+						NewName = ""
 						' Putting oldName back as ProposedValue makes the table store the old name
 						' again. A name refused by the checks therefore leaves the row, the node
 						' and the model unchanged.
@@ -594,6 +595,7 @@ Partial Friend Class ctlNodeManager
 						BSTop.Warn(ex.Message)
 					Catch ex As BatchSepNonUniqueName
 						DoingRename = False
+						NewName = ""
 						e.ProposedValue = oldName
 						e.Row.CancelEdit()
 						e.Row.EndEdit()
