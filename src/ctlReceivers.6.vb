@@ -120,14 +120,14 @@ Partial Friend Class ctlReceivers
                   ' name.
                   e.ProposedValue = oldName
                   newName = ""
-                  RejectRow = True
+                  RejectRow = False
                   BSTop.Warn(Nm.Message)
                Catch nu As BatchSepNonUniqueName
                   e.Row.CancelEdit()
                   e.Row.EndEdit()
                   e.ProposedValue = oldName
                   newName = ""
-                  RejectRow = True
+                  RejectRow = False
                   BSTop.Warn(nu.Message)
                End Try
             Else 'New rows (added thru model?)
