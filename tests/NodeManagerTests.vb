@@ -450,6 +450,71 @@ Public Class NodeManagerTests
         End Using
     End Sub
 
+    ' Copy in the Experiments and Fitting Cases managers: the copy holds the source's values and its
+    ' page shows them.
+    <Fact>
+    Public Sub CopiedExperimentAndFittingCaseHoldTheSourcesValues()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "ABSRunMode", "Fitting")
+                                   SetValue(b, "ReactionModelsSet", {"Rm"})
+                                   SetValue(b, "ExperimentsSet", {"Exp"})
+                                   SetValue(b, "Experiments(""Exp"").ExperimentDesc", "first lab run")
+                                   SetValue(b, "Experiments(""Exp"").MeasurementSet", {"t"})
+                                   SetValue(b, "Experiments(""Exp"").Measurements(""t"").TemperatureValues(1)", 20)
+                                   SetValue(b, "FittingCasesSet", {"Fit"})
+                                   SetValue(b, "FittingCases(""Fit"").ReactionModel", "Rm")
+                                   SetValue(b, "FittingCases(""Fit"").ExperimentsSet", {"Exp"})
+                               End Sub)
+            Dim m = CType(s.Open("Experiments"), ctlARMNodeManager)
+            SelectRow(s, m, 0)
+            NameDialog(s, m, m.btnCopy, "Expc")
+            Assert.Equal("[t]", SetText(s, "Experiments(""Expc"").MeasurementSet"))
+            Assert.Equal(20.0, CDbl(Value(s, "Experiments(""Expc"").Measurements(""t"").TemperatureValues(1)")), 6)
+            Assert.Equal("first lab run", CType(s.Open("Expc"), ctlExperiment).txtExpDescription.Text)
+            Dim f = CType(s.Open("Fitting Cases"), ctlARMNodeManager)
+            SelectRow(s, f, 0)
+            NameDialog(s, f, f.btnCopy, "Fitc")
+            Assert.Equal("[Exp]", SetText(s, "FittingCases(""Fitc"").ExperimentsSet"))
+            Assert.Equal("Rm", CStr(CType(s.Open("Fitc"), ctlFittingCase).cmbReactionModel.SelectedItem))
+        End Using
+    End Sub
+
+    ' A rename typed into a manager's grid and refused leaves the manager following the host's set
+    ' after a delete.
+    <Fact>
+    Public Sub RefusedGridRenameStillFollowsHostAdds()
+        Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1", "TIC2"}))
+            Dim m = CType(s.Open("Controllers"), ctlNodeManager)
+            m.grdNodes.CurrentCell = New DataGridCell(0, 0)
+            m.NodeTable.Rows(0)("Name") = "tic2"
+            s.Pump()
+            Assert.Equal("Name tic2 is not unique in this table", CType(s.Control.Controls.Find("rtbHelpText", True)(0), RichTextBox).Text)
+            SelectRow(s, m, 1)
+            Click(s, m, m.btnDelete)
+            SetValue(s.Block, "UserControllers", {"PIC1", "FIC9"})
+            s.Pump()
+            Assert.NotNull(s.Node("FIC9"))
+        End Using
+    End Sub
+
+    ' A side draw whose rename was refused is still removed from the block when its row is deleted.
+    <Fact>
+    Public Sub SideDrawDeletedAfterARefusedRenameLeavesTheBlock()
+        Using s As New Session(Sub(h, b) SetValue(b, "SDRec", {"TOP", "MIDDLE"}))
+            Dim page = CType(s.Open("Receivers"), ctlReceivers)
+            page.tabReceivers.SelectedTab = page.tpgSideDraws
+            s.Pump()
+            Dim table = CType(page.grdSideDraws.DataSource, DataTable)
+            page.grdSideDraws.CurrentCell = New DataGridCell(table.Rows.IndexOf(table.Rows.Find("MIDDLE")), 0)
+            table.Rows.Find("MIDDLE")("Name") = "TOP"
+            s.Pump()
+            Assert.Equal("[TOP, MIDDLE]", SetText(s, "SDRec"))
+            table.Rows.Find("MIDDLE").Delete()
+            s.Pump()
+            Assert.Equal("[TOP]", SetText(s, "SDRec"))
+        End Using
+    End Sub
+
     ' Sets the host keeps from others: a charge stream and a controller made in their managers can be
     ' chosen in an operating step and the controller shows in Controller Results; a required reflux
     ' drum with two liquids brings its level controllers.
