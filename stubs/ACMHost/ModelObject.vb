@@ -1,6 +1,6 @@
 ' Stand-in for the host's model objects: a block, a structure or a sub-model, made from the
 ' declarations in BlockModel.txt. Members are reached late-bound by name (ModelMembers.vb holds one
-' real property per name the code uses), by Resolve(path), or indexed: Charge("S1"), Drum(1), T(-1).
+' real member per name the code reaches), by Resolve(path), or indexed: Charge("S1"), Drum(1), T(-1).
 ' A port's Connection (declared type connections) is the collection of streams connected to it.
 Imports System.Collections.Generic
 
