@@ -114,7 +114,7 @@ Namespace AspenCustomModelerLibrary
             TaskList.RemoveValues(CStr(name))
         End Sub
 
-        ''' + "'''" + ''' <summary>The stand-in applies every write at once, so holding incremental updates back changes nothing.</summary>
+        ''' <summary>The stand-in applies every write at once, so holding incremental updates back changes nothing.</summary>
         Public Sub DisableIncrementalUpdate()
         End Sub
 
