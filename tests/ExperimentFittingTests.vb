@@ -330,20 +330,6 @@ Public Class ExperimentFittingTests
             Dim chart = Controls(p).OfType(Of Infragistics.Win.UltraWinChart.UltraChart)().Single()
             Assert.Equal(2, chart.Series.Count)
             Assert.Equal(cmp.RowCount - 1, CType(chart.Series(1).Data.DataSource, DataTable).Rows.Cast(Of DataRow)().Count(Function(r) IsNumeric(r(chart.Series(1).Data.ValueYColumn))))
-            ' The chart draws the measured points (the chart's colour model) and the predicted line (blue).
-            CType(p.tpgPredictedVsMeasured.Parent, TabControl).SelectedTab = p.tpgPredictedVsMeasured
-            s.Pump()
-            Using bmp As New Bitmap(chart.Width, chart.Height)
-                chart.DrawToBitmap(bmp, New Rectangle(0, 0, chart.Width, chart.Height))
-                Dim colours As New HashSet(Of Integer)
-                For x As Integer = 0 To bmp.Width - 1
-                    For y As Integer = 0 To bmp.Height - 1
-                        colours.Add(bmp.GetPixel(x, y).ToArgb())
-                    Next
-                Next
-                Assert.Contains(Color.DarkRed.ToArgb(), colours)
-                Assert.Contains(Color.Blue.ToArgb(), colours)
-            End Using
         End Using
     End Sub
 

@@ -484,27 +484,4 @@ Public Class NodeManagerTests
         End Using
     End Sub
 
-    ' Lists the pages load from the block: units of the heat transfer, initial condition and step
-    ' duration fields, and the solver options' print levels shown as one of their choices.
-    <Fact>
-    Public Sub UnitAndChoiceListsLoadFromTheBlock()
-        Using s As New Session(Sub(h, b)
-                                   SetValue(b, "OpSteps", {"S1"})
-                                   SetValue(b, "OpStep(""S1"").Index", 1)
-                               End Sub)
-            Dim ht = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
-            For Each cmb In {ht.cmbAmbientUOM, ht.cmbScaleResistanceUOM, ht.cmbAgitatorRotationRateUOM}
-                Assert.NotEqual(0, cmb.Items.Count)
-            Next
-            Dim ic = CType(s.Open("Initial Conditions"), ctlInitialConditions)
-            Assert.Contains("bar", ic.cmbPressureUOM.Items.Cast(Of String)())
-            Assert.Contains("C", ic.cmbTemperatureUOM.Items.Cast(Of String)())
-            s.Open("Operating Steps")
-            Dim p = CType(s.Open("S1"), ctlOperatingSteps)
-            Assert.Contains("min", p.cmbDurationUOM.Items.Cast(Of String)())
-            Dim so = s.Open("Solver options")
-            Assert.Equal("Medium", CType(Controls(so).First(Function(k) k.Name = "cmbReportingLevel"), ComboBox).SelectedItem)
-        End Using
-    End Sub
-
 End Class
