@@ -59,6 +59,7 @@ Friend Class Utilities
     End Set
   End Property
 
+  Private Shared mIsMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 
   ''' <summary>
   ''' True under Mono. The lines that meet Mono's WinForms differences run only when this is set, so
@@ -67,7 +68,11 @@ Friend Class Utilities
   ''' refuses CurrentCell until its handle exists (Windows' needs only a layout); and Mono disables
   ''' the other forms while a modal dialog is up, which the info icons leave alone.
   ''' </summary>
-  Public Shared ReadOnly Property IsMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+  Public Shared ReadOnly Property IsMono() As Boolean
+    Get
+      Return mIsMono
+    End Get
+  End Property
 
   Public Shared Property IsStandAlone() As Boolean
     Get

@@ -142,9 +142,13 @@ Partial Public Class ctlARMGridInf
                 ' back to the model's value.
                 If Not IsNumeric(theRow(col)) Then
                     Utilities.ABMDlgMsgBox("Validation error" & vbCrLf & "Value " & theRow(col).ToString & " is not a number")
+                    Dim wasInitialising As Boolean = Me.IsInitialising
                     Me.IsInitialising = True
-                    theRow(col) = ReadModelValue(info, ColumnRoute(info, theRow.Item(KeyName())), col.ColumnName)
-                    Me.IsInitialising = False
+                    Try
+                        theRow(col) = ReadModelValue(info, ColumnRoute(info, theRow.Item(KeyName())), col.ColumnName)
+                    Finally
+                        Me.IsInitialising = wasInitialising
+                    End Try
                     Exit Sub
                 End If
                 If info.HasUnits Then

@@ -115,8 +115,7 @@ Public Class dlgImportVessel
             ' The export lists only values that differ from their defaults, so every mapped value
             ' starts at its default and the listed ones are then written over it.
             For Each route In mVarMap.Values
-                Variable = ControlContext.Resolve(route)
-                Variable.value = Variable.defaultvalue
+                ControlContext.Resolve(route).Reset("value")
             Next
             ' The string parameters go first, so the geometry spec and head types are in place
             ' before the dimensions.
