@@ -27,6 +27,7 @@ Partial Friend Class ctlReactionModel
 
     Private Sub InitializeConfigureFields()
         InitialiseReactions()
+        FillKineticsCombo(CmbPhase, KinProc.ValidPhase, CmbPhase.SelectedItem)
         Call InitialisegrdDrivingForceSummary()
         Call InitialisegrdKineticSummary()
     End Sub

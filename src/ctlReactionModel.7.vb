@@ -25,6 +25,7 @@ Partial Class ctlReactionModel
                     ' Class is read back after SaveClassEdit, so the update uses whatever class
                     ' the save stored.
                     UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
+                    If aRxnCfg.Class = "Custom" Then InitialiseCustomReactions()
                 Case "Reaction phase"
                     aRxnCfg.Phase = e.Cell.Row.Cells("Reaction phase").Text.ToString
                     ControlContext.RxnParam(aRxnCfg.Name).Phase.value = aRxnCfg.Phase

@@ -120,4 +120,51 @@ Public Class ReactionModelTests
         End Using
     End Sub
 
+    ' A reaction the reopened page rebuilt from the block changes class in the combo and back.
+    <Fact>
+    Public Sub ReloadedReactionChangesClass()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            PageWithReaction(s)
+            s.Open("Reaction Models")
+            Dim p = CType(s.Open("RM1"), ctlReactionModel)
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.cmbRxnClass, "LHHW")
+            Assert.Equal("LHHW", CStr(RM1(s).RxnParam("R1").RxnClass.Value))
+            Pick(s, p.cmbRxnClass, "PowerLaw")
+            Assert.Equal("PowerLaw", CStr(RM1(s).RxnParam("R1").RxnClass.Value))
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' Custom chosen in the kinetic summary grid: focus leaves the page without error and the
+    ' Kinetics tab shows the custom grids.
+    <Fact>
+    Public Sub CustomFromTheSummaryGridShowsTheCustomGrids()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            p.btnKineticSummary.PerformClick()
+            s.Pump()
+            s.PickCell(p.grdKineticSummary, 0, "Reaction class", "Custom")
+            s.Control.tvwNodeTree.Focus()
+            s.Pump()
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Assert.True(p.grdDefineVariables.RowCount > 0)
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
+    ' On a new model's first visit the summary grid's phase list offers the valid phases.
+    <Fact>
+    Public Sub SummaryPhaseListOnTheFirstVisit()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            p.btnKineticSummary.PerformClick()
+            s.Pump()
+            s.PickCell(p.grdKineticSummary, 0, "Reaction phase", "Vapor")
+            Assert.Equal("Vapor", CStr(RM1(s).RxnParam("R1").Phase.Value))
+        End Using
+    End Sub
+
 End Class
