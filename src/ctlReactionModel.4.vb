@@ -27,7 +27,7 @@ Partial Friend Class ctlReactionModel
 
     Private Sub InitializeConfigureFields()
         InitialiseReactions()
-        FillKineticsCombo(CmbPhase, KinProc.ValidPhase, CmbPhase.SelectedItem)
+        If CmbPhase.Items.Count = 0 Then FillKineticsCombo(CmbPhase, KinProc.ValidPhase, Nothing)
         Call InitialisegrdDrivingForceSummary()
         Call InitialisegrdKineticSummary()
     End Sub
