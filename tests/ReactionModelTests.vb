@@ -167,4 +167,31 @@ Public Class ReactionModelTests
         End Using
     End Sub
 
+    ' A copied model keeps its custom reaction's variable values (matched by position in the copy).
+    <Fact>
+    Public Sub CopiedModelKeepsCustomVariableValues()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.cmbRxnClass, "Custom")
+            For Each v In {"kf", "kb"}
+                EditCell(s, p.grdDefineVariables, p.grdDefineVariables.RowCount - 1, "Variable", v)
+                Dim row = Enumerable.Range(0, p.grdDefineVariables.RowCount).First(Function(i) CStr(p.grdDefineVariables.Rows(i).Cells("Variable").Value) = v)
+                EditCell(s, p.grdDefineVariables, row, "Value", If(v = "kf", "0.35", "0.1"))
+            Next
+            Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
+            m.grdNodes.CurrentRowIndex = 0
+            s.Answer = Sub(f)
+                           CType(f, dlgNodeName).txtName.Text = "RM3"
+                           CType(f, dlgNodeName).btnOK.PerformClick()
+                       End Sub
+            m.btnCopy.PerformClick()
+            s.Pump()
+            Dim copied As Object = s.Host.Simulation.Flowsheet.Reactions.Resolve("RM3").RxnParam("R1").Custom(1)
+            Assert.Equal(0.35, CDbl(copied.CustomVars("kf").VarValue.Value), 6)
+            Assert.Equal(0.1, CDbl(copied.CustomVars("kb").VarValue.Value), 6)
+        End Using
+    End Sub
+
 End Class

@@ -156,7 +156,7 @@ Namespace AspenCustomModelerLibrary
         End Sub
 
         ''' <summary>
-        ''' Variables of this object and of its sub-models already created, named relative to this
+        ''' Variables of this object and of its sub-models already created, in name order, named relative to this
         ''' object (LHHW(1).NAdsTerm), whose relative name matches the pattern ("~" or "*": any
         ''' number of characters, "?": one), with an optional spec filter (second argument); the
         ''' other arguments select kinds and are accepted.
@@ -173,7 +173,9 @@ Namespace AspenCustomModelerLibrary
             For Each t As TemplateNode In mTemplate.Children.Values
                 If t.Decl IsNot Nothing AndAlso t.Arity = 0 Then ChildOf(t.Name, New String() {})
             Next
-            For Each o As Object In New List(Of Object)(mChildren.Values)
+            ' In name order, as two objects of one model list their variables in the same order
+            ' whatever order they were first used in.
+            For Each o As Object In mChildren.OrderBy(Function(kv) kv.Key, StringComparer.OrdinalIgnoreCase).Select(Function(kv) kv.Value).ToList()
                 Dim m As ModelObject = TryCast(o, ModelObject)
                 If m IsNot Nothing Then
                     m.CollectVariables(pattern, spec, cut, result)
