@@ -194,4 +194,34 @@ Public Class ReactionModelTests
         End Using
     End Sub
 
+    ' A copied LHHW model keeps its kinetic values, and the copy's page offers the valid phases.
+    <Fact>
+    Public Sub CopiedLhhwModelKeepsItsValuesAndLists()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.cmbRxnClass, "LHHW")
+            p.TabReactionModel.SelectedTab = p.tpgConfiguration
+            s.Pump()
+            p.btnKineticSummary.PerformClick()
+            s.Pump()
+            EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
+            Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
+            m.grdNodes.CurrentRowIndex = 0
+            s.Answer = Sub(f)
+                           CType(f, dlgNodeName).txtName.Text = "RM3"
+                           CType(f, dlgNodeName).btnOK.PerformClick()
+                       End Sub
+            m.btnCopy.PerformClick()
+            s.Pump()
+            Assert.Equal(2.5, CDbl(s.Host.Simulation.Flowsheet.Reactions.Resolve("RM3").RxnParam("R1").Pre_Exp.Value), 6)
+            Dim p3 = CType(s.Open("RM3"), ctlReactionModel)
+            p3.TabReactionModel.SelectedTab = p3.tpgKinetics
+            s.Pump()
+            Assert.Equal("LHHW", CStr(p3.cmbRxnClass.SelectedItem))
+            Assert.Contains("Vapor", p3.CmbPhase.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+        End Using
+    End Sub
+
 End Class

@@ -156,7 +156,7 @@ Namespace AspenCustomModelerLibrary
         End Sub
 
         ''' <summary>
-        ''' Variables of this object and of its sub-models already created, in name order, named relative to this
+        ''' Variables of this object and of its sub-models already created or declared with fixed keys, in name order, named relative to this
         ''' object (LHHW(1).NAdsTerm), whose relative name matches the pattern ("~" or "*": any
         ''' number of characters, "?": one), with an optional spec filter (second argument); the
         ''' other arguments select kinds and are accepted.
@@ -172,6 +172,7 @@ Namespace AspenCustomModelerLibrary
         Private Sub CollectVariables(ByVal pattern As String, ByVal spec As String, ByVal cut As Integer, ByVal result As HostSet)
             For Each t As TemplateNode In mTemplate.Children.Values
                 If t.Decl IsNot Nothing AndAlso t.Arity = 0 Then ChildOf(t.Name, New String() {})
+                If t.Decl Is Nothing AndAlso t.FixedKeys IsNot Nothing Then ChildOf(t.Name, t.FixedKeys)
             Next
             ' In name order, as two objects of one model list their variables in the same order
             ' whatever order they were first used in.

@@ -56,6 +56,8 @@ Namespace AspenCustomModelerLibrary
         Public ReadOnly Name As String
         Public ReadOnly Arity As Integer
         Public Decl As VarDecl
+        ''' <summary>The keys a declaration writes as numbers, LHHW(1): that one sub-model exists from the start.</summary>
+        Public FixedKeys As String()
         Public ReadOnly Children As New Dictionary(Of String, TemplateNode)(StringComparer.OrdinalIgnoreCase)
 
         Public Sub New(ByVal name As String, ByVal arity As Integer)
@@ -151,6 +153,7 @@ Namespace AspenCustomModelerLibrary
                     Dim node As TemplateNode = root
                     For Each seg As PathSegment In PathSegment.Parse(d.Path)
                         node = node.AddChild(seg.Name, seg.Keys.Length)
+                        If seg.Keys.Length > 0 AndAlso Array.IndexOf(seg.Keys, "*") < 0 Then node.FixedKeys = seg.Keys
                     Next
                     If d.Kind <> "model" Then node.Decl = d
                 Next
