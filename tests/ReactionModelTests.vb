@@ -48,6 +48,18 @@ Public Class ReactionModelTests
         s.Pump()
     End Sub
 
+    ''' <summary>Copies RM1 in the Reaction Models manager, the name typed in its name dialog.</summary>
+    Private Shared Sub CopyRM1(ByVal s As Session, ByVal name As String)
+        Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
+        m.grdNodes.CurrentRowIndex = 0
+        s.Answer = Sub(f)
+                       CType(f, dlgNodeName).txtName.Text = name
+                       CType(f, dlgNodeName).btnOK.PerformClick()
+                   End Sub
+        m.btnCopy.PerformClick()
+        s.Pump()
+    End Sub
+
     <Fact>
     Public Sub KineticsClassPhaseUnitsAndParameterFollowTheReaction()
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
@@ -180,14 +192,7 @@ Public Class ReactionModelTests
                 Dim row = Enumerable.Range(0, p.grdDefineVariables.RowCount).First(Function(i) CStr(p.grdDefineVariables.Rows(i).Cells("Variable").Value) = v)
                 EditCell(s, p.grdDefineVariables, row, "Value", If(v = "kf", "0.35", "0.1"))
             Next
-            Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
-            m.grdNodes.CurrentRowIndex = 0
-            s.Answer = Sub(f)
-                           CType(f, dlgNodeName).txtName.Text = "RM3"
-                           CType(f, dlgNodeName).btnOK.PerformClick()
-                       End Sub
-            m.btnCopy.PerformClick()
-            s.Pump()
+            CopyRM1(s, "RM3")
             Dim copied As Object = s.Host.Simulation.Flowsheet.Reactions.Resolve("RM3").RxnParam("R1").Custom(1)
             Assert.Equal(0.35, CDbl(copied.CustomVars("kf").VarValue.Value), 6)
             Assert.Equal(0.1, CDbl(copied.CustomVars("kb").VarValue.Value), 6)
@@ -207,14 +212,7 @@ Public Class ReactionModelTests
             p.btnKineticSummary.PerformClick()
             s.Pump()
             EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
-            Dim m = CType(s.Open("Reaction Models"), ctlARMNodeManager)
-            m.grdNodes.CurrentRowIndex = 0
-            s.Answer = Sub(f)
-                           CType(f, dlgNodeName).txtName.Text = "RM3"
-                           CType(f, dlgNodeName).btnOK.PerformClick()
-                       End Sub
-            m.btnCopy.PerformClick()
-            s.Pump()
+            CopyRM1(s, "RM3")
             Assert.Equal(2.5, CDbl(s.Host.Simulation.Flowsheet.Reactions.Resolve("RM3").RxnParam("R1").Pre_Exp.Value), 6)
             Dim p3 = CType(s.Open("RM3"), ctlReactionModel)
             p3.TabReactionModel.SelectedTab = p3.tpgKinetics
