@@ -124,6 +124,7 @@ Public Class ctlBatchSep
         Set(ByVal Value As Object)
             ' Assigning Nothing detaches the event source and empties the controls and data set.
             ' Any other value is checked and used to build the tree.
+            Dim previous As Object = mControlContext
             Try
                 Me.Cursor = Cursors.WaitCursor
                 mControlContext = Value
@@ -239,6 +240,10 @@ Public Class ctlBatchSep
                 Me.Cursor = Cursors.Default
                 Me.tvwNodeTree.EndUpdate()
                 Utils.IsInitialising = False
+                If Not mACMEvents Is Nothing Then
+                    mACMEvents.ACMObject = Nothing
+                End If
+                ComponentChangeTimer.Stop()
                 MyBase.Dispose()
             Catch ex As ApplicationException
                 Me.Cursor = Cursors.Default
@@ -251,6 +256,7 @@ Public Class ctlBatchSep
                 Dim exText As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
                 Utils.ABMMsgBox("System exception: " & vbCrLf & exText)
                 Utils.IsInitialising = False
+                mControlContext = previous
             End Try
 
         End Set

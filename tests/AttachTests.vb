@@ -68,6 +68,24 @@ Public Class AttachTests
         End Using
     End Sub
 
+    ' Handed a value that is not a block, the control keeps its block; handed a refused block, it
+    ' leaves the host: the host's Run and Rewind reach no sink.
+    <Fact>
+    Public Sub AttachRefusedAfterABlockKeepsTheBlockOrLeavesTheHost()
+        Using s As New Session()
+            s.Control.ControlContext = CObj(s.Block).InitMode
+            Assert.Same(s.Block, s.Control.ControlContext)
+            Dim b2 As Object = s.Host.Simulation.Flowsheet.AddBlock("B2")
+            b2.InitMode.Value = "Initialization"
+            s.Control.ControlContext = b2
+            Assert.Empty(s.Host.EventSinks)
+            s.Host.Simulation.Run()
+            s.Host.Simulation.Rewind()
+            s.Pump()
+            Assert.StartsWith("System exception", Assert.Single(s.Messages))
+        End Using
+    End Sub
+
     ' The run mode combo writes the block, the simulator mode follows and nodes are hidden.
     <Fact>
     Public Sub RunModeComboSetsTheRunModeAndHidesNodes()
