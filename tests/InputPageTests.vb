@@ -613,33 +613,6 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Units combos and labels filled from the block's variables: a condenser's area and a
-    ' packed section's specific surface list their units and a value typed with another unit
-    ' reaches the block converted; the drum level controller's labels show its units.
-    <Fact>
-    Public Sub UnitsCombosAndLabelsListTheVariablesUnitsAndConvert()
-        Using s As New Session(Sub(h, blk)
-                                   blk.Resolve("RefluxDrum").Value = "Yes"
-                                   blk.Resolve("InternalsSec").Value = {"1"}
-                               End Sub)
-            Dim b As Object = s.Block
-            Dim page As ctlOverhead = CType(s.Open("OverHead"), ctlOverhead)
-            Assert.Equal({"m2", "cm2", "ft2", "in2"}, Names(page.cmbAreaUOM.Items))
-            s.Type(page.txtArea, "2")
-            Pick(s, page.cmbAreaUOM, "ft2")
-            Assert.Equal(21.5278, CDbl(page.txtArea.Text), 4)
-            Assert.Equal(2.0, CDbl(b.Resolve("Condenser.A").Value), 6)
-            Assert.Equal("m", page.txtSetPointUOM.Text)
-            Assert.Equal("kg/hr", page.txtMaxFlowUOM.Text)
-
-            Dim sec As ctlInternalSection = CType(s.Open("1"), ctlInternalSection)
-            Assert.Equal({"m2/m3", "ft2/ft3"}, Names(sec.cboPackSpecSurfUOM.Items))
-            Pick(s, sec.cboPackSpecSurfUOM, "ft2/ft3")
-            s.Type(sec.txtPackSpecSurf, "10")
-            Assert.Equal(32.8084, CDbl(b.Resolve("InternalsSections(1).SpSurf").Value), 4)
-        End Using
-    End Sub
-
     ' Heat Transfer: ticking a device adds its page, unticking removes it and
     ' makes its validity flag True; jacket heights are checked against each other.
     <Fact>

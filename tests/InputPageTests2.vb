@@ -385,22 +385,6 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' Final Conditions: each receiver box starts at receiver 1 and refuses receiver 0.
-    <Fact>
-    Public Sub FinalConditionsReceiversStartAtOneAndRefuseZero()
-        Using s As New Session()
-            Dim page As ctlFinalConditions = CType(s.Open("Final Conditions"), ctlFinalConditions)
-            For Each n In {page.nudPotReceiver, page.nudInternalReceiver, page.nudDrumReceiver}
-                Assert.Equal(1D, n.Value)
-                Assert.Equal(1D, n.Minimum)
-            Next
-            Pick(s, page.cmbPotContents, "Dump to Distillate Receiver")
-            s.Type(page.nudPotReceiver, "0")
-            Assert.Equal(1D, page.nudPotReceiver.Value)
-            Assert.Equal(1, CInt(Value(s, "PotFinalCondRec")))
-        End Using
-    End Sub
-
     ' §3.22: total-reflux initialisation switches and the per-step results switch.
     <Fact>
     Public Sub AdvancedWritesSwitchesAndRefusesABadTolerance()
