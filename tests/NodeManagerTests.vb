@@ -479,8 +479,8 @@ Public Class NodeManagerTests
         End Using
     End Sub
 
-    ' A rename typed into a manager's grid and refused leaves the manager following the host's set
-    ' after a delete.
+    ' A rename typed into a manager's grid and refused (a name not unique, then a bad name) leaves
+    ' the manager following the host's set after a delete.
     <Fact>
     Public Sub RefusedGridRenameStillFollowsHostAdds()
         Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1", "TIC2"}))
@@ -494,10 +494,18 @@ Public Class NodeManagerTests
             SetValue(s.Block, "UserControllers", {"PIC1", "FIC9"})
             s.Pump()
             Assert.NotNull(s.Node("FIC9"))
+            m.NodeTable.Rows(0)("Name") = "2pic"
+            s.Pump()
+            SelectRow(s, m, 1)
+            Click(s, m, m.btnDelete)
+            SetValue(s.Block, "UserControllers", {"PIC1", "LIC3"})
+            s.Pump()
+            Assert.NotNull(s.Node("LIC3"))
         End Using
     End Sub
 
-    ' A side draw whose rename was refused is still removed from the block when its row is deleted.
+    ' A side draw whose rename was refused (a name not unique, then a bad name) is still removed
+    ' from the block when its row is deleted.
     <Fact>
     Public Sub SideDrawDeletedAfterARefusedRenameLeavesTheBlock()
         Using s As New Session(Sub(h, b) SetValue(b, "SDRec", {"TOP", "MIDDLE"}))
@@ -512,6 +520,12 @@ Public Class NodeManagerTests
             table.Rows.Find("MIDDLE").Delete()
             s.Pump()
             Assert.Equal("[TOP]", SetText(s, "SDRec"))
+            page.grdSideDraws.CurrentCell = New DataGridCell(0, 0)
+            table.Rows(0)("Name") = "2ND"
+            s.Pump()
+            table.Rows(0).Delete()
+            s.Pump()
+            Assert.Equal("[]", SetText(s, "SDRec"))
         End Using
     End Sub
 
