@@ -14,6 +14,7 @@ Friend Class Utilities
   Private Shared mIsStandAlone As Boolean = True
   Private Shared mDocName As String
   Private Shared mFullDocName As String
+  Private Shared mIsMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 
   Public bInNumberUpdate As Boolean = False
 
@@ -58,8 +59,6 @@ Friend Class Utilities
       mIsInitialising = Value
     End Set
   End Property
-
-  Private Shared mIsMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 
   ''' <summary>
   ''' True under Mono. The lines that meet Mono's WinForms differences run only when this is set, so

@@ -35,7 +35,8 @@ Partial Friend Class ctlExperiment
 
     ''' <summary>
     ''' Copies every variable found under oldRoute to the same relative name under newRoute, units
-    ''' first so the value is written in the source's units. Also used by ctlFittingCase.Rename.
+    ''' first so the value is written in the source's units. Used by the Rename and Copy overrides
+    ''' here and in ctlFittingCase.
     ''' </summary>
     Friend Shared Sub CopyRouteValues(ByVal context As Object, ByVal oldRoute As String, ByVal newRoute As String)
 

@@ -156,10 +156,11 @@ Namespace AspenCustomModelerLibrary
         End Sub
 
         ''' <summary>
-        ''' Variables of this object and of its sub-models already created or declared with fixed keys, in name order, named relative to this
-        ''' object (LHHW(1).NAdsTerm), whose relative name matches the pattern ("~" or "*": any
-        ''' number of characters, "?": one), with an optional spec filter (second argument); the
-        ''' other arguments select kinds and are accepted.
+        ''' Variables of this object and of its sub-models already created or declared with fixed
+        ''' keys, in name order, named relative to this object (LHHW(1).NAdsTerm), whose relative
+        ''' name matches the pattern ("~" or "*": any number of characters, "?": one), with an
+        ''' optional spec filter (second argument); the other arguments select kinds and are
+        ''' accepted.
         ''' </summary>
         Public Function FindMatchingVariables(ByVal ParamArray args As Object()) As HostSet
             Dim pattern As String = If(args.Length > 0, CStr(args(0)), "~")
