@@ -79,6 +79,47 @@ Partial Friend Class ctlHeatTransfer
     grd.HighStage = OldStage
   End Sub
 
+  Private Sub InitialiseStageHeatLoss()
+    grdHeatLoss.ACMIntSetName = "HeatLossSec"
+    grdHeatLoss.ACMAttribute = "HeatLossSections({0})"
+    grdHeatLoss.ControlContext = ControlContext
+    ' The table and its column tags must exist before the populate calls below read Column.Tag.
+    InitialiseHeatLossTableInf("StageHeatLoss", grdHeatLoss)
+    PopulateHeatLossColumnInf("StartStage", grdHeatLoss.ACMAttribute, grdHeatLoss)
+    PopulateHeatLossColumnInf("EndStage", grdHeatLoss.ACMAttribute, grdHeatLoss)
+    PopulateHeatLossColumnInf("UEnv", grdHeatLoss.ACMAttribute, grdHeatLoss)
+    PopulateHeatLossColumnInf("AEnv", grdHeatLoss.ACMAttribute, grdHeatLoss)
+
+    grdHeatLoss.IndexIsComponentList = False
+    grdHeatLoss.AllowDeleteRow = True
+    grdHeatLoss.AllowTotalsRow = False
+    grdHeatLoss.AllowAddnewRow = True
+    grdHeatLoss.HasSections = True
+    grdHeatLoss.FinishInitialisation()
+    grdHeatLoss.Grid.DisplayLayout.Bands(0).Columns(0).Width = 70
+  End Sub
+
+  Private Sub InitialiseHeatLossTableInf(ByVal TableName As String, ByVal grd As ctlARMGridInf)
+    Dim ColInfoColl As New Collection, dsi As ARMDataStyle
+    grd.Table = Nothing
+    grd.Table = New DataTable
+    grd.TableName = TableName
+    'Add columns here
+    dsi = New ARMDataStyle("Index", "String", 0, "", "String", "", True, False, "")
+    ColInfoColl.Add(dsi, "Index")
+    dsi = New ARMDataStyle("StartStage", "Int32", 2, "Start Stage", "NumberUpDown", "G", False, False, "StartStage", "", True)
+    ColInfoColl.Add(dsi, "StartStage")
+    dsi = New ARMDataStyle("EndStage", "Int32", 3, "End Stage", "NumberUpDown", "G", False, False, "EndStage", "", True)
+    ColInfoColl.Add(dsi, "EndStage")
+    dsi = New ARMDataStyle("UEnv", "Single", 0.0, "Stage heat transfer coefficient", "Number", "######0.#######", False, True, "UEnv", "", True)
+    ColInfoColl.Add(dsi, "UEnv")
+    dsi = New ARMDataStyle("AEnv", "Single", 0.0, "Stage area", "Number", "######0.#######", False, True, "AEnv", "", True)
+    ColInfoColl.Add(dsi, "AEnv")
+    grd.CreateTableColumns(ColInfoColl)
+    ' The key on Index is what Rows.Contains and Rows.Find use when the grid is populated.
+    grd.SetPrimaryKey("Index")
+  End Sub
+
   Private Sub InitialiseStageHeatCapacities()
     grdHeatCap.ACMIntSetName = "HeatCapSec"
     grdHeatCap.ACMAttribute = "HeatCapSections({0})"

@@ -71,6 +71,7 @@ Partial Friend Class ctlHeatTransfer
         EnableTwoGrids(isColumn)
         EnableSideDutiesTab(isColumn)
         If isColumn Then
+            InitialiseStageHeatLoss()
             InitialiseStageHeatCapacities()
             InitialiseSideDuties()
         End If

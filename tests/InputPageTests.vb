@@ -775,4 +775,23 @@ Public Class InputPageTests
         End Using
     End Sub
 
+    ' Heat Transfer, Heat Loss tab: the stage heat-loss grid is built with its units row, and a
+    ' section typed there reaches the block.
+    <Fact>
+    Public Sub HeatTransferStageHeatLossGridWritesItsSections()
+        Using s As New Session()
+            Dim b As Object = s.Block
+            Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatLoss
+            Tick(s, page.chkHeatLoss, True)
+            Dim g As ctlARMGridInf = page.grdHeatLoss
+            Assert.True(g.Enabled)
+            Assert.Equal("kW/m2/K", CStr(g.Grid.Rows(0).Cells("UEnv").Value))
+            EditCell(s, g, 1, "StartStage", "2")
+            EditCell(s, g, 1, "AEnv", "3")
+            Assert.Equal(2, CInt(b.Resolve("HeatLossSections(1).StartStage").Value))
+            Assert.Equal(3.0, CDbl(b.Resolve("HeatLossSections(1).AEnv").Value), 6)
+        End Using
+    End Sub
+
 End Class
