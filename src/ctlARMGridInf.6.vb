@@ -173,6 +173,8 @@ Partial Public Class ctlARMGridInf
                                 Me.NextIndex += 1
                             End If
                             RaiseEvent TableRowChanged(sender, e) 'Need to rebuild the ACM array size before doing anything else
+                            ' The cells the row was added with go to the model at its new index.
+                            Me.UpdateValuesFromRow(e.Row)
                             'If a new row was created, build the gui list first:
                             InitializeNewRowFromModel(e.Row)
                             If e.Row.RowState = DataRowState.Added Then
