@@ -83,7 +83,6 @@ Partial Friend Class ctlHeatTransfer
     grdHeatLoss.ACMIntSetName = "HeatLossSec"
     grdHeatLoss.ACMAttribute = "HeatLossSections({0})"
     grdHeatLoss.ControlContext = ControlContext
-    ' The table and its column tags must exist before the populate calls below read Column.Tag.
     InitialiseHeatLossTableInf("StageHeatLoss", grdHeatLoss)
     PopulateHeatLossColumnInf("StartStage", grdHeatLoss.ACMAttribute, grdHeatLoss)
     PopulateHeatLossColumnInf("EndStage", grdHeatLoss.ACMAttribute, grdHeatLoss)
@@ -116,7 +115,6 @@ Partial Friend Class ctlHeatTransfer
     dsi = New ARMDataStyle("AEnv", "Single", 0.0, "Stage area", "Number", "######0.#######", False, True, "AEnv", "", True)
     ColInfoColl.Add(dsi, "AEnv")
     grd.CreateTableColumns(ColInfoColl)
-    ' The key on Index is what Rows.Contains and Rows.Find use when the grid is populated.
     grd.SetPrimaryKey("Index")
   End Sub
 

@@ -576,12 +576,12 @@ Partial Friend Class ctlHeatTransfer
         End If
     End Sub
 
-    Private Sub grdHeatLoss_TableRowDeleted(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs)
+    Private Sub grdHeatLoss_TableRowDeleted(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles grdHeatLoss.TableRowDeleted
         If Not isInitialising Then
         End If
     End Sub
 
-    Private Sub grdHeatLoss_TableRowDeleteComplete(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdHeatLoss_TableRowDeleteComplete(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdHeatLoss.TableRowDeleteComplete
         If Not isInitialising Then
             Validate()
         End If

@@ -684,7 +684,13 @@ Public Class InputPageTests
     ' Heat Transfer: heat loss and heat capacity of the pot, and the column's side duties grid.
     <Fact>
     Public Sub HeatTransferHeatLossHeatCapacityAndSideDuties()
-        Using s As New Session(Sub(h, blk) CObj(blk).TAmb.Value = 20.0)
+        Using s As New Session(Sub(h, blk)
+                                   CObj(blk).TAmb.Value = 20.0
+                                   For Each section As String In {"HeatLossSections(1)", "HeatCapSections(1)"}
+                                       CObj(blk).Resolve(section & ".StartStage").Value = 2
+                                       CObj(blk).Resolve(section & ".EndStage").Value = 9
+                                   Next
+                               End Sub)
             Dim b As Object = s.Block
             Dim page As ctlHeatTransfer = CType(s.Open("Heat Transfer"), ctlHeatTransfer)
             page.tabHeatTransfer.SelectedTab = page.tpgHeatLoss
@@ -775,8 +781,9 @@ Public Class InputPageTests
         End Using
     End Sub
 
-    ' Heat Transfer, Heat Loss tab: the stage heat-loss grid is built with its units row, and a
-    ' section typed there reaches the block.
+    ' Heat Transfer, Heat Loss tab: the stage heat-loss grid is built with its units row, sections
+    ' typed there (the first cell of a new row too) reach the block, and a start stage outside the
+    ' column's stages leaves the page invalid.
     <Fact>
     Public Sub HeatTransferStageHeatLossGridWritesItsSections()
         Using s As New Session()
@@ -788,9 +795,16 @@ Public Class InputPageTests
             Assert.True(g.Enabled)
             Assert.Equal("kW/m2/K", CStr(g.Grid.Rows(0).Cells("UEnv").Value))
             EditCell(s, g, 1, "StartStage", "2")
+            EditCell(s, g, 1, "EndStage", "5")
             EditCell(s, g, 1, "AEnv", "3")
             Assert.Equal(2, CInt(b.Resolve("HeatLossSections(1).StartStage").Value))
             Assert.Equal(3.0, CDbl(b.Resolve("HeatLossSections(1).AEnv").Value), 6)
+            EditCell(s, g, 2, "StartStage", "6")
+            EditCell(s, g, 2, "EndStage", "9")
+            Assert.Equal(6, CInt(b.Resolve("HeatLossSections(2).StartStage").Value))
+            Assert.True(CBool(b.HeatTransferValid.Value))
+            EditCell(s, g, 1, "StartStage", "1")
+            Assert.False(CBool(b.HeatTransferValid.Value))
         End Using
     End Sub
 
