@@ -117,11 +117,36 @@ Namespace AspenCustomModelerLibrary
             ParameterChanges.Add(CStr(name))
         End Sub
 
+        ''' <summary>
+        ''' The host's refresh of the variables under each path, recorded. A controller's, Cont("X")...,
+        ''' gives its set point and process variable the base unit of the quantity its PV type names,
+        ''' its output that of its OP type (the types the controller page sets under ContParam("X")).
+        ''' </summary>
         Public Sub UpdateVariables(ByVal ParamArray paths As Object())
             For Each p As Object In paths
                 ParameterChanges.Add(CStr(p))
+                Dim seg As PathSegment = PathSegment.Parse(CStr(p))(0)
+                If Not seg.Name.Equals("Cont", StringComparison.OrdinalIgnoreCase) OrElse seg.Keys.Length <> 1 Then Continue For
+                Dim param As ModelObject = CType(ChildOf("ContParam", seg.Keys), ModelObject)
+                For Each n As String In {"SP", "SPo", "PV", "PVMin", "PVMax", "OP", "OPMin", "OPMax"}
+                    Dim unit As String = QuantityUnit(param.Member(If(n.StartsWith("OP"), "OPType", "PVType"), New Object() {}).Value())
+                    If unit IsNot Nothing Then CType(CType(ChildOf("Cont", seg.Keys), ModelObject).ChildOf(n, New String() {}), Variable).Rebase(unit)
+                Next
             Next
         End Sub
+
+        ''' <summary>Words of a controller's PV or OP type, first match first, and the base unit the block's own variables of that quantity use ("": none).</summary>
+        Private Shared ReadOnly QuantityUnits(,) As String = {{"fraction", ""}, {"ratio", ""}, {"t diff", "delta K"}, {"subcooling", "delta K"},
+            {"temperature", "C"}, {"pressure", "bar"}, {"level", "m"}, {"duty", "GJ/hr"}, {"mass holdup", "kg"}, {"mole holdup", "kmol"},
+            {"volume flow", "m3/hr"}, {"volume", "m3"}, {"mass", "kg/hr"}, {"mol", "kmol/hr"}}
+
+        ''' <summary>The base unit of the quantity a controller's type names; Nothing when it names none.</summary>
+        Private Shared Function QuantityUnit(ByVal type As Object) As String
+            For i As Integer = 0 To QuantityUnits.GetLength(0) - 1
+                If CStr(type).ToLowerInvariant().Contains(QuantityUnits(i, 0)) Then Return QuantityUnits(i, 1)
+            Next
+            Return Nothing
+        End Function
 
         Public Sub DisableIncrementalUpdate()
             mApp.Simulation.Flowsheet.DisableIncrementalUpdate()

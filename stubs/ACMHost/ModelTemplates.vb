@@ -28,6 +28,13 @@ Namespace AspenCustomModelerLibrary
             End Get
         End Property
 
+        ''' <summary>This declaration with another base unit (a variable whose quantity the host sets).</summary>
+        Public Function WithBaseUnit(ByVal unit As String) As VarDecl
+            Dim d As VarDecl = CType(MemberwiseClone(), VarDecl)
+            d.BaseUnit = unit
+            Return d
+        End Function
+
         ''' <summary>The default value as the variable's type holds it.</summary>
         Public Function DefaultValue() As Object
             Select Case Type

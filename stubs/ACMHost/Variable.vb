@@ -11,7 +11,7 @@ Namespace AspenCustomModelerLibrary
         Implements INamed
 
         Protected ReadOnly mApp As AspenCustomModeler
-        Friend ReadOnly Decl As VarDecl
+        Friend Decl As VarDecl
         Private ReadOnly mPath As String
         Private mValue As Object
         Private mUnits As String
@@ -144,6 +144,13 @@ Namespace AspenCustomModelerLibrary
                 mApp.Notify(Sub(s) s.OnUserChangedVariable(mPath, "Units"))
             End Set
         End Property
+
+        ''' <summary>The host's refresh of a variable whose quantity follows a choice: it takes <paramref name="unit"/> as its base unit and shows it.</summary>
+        Friend Sub Rebase(ByVal unit As String)
+            If unit = Decl.BaseUnit Then Return
+            Decl = Decl.WithBaseUnit(unit)
+            mUnits = unit
+        End Sub
 
         Public Property CurrentUnits As String
             Get
