@@ -547,4 +547,21 @@ Public Class InputPageTests2
         End Using
     End Sub
 
+    ' Species, Simple: the Henry constant's unit picked in the units row is kept in Prop.HUnits
+    ' and shown again.
+    <Fact>
+    Public Sub HenryConstantUnitPickReachesTheBlock()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "Configuration", "Pot")
+                                   SetValue(b, "Prop.PropOption", "Simple")
+                               End Sub)
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            s.PickCell(page.grdSimpleProps.Grid, 0, "Henry constant", "atm")
+            Assert.Equal("atm", CStr(Value(s, "Prop.HUnits")))
+            s.Open("Configuration")
+            s.Open("Species")
+            Assert.Equal("atm", CStr(page.grdSimpleProps.Grid.Rows(0).Cells("Henry constant").Value))
+        End Using
+    End Sub
+
 End Class
