@@ -514,4 +514,38 @@ Public Class InputPageTests2
         End Using
     End Sub
 
+    ' Controller page: the set point and range show the unit of the PV type's quantity, the output
+    ' range that of the OP type's, and a ratio none.
+    <Fact>
+    Public Sub ControllerUnitsFollowThePVAndOPTypes()
+        Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
+            s.Open("Controllers")
+            Dim c As ctlController = CType(s.Open("PIC1"), ctlController)
+            Pick(s, c.cmbPVType, "Pot temperature")
+            Pick(s, c.cmbOPLoc, "Pot")
+            Assert.Equal("Duty", CStr(c.cmbOPType.SelectedItem))
+            Assert.Equal({"C", "C", "GJ/hr"}, {c.txtPVSetPointUOM.Text, c.txtPVMaxUOM.Text, c.txtOPMaxUOM.Text})
+            Pick(s, c.cmbOPLoc, "Reflux splitter")
+            Assert.Equal("", c.txtOPMinUOM.Text)
+            Assert.Equal("C", CStr(CObj(s.Block).Cont("PIC1").PV.Units))
+        End Using
+    End Sub
+
+    ' Species, Simple: the Henry constant's unit picked in the units row is kept in Prop.HUnits
+    ' and shown again.
+    <Fact>
+    Public Sub HenryConstantUnitPickReachesTheBlock()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "Configuration", "Pot")
+                                   SetValue(b, "Prop.PropOption", "Simple")
+                               End Sub)
+            Dim page As ctlSpecies = CType(s.Open("Species"), ctlSpecies)
+            s.PickCell(page.grdSimpleProps.Grid, 0, "Henry constant", "atm")
+            Assert.Equal("atm", CStr(Value(s, "Prop.HUnits")))
+            s.Open("Configuration")
+            s.Open("Species")
+            Assert.Equal("atm", CStr(page.grdSimpleProps.Grid.Rows(0).Cells("Henry constant").Value))
+        End Using
+    End Sub
+
 End Class
