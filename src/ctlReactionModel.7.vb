@@ -413,7 +413,7 @@ Partial Class ctlReactionModel
 
     ''' <summary>
     ''' Shows the kinetics of the reaction picked in CmbKineticsRxn: its class, phase, bases and
-    ''' units, chosen from the valid lists of the reaction configuration.
+    ''' units, chosen from the valid lists of the reaction configuration, and its sections.
     ''' </summary>
     Private Sub CmbKineticsRxn_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbKineticsRxn.SelectedValueChanged
         If CmbKineticsRxn.SelectedIndex < 0 Then Exit Sub
@@ -429,9 +429,72 @@ Partial Class ctlReactionModel
             FillKineticsCombo(cmbPresUnit, KinProc.ValidPresUnit, aRxnCfg.PresUnit)
             FillKineticsCombo(cmbRateUnitVol, KinProc.ValidRateUnitVol, aRxnCfg.RateUnitVol)
             FillKineticsCombo(cmbRateUnitCat, KinProc.ValidRateUnitCatWt, aRxnCfg.RateUnitCatWt)
+            InitialiseKineticsRxn()
         Catch ex As Exception
             Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace)
         Finally
+            isInitialising = wasInitialising
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the sections of reaction iRxn: the custom panel for a Custom reaction, else the kinetic
+    ''' parameters, driving force, adsorption and equilibrium, each box loaded by its Tag as
+    ''' txt_Leave writes it back.
+    ''' </summary>
+    Private Sub InitialiseKineticsRxn()
+        Dim wasInitialising As Boolean = isInitialising
+        isInitialising = True
+        InInitialiseDrivingForce = True
+        Try
+            Dim R As KINPROCLib.Rxn = KinProc.RxnCfg(iRxn)
+            pnlCustom.Visible = (R.Class = "Custom")
+            If R.Class = "Custom" Then
+                ' In front of the sections, which an expand button brings to the front.
+                pnlCustom.BringToFront()
+                m_CR = m_CRs.Item(R.Name)
+                InitialisegrdDefineVariables()
+                InitialiseDefineEquations()
+                Exit Sub
+            End If
+
+            For Each box As TextBox In New TextBox() {TxtK, TxtN, TxtE, TxtTo, txtAf, txtBf, txtCf, txtDf, txtAr, txtBr, txtCr, txtDr}
+                If Not box.Tag.contains(".") Then
+                    box.Text = Utilities.FormatValue(R.NDRxn.Var(box.Tag).Value)
+                ElseIf R.Class <> "Equil" Then
+                    ' An equilibrium reaction has no driving force constants under its class.
+                    box.Text = Utilities.FormatValue(R.NDRxn.Var(R.Class & "(1)" & box.Tag).Value)
+                End If
+            Next
+            For Each cmb As ComboBox In New ComboBox() {CmbEUOM, CmbToUOM}
+                FillKineticsCombo(cmb, ControlContext.Resolve("RxnParam(""" & R.Name & """)." & cmb.Tag).ValidValues("units"), R.NDRxn.Var(cmb.Tag).Unit)
+            Next
+
+            InitialiseCmbRxnDirection()
+            Dim aSet As KINPROCLib.VarColl
+            TableOrderForward = New DataTable
+            TableOrderReverse = New DataTable
+            For Each table As DataTable In New DataTable() {TableOrderForward, TableOrderReverse}
+                table.Columns.Add("Component", GetType(String))
+                table.Columns.Add("Order", GetType(Double))
+                aSet = New KINPROCLib.VarColl
+                IKinProcUtil.ExtractParamSet(R.NDRxn.Var, If(table Is TableOrderForward, "Exponent", "ExponentRev"), aSet)
+                For Each v As KINPROCLib.Var In aSet
+                    table.Rows.Add(v.Name, v.Value)
+                Next
+                table.AcceptChanges()
+            Next
+            grdOrderForward.DataSource = TableOrderForward
+            grdOrderReverse.DataSource = TableOrderReverse
+            ' Both options are cleared first, so the one checked raises its handler (which shows the
+            ' equilibrium section) even when the previous reaction had the same option.
+            optRevParamAuto.Checked = False
+            optRevParamUser.Checked = False
+            If R.RevParamCalc = "Automatic" Then optRevParamAuto.Checked = True Else optRevParamUser.Checked = True
+
+            InitialiseAdsorption()
+        Finally
+            InInitialiseDrivingForce = False
             isInitialising = wasInitialising
         End Try
     End Sub
@@ -461,12 +524,9 @@ Partial Class ctlReactionModel
             If sender Is cmbRxnClass Then
                 IKinProcUtil.SaveClassEdit(aRxnCfg, KinProc, value)
                 UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
-                ' A reaction made custom gets its custom part and section, as one loaded as custom does.
-                If aRxnCfg.Class = "Custom" Then
-                    InitialiseCustomReactions()
-                    InitialisegrdDefineVariables()
-                    InitialiseDefineEquations()
-                End If
+                ' A reaction made custom gets its custom part, then the sections of its new class show.
+                If aRxnCfg.Class = "Custom" Then InitialiseCustomReactions()
+                InitialiseKineticsRxn()
             ElseIf sender Is CmbPhase Then
                 aRxnCfg.Phase = value
                 ControlContext.RxnParam(aRxnCfg.Name).Phase.value = value
