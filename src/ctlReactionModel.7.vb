@@ -524,6 +524,8 @@ Partial Class ctlReactionModel
             If sender Is cmbRxnClass Then
                 IKinProcUtil.SaveClassEdit(aRxnCfg, KinProc, value)
                 UpdateACMRxnClass(aRxnCfg.Name, aRxnCfg.Class)
+                ' The new class's variables reach the model at once, as a name or stoichiometry edit's do.
+                IKinProcUtil.UpdateACMFromKinProc(ControlContext, KinProc)
                 ' A reaction made custom gets its custom part, then the sections of its new class show.
                 If aRxnCfg.Class = "Custom" Then InitialiseCustomReactions()
                 InitialiseKineticsRxn()
