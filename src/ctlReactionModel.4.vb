@@ -27,7 +27,7 @@ Partial Friend Class ctlReactionModel
 
     Private Sub InitializeConfigureFields()
         InitialiseReactions()
-        If CmbPhase.Items.Count = 0 Then FillKineticsCombo(CmbPhase, KinProc.ValidPhase, Nothing)
+        FillKineticsCombo(CmbPhase, KinProc.ValidPhase, CmbPhase.SelectedItem)
         Call InitialisegrdDrivingForceSummary()
         Call InitialisegrdKineticSummary()
     End Sub
