@@ -179,6 +179,46 @@ Public Class ReactionModelTests
         End Using
     End Sub
 
+    ' Picking a reaction on the Kinetics tab shows its own sections: an LHHW reaction's parameters,
+    ' units, orders and adsorption with no custom panel in front, a Custom one's panel.
+    <Fact>
+    Public Sub PickedReactionShowsItsKinetics()
+        Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
+            Dim p = PageWithReaction(s)
+            s.Answer = Sub(f)
+                           Dim d = CType(f, frmEditStoic)
+                           d.txtRxnName.Text = "R2"
+                           CType(d.grdReactants.DataSource, DataTable).Rows.Add("ETHANOL", 1.0)
+                           CType(d.grdProducts.DataSource, DataTable).Rows.Add("WATER", 1.0)
+                           d.btnOK.PerformClick()
+                       End Sub
+            p.btnNew.PerformClick()
+            s.Pump()
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(1))
+            Pick(s, p.cmbRxnClass, "Custom")
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(0))
+            Pick(s, p.cmbRxnClass, "LHHW")
+            p.TabReactionModel.SelectedTab = p.tpgConfiguration
+            s.Pump()
+            p.btnKineticSummary.PerformClick()
+            s.Pump()
+            EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
+            p.TabReactionModel.SelectedTab = p.tpgKinetics
+            s.Pump()
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(1))
+            Assert.True(p.pnlCustom.Visible)
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(0))
+            Assert.False(p.pnlCustom.Visible)
+            Assert.Equal("2.5", p.TxtK.Text)
+            Assert.Equal("kJ/mol", CStr(p.CmbEUOM.SelectedItem))
+            Assert.Equal("METHANOL", CStr(p.grdOrderForward.Rows(0).Cells("Component").Value))
+            Assert.Equal("1", p.TxtAdsPower.Text)
+            Assert.Empty(s.Messages)
+        End Using
+    End Sub
+
     ' A copied model keeps its custom reaction's variable values (matched by position in the copy).
     <Fact>
     Public Sub CopiedModelKeepsCustomVariableValues()
