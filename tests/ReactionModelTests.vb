@@ -20,17 +20,22 @@ Public Class ReactionModelTests
     ''' </summary>
     Private Shared Function PageWithReaction(ByVal s As Session) As ctlReactionModel
         Dim p = CType(s.Open("RM1"), ctlReactionModel)
+        AddReaction(s, p, "R1", "METHANOL", "ETHANOL")
+        Return p
+    End Function
+
+    ''' <summary>Enters a reaction through the page's New button and the stoichiometry dialog.</summary>
+    Private Shared Sub AddReaction(ByVal s As Session, ByVal p As ctlReactionModel, ByVal name As String, ByVal reactant As String, ByVal product As String)
         s.Answer = Sub(f)
                        Dim d = CType(f, frmEditStoic)
-                       d.txtRxnName.Text = "R1"
-                       CType(d.grdReactants.DataSource, DataTable).Rows.Add("METHANOL", 1.0)
-                       CType(d.grdProducts.DataSource, DataTable).Rows.Add("ETHANOL", 1.0)
+                       d.txtRxnName.Text = name
+                       CType(d.grdReactants.DataSource, DataTable).Rows.Add(reactant, 1.0)
+                       CType(d.grdProducts.DataSource, DataTable).Rows.Add(product, 1.0)
                        d.btnOK.PerformClick()
                    End Sub
         p.btnNew.PerformClick()
         s.Pump()
-        Return p
-    End Function
+    End Sub
 
     ''' <summary>Picks a combo item as a user does.</summary>
     Private Shared Sub Pick(ByVal s As Session, ByVal c As ComboBox, ByVal item As String)
@@ -185,15 +190,7 @@ Public Class ReactionModelTests
     Public Sub PickedReactionShowsItsKinetics()
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
             Dim p = PageWithReaction(s)
-            s.Answer = Sub(f)
-                           Dim d = CType(f, frmEditStoic)
-                           d.txtRxnName.Text = "R2"
-                           CType(d.grdReactants.DataSource, DataTable).Rows.Add("ETHANOL", 1.0)
-                           CType(d.grdProducts.DataSource, DataTable).Rows.Add("WATER", 1.0)
-                           d.btnOK.PerformClick()
-                       End Sub
-            p.btnNew.PerformClick()
-            s.Pump()
+            AddReaction(s, p, "R2", "ETHANOL", "WATER")
             p.TabReactionModel.SelectedTab = p.tpgKinetics
             s.Pump()
             Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(1))
