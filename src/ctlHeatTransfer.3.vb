@@ -66,8 +66,8 @@ Partial Friend Class ctlHeatTransfer
           value = ControlContext.Resolve(ARMAttribute).value
         End If
         Row(key) = value
+        Row.EndEdit()
       Next
-      Row.EndEdit()
       ' The next new row's index follows the last set member, for example members 1, 2, 3 give 4.
       grd.NextIndex = item + 1
     End If
@@ -219,8 +219,8 @@ Partial Friend Class ctlHeatTransfer
           value = ControlContext.Resolve(ARMAttribute).value
         End If
         Row(key) = value
+        Row.EndEdit()
       Next
-      Row.EndEdit()
       ' The next new row's index follows the last set member, for example members 1, 2, 3 give 4.
       grd.NextIndex = item + 1
     End If

@@ -755,8 +755,9 @@ Public Class InputPageTests
     End Sub
 
     ' Heat Transfer, Heat Loss tab: the stage heat-loss grid is built with its units row, sections
-    ' typed there (the first cell of a new row too) reach the block, and a start stage outside the
-    ' column's stages leaves the page invalid.
+    ' typed there (the first cell of a new row too) reach the block, a start stage outside the
+    ' column's stages leaves the page invalid until its section is deleted, and the page reopens
+    ' with both section grids emptied.
     <Fact>
     Public Sub HeatTransferStageHeatLossGridWritesItsSections()
         Using s As New Session()
@@ -778,6 +779,30 @@ Public Class InputPageTests
             Assert.True(CBool(b.HeatTransferValid.Value))
             EditCell(s, g, 1, "StartStage", "1")
             Assert.False(CBool(b.HeatTransferValid.Value))
+            ' Row 1 selected, Delete, Yes: without the out-of-range section the page is valid again.
+            Dim delete = Sub(grid As ctlARMGridInf)
+                             grid.Grid.Rows(1).Selected = True
+                             grid.Grid.DeleteSelectedRows()
+                             s.Pump()
+                         End Sub
+            s.Yes = True
+            delete(g)
+            Assert.True(CBool(b.HeatTransferValid.Value))
+            ' Both grids' last sections deleted, the page reopened: a heat-capacity start stage of
+            ' 1 leaves the page invalid, and a section typed into the heat-loss grid reaches the
+            ' block.
+            delete(g)
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatCapacity
+            Tick(s, page.chkHeatCapacities, True)
+            delete(page.grdHeatCap)
+            s.Open("Pressure/Holdups")
+            s.Open("Heat Transfer")
+            EditCell(s, page.grdHeatCap, 1, "StartStage", "1")
+            Assert.False(CBool(b.HeatTransferValid.Value))
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatLoss
+            Assert.Equal("kW/m2/K", CStr(g.Grid.Rows(0).Cells("UEnv").Value))
+            EditCell(s, g, 1, "StartStage", "3")
+            Assert.Equal(3, CInt(b.Resolve("HeatLossSections(1).StartStage").Value))
         End Using
     End Sub
 
