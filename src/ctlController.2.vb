@@ -70,6 +70,7 @@ Partial Friend Class ctlController
         Utils.InitialiseText(txtPVMax, contRoute)
         Utils.InitialiseText(txtOPMin, contRoute)
         Utils.InitialiseText(txtOPMax, contRoute)
+        UpdateOPUOMs()
         Utils.InitialiseRadio(gpbAction, contRoute)
         Utils.InitialiseText(txtGain, contRoute)
         Utils.InitialiseText(txtITime, contRoute)

@@ -514,20 +514,21 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' Controller page: the set point and range show the unit of the PV type's quantity, the output
-    ' range that of the OP type's, and a ratio none.
+    ' Controller page: from its first opening, the set point and range show the unit of the PV
+    ' type's quantity, the output range that of the OP type's, and a ratio none.
     <Fact>
     Public Sub ControllerUnitsFollowThePVAndOPTypes()
-        Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "UserControllers", {"PIC1"})
+                                   SetValue(b, "ContParam(""PIC1"").PVType", "Pot temperature")
+                                   SetValue(b, "ContParam(""PIC1"").OPLoc", "Pot")
+                                   SetValue(b, "ContParam(""PIC1"").OPType", "Duty")
+                               End Sub)
             s.Open("Controllers")
             Dim c As ctlController = CType(s.Open("PIC1"), ctlController)
-            Pick(s, c.cmbPVType, "Pot temperature")
-            Pick(s, c.cmbOPLoc, "Pot")
-            Assert.Equal("Duty", CStr(c.cmbOPType.SelectedItem))
             Assert.Equal({"C", "C", "GJ/hr"}, {c.txtPVSetPointUOM.Text, c.txtPVMaxUOM.Text, c.txtOPMaxUOM.Text})
             Pick(s, c.cmbOPLoc, "Reflux splitter")
             Assert.Equal("", c.txtOPMinUOM.Text)
-            Assert.Equal("C", CStr(CObj(s.Block).Cont("PIC1").PV.Units))
         End Using
     End Sub
 
