@@ -69,7 +69,8 @@ Public Class AttachTests
     End Sub
 
     ' Handed a value that is not a block, the control keeps its block; handed a refused block, it
-    ' leaves the host: the host's Run and Rewind reach no sink.
+    ' leaves the host: its component timer stops before it disposes itself (a disposed timer
+    ' reads as stopped, so it is read at its disposal) and the host's Run and Rewind reach no sink.
     <Fact>
     Public Sub AttachRefusedAfterABlockKeepsTheBlockOrLeavesTheHost()
         Using s As New Session()
@@ -77,8 +78,12 @@ Public Class AttachTests
             Assert.Same(s.Block, s.Control.ControlContext)
             Dim b2 As Object = s.Host.Simulation.Flowsheet.AddBlock("B2")
             b2.InitMode.Value = "Initialization"
+            Dim timerRunsAtDispose As Boolean = True
+            AddHandler s.Control.ComponentChangeTimer.Disposed,
+                Sub() timerRunsAtDispose = s.Control.ComponentChangeTimer.Enabled
             s.Control.ControlContext = b2
             Assert.Empty(s.Host.EventSinks)
+            Assert.False(timerRunsAtDispose)
             s.Host.Simulation.Run()
             s.Host.Simulation.Rewind()
             s.Pump()
