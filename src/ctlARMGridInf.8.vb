@@ -119,7 +119,9 @@ Partial Public Class ctlARMGridInf
         If info Is Nothing OrElse Not info.AllowEdit Then Exit Sub
         If Me.HasUnitsRow AndAlso mTable.Rows.Count > 0 AndAlso theRow Is mTable.Rows(0) Then
             ' A column whose units come from another variable keeps the picked unit there.
-            If info.CustomUnitRoute <> "" AndAlso Not theRow.IsNull(col) Then ControlContext.resolve(info.CustomUnitRoute).value = theRow(col)
+            If info.CustomUnitRoute <> "" AndAlso Not theRow.IsNull(col) Then
+                ControlContext.resolve(info.CustomUnitRoute).value = theRow(col)
+            End If
             If Not info.HasUnits OrElse theRow.IsNull(col) Then Exit Sub
             Dim wasInitialising As Boolean = Me.IsInitialising
             Me.IsInitialising = True

@@ -135,7 +135,10 @@ Namespace AspenCustomModelerLibrary
             Next
         End Sub
 
-        ''' <summary>Words of a controller's PV or OP type, first match first, and the base unit the block's own variables of that quantity use ("": none).</summary>
+        ''' <summary>
+        ''' Words of a controller's PV or OP type, first match first, and the base unit the block's own
+        ''' variables of that quantity use ("": none).
+        ''' </summary>
         Private Shared ReadOnly QuantityUnits(,) As String = {{"fraction", ""}, {"ratio", ""}, {"t diff", "delta K"}, {"subcooling", "delta K"},
             {"temperature", "C"}, {"pressure", "bar"}, {"level", "m"}, {"duty", "GJ/hr"}, {"mass holdup", "kg"}, {"mole holdup", "kmol"},
             {"volume flow", "m3/hr"}, {"volume", "m3"}, {"mass", "kg/hr"}, {"mol", "kmol/hr"}}

@@ -145,7 +145,10 @@ Namespace AspenCustomModelerLibrary
             End Set
         End Property
 
-        ''' <summary>The host's refresh of a variable whose quantity follows a choice: it takes <paramref name="unit"/> as its base unit and shows it.</summary>
+        ''' <summary>
+        ''' The host's refresh of a variable whose quantity follows a choice: it takes
+        ''' <paramref name="unit"/> as its base unit and shows it.
+        ''' </summary>
         Friend Sub Rebase(ByVal unit As String)
             If unit = Decl.BaseUnit Then Return
             Decl = Decl.WithBaseUnit(unit)
