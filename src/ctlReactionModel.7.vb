@@ -462,8 +462,11 @@ Partial Class ctlReactionModel
                 If Not box.Tag.contains(".") Then
                     box.Text = Utilities.FormatValue(R.NDRxn.Var(box.Tag).Value)
                 ElseIf R.Class <> "Equil" Then
-                    ' An equilibrium reaction has no driving force constants under its class.
                     box.Text = Utilities.FormatValue(R.NDRxn.Var(R.Class & "(1)" & box.Tag).Value)
+                Else
+                    ' An equilibrium reaction has no driving force constants under its class: the
+                    ' box is cleared, so none of the reaction shown before stays in it.
+                    box.Text = ""
                 End If
             Next
             For Each cmb As ComboBox In New ComboBox() {CmbEUOM, CmbToUOM}

@@ -185,18 +185,30 @@ Public Class ReactionModelTests
     End Sub
 
     ' Picking a reaction on the Kinetics tab shows its own sections: an LHHW reaction's parameters,
-    ' units, orders and adsorption with no custom panel in front, a Custom one's panel.
+    ' units, orders, driving force and adsorption with no custom panel in front, a Custom one's
+    ' panel and variables, an Equil one's option and no driving force constants.
     <Fact>
     Public Sub PickedReactionShowsItsKinetics()
         Using s As New Session(Sub(h, b) SetValue(b, "ReactionModelsSet", {"RM1"}))
             Dim p = PageWithReaction(s)
             AddReaction(s, p, "R2", "ETHANOL", "WATER")
+            AddReaction(s, p, "R3", "WATER", "METHANOL")
+            ' A reverse order of R1 in the block, which the reopened page reads.
+            SetValue(RM1(s), "RxnParam(""R1"").ExponentRev(""ETHANOL"")", 2.0)
+            s.Open("Reaction Models")
+            s.Open("RM1")
             p.TabReactionModel.SelectedTab = p.tpgKinetics
             s.Pump()
             Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(1))
             Pick(s, p.cmbRxnClass, "Custom")
+            EditCell(s, p.grdDefineVariables, 0, "Variable", "k2")
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(2))
+            Pick(s, p.cmbRxnClass, "Equil")
             Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(0))
             Pick(s, p.cmbRxnClass, "LHHW")
+            p.optRevParamUser.PerformClick()
+            Pick(s, p.cmbRxnDirection, "Reverse")
+            s.Type(p.txtAr, "2.2")
             p.TabReactionModel.SelectedTab = p.tpgConfiguration
             s.Pump()
             p.btnKineticSummary.PerformClick()
@@ -204,14 +216,21 @@ Public Class ReactionModelTests
             EditCell(s, p.grdKineticSummary, 0, "Ar", "2.5")
             p.TabReactionModel.SelectedTab = p.tpgKinetics
             s.Pump()
+            Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(2))
+            Assert.True(p.optRevParamAuto.Checked)
+            Assert.Equal("", p.txtAr.Text)
             Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(1))
             Assert.True(p.pnlCustom.Visible)
+            Assert.Equal("k2", CStr(p.grdDefineVariables.Rows(0).Cells("Variable").Value))
             Pick(s, p.CmbKineticsRxn, p.CmbKineticsRxn.Items(0))
             Assert.False(p.pnlCustom.Visible)
             Assert.Equal("2.5", p.TxtK.Text)
             Assert.Equal("kJ/mol", CStr(p.CmbEUOM.SelectedItem))
             Assert.Equal("METHANOL", CStr(p.grdOrderForward.Rows(0).Cells("Component").Value))
             Assert.Equal("1", p.TxtAdsPower.Text)
+            Assert.Equal("2.2", p.txtAr.Text)
+            Assert.Equal("Forward", CStr(p.cmbRxnDirection.SelectedItem))
+            Assert.Equal("ETHANOL", CStr(p.grdOrderReverse.Rows(0).Cells("Component").Value))
             Assert.Empty(s.Messages)
         End Using
     End Sub
