@@ -659,9 +659,10 @@ Public Class InputPageTests
     Public Sub HeatTransferHeatLossHeatCapacityAndSideDuties()
         Using s As New Session(Sub(h, blk)
                                    CObj(blk).TAmb.Value = 20.0
+                                   CObj(blk).NStage.Value = 6
                                    For Each section As String In {"HeatLossSections(1)", "HeatCapSections(1)"}
                                        CObj(blk).Resolve(section & ".StartStage").Value = 2
-                                       CObj(blk).Resolve(section & ".EndStage").Value = 9
+                                       CObj(blk).Resolve(section & ".EndStage").Value = 5
                                    Next
                                End Sub)
             Dim b As Object = s.Block
@@ -688,7 +689,7 @@ Public Class InputPageTests
             page.tabHeatTransfer.SelectedTab = page.tpgSideDuties
             Assert.True(page.grdSideDuty.Visible)
             Dim g = page.grdSideDuty
-            Assert.Equal({"2", "3", "4", "5", "6", "7", "8", "9"}, Enumerable.Range(1, g.Grid.RowCount - 1).Select(Function(i) CStr(g.Grid.Rows(i).Cells(0).Value)).ToArray())
+            Assert.Equal({"2", "3", "4", "5"}, Enumerable.Range(1, g.Grid.RowCount - 1).Select(Function(i) CStr(g.Grid.Rows(i).Cells(0).Value)).ToArray())
             EditCell(s, g, RowOf(g, "3"), "Duty", "1.5")
             Assert.Equal(1.5, CDbl(b.Resolve("Stage(3).Duty").Value("GJ/hr")), 6)
             Assert.True(CBool(b.HeatTransferValid.Value))

@@ -502,7 +502,7 @@ Public Class ResultsTests
     Public Sub ProfileResultsShowStagesNowAndAtTheEndOfAStep()
         Using s As New Session()
             Dim b As Object = s.Block
-            b.NStageAct.Value = 3
+            b.NStage.Value = 3
             b.StoreOpStepResults.Value = True
             b.OpSteps.Value = New String() {"Heat"}
             b.T(1).Value = 60.0

@@ -225,8 +225,10 @@ Namespace AspenCustomModelerLibrary
         ''' holds ChargeStreams and, with UseExternalStreams, ExternalChargeStreams; DefaultControllers the
         ''' drum level controllers (DrumLevel, or DrumLevel1 and DrumLevel2 with two liquids) while a reflux
         ''' drum is required and pressures are calculated; Controllers holds UserControllers and DefaultControllers.
+        ''' NStageAct, the active stage count, is kept the same way: 1 for a Pot, 2 for a Pot + overhead
+        ''' condenser (condenser and pot), NStage for a Batch distillation column.
         ''' </summary>
-        Friend Function DerivedSet(ByVal name As String) As HostSet
+        Friend Function DerivedSet(ByVal name As String) As Object
             Dim s As HostSet
             Select Case name.ToLowerInvariant()
                 Case "allchargestreams"
@@ -251,6 +253,11 @@ Namespace AspenCustomModelerLibrary
                     For Each e As Object In DerivedSet("DefaultControllers")
                         s.AddValues(e)
                     Next
+                Case "nstageact"
+                    Dim configuration As String = CStr(Member("Configuration", New Object() {}).Value())
+                    If configuration = "Pot" Then Return 1
+                    If configuration = "Pot + overhead condenser" Then Return 2
+                    Return Member("NStage", New Object() {}).Value()
                 Case Else
                     Return Nothing
             End Select

@@ -69,7 +69,7 @@ Namespace AspenCustomModelerLibrary
                 If IsSet AndAlso HostSet.IsNumericKey(unit) Then Return CType(held, HostSet)(unit)
                 If IsSet Then Return New HostSet(CType(held, IEnumerable))
                 If Decl.Type = "real" Then Return UnitTable.FromBase(CDbl(mValue), Decl.BaseUnit, UnitName(unit))
-                Return mValue
+                Return held
             End Get
             Set(ByVal v As Object)
                 mValue = Coerce(v, UnitName(unit))
@@ -79,10 +79,10 @@ Namespace AspenCustomModelerLibrary
             End Set
         End Property
 
-        ''' <summary>A set of the block that its model keeps from other sets (ModelObject.DerivedSet), or Nothing.</summary>
-        Private Function Derived() As HostSet
+        ''' <summary>A set or value of the block that its model keeps from others (ModelObject.DerivedSet), or Nothing.</summary>
+        Private Function Derived() As Object
             Dim dot As Integer = mPath.IndexOf("."c)
-            If Not IsSet OrElse dot < 0 OrElse Decl.Path.Contains(".") Then Return Nothing
+            If dot < 0 OrElse Decl.Path.Contains(".") Then Return Nothing
             Dim block As ModelObject = TryCast(mApp.Simulation.Flowsheet.Resolve(mPath.Substring(0, dot)), ModelObject)
             Return If(block Is Nothing, Nothing, block.DerivedSet(Decl.Path))
         End Function
