@@ -65,10 +65,10 @@ Namespace AspenCustomModelerLibrary
         ''' </summary>
         Public Property Value(Optional ByVal unit As Object = Nothing) As Object
             Get
+                If Decl.Type = "real" Then Return UnitTable.FromBase(CDbl(mValue), Decl.BaseUnit, UnitName(unit))
                 Dim held As Object = If(Derived(), mValue)
                 If IsSet AndAlso HostSet.IsNumericKey(unit) Then Return CType(held, HostSet)(unit)
                 If IsSet Then Return New HostSet(CType(held, IEnumerable))
-                If Decl.Type = "real" Then Return UnitTable.FromBase(CDbl(mValue), Decl.BaseUnit, UnitName(unit))
                 Return held
             End Get
             Set(ByVal v As Object)
