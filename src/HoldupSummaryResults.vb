@@ -419,6 +419,9 @@ Partial Class HoldupSummaryResults
                 listIntV = Nothing
             End If
 
+        Else
+            listIntL = Nothing
+            listIntV = Nothing
         End If
 
     End Sub

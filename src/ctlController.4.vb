@@ -55,7 +55,7 @@ Partial Class ctlController
 		Dim sRoute As String = ACMAttribute & "(""" & Index & """)"
 		' The selection is written to the model before the fields are toggled.
 		Utils.StringUpdate(cmb, sRoute, False, False)
-		Select Case cmb.SelectedItem.ToString
+		Select Case CStr(cmb.SelectedItem)
 			Case "Pot liquid level", "Drum liquid level", "Pot liquid mass holdup", "Pot liquid mole holdup", "Pot liquid volume"
 				EnablePVSetPoint(True)
 				EnablePVStage(False)

@@ -497,7 +497,7 @@ Public Class InputPageTests2
     End Sub
 
     ' Controller page: the PV type chosen stays over reopenings, while the types the column lacks
-    ' are taken off its list.
+    ' are taken off its list; after a switch to a pot, a type it lacks leaves the page blank.
     <Fact>
     Public Sub ControllerPVTypeStaysAsChosenOverReopenings()
         Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
@@ -511,6 +511,14 @@ Public Class InputPageTests2
             Assert.Equal("Reflux ratio", CStr(Value(s, "ContParam(""PIC1"").PVType")))
             Assert.Equal("Reflux ratio", CStr(c.cmbPVType.SelectedItem))
             Assert.DoesNotContain("Drum liquid level", c.cmbPVType.Items.Cast(Of String)())
+            ' A pot has no reflux ratio: the page opens with no PV type, and a later pick is written.
+            CType(s.Open("Configuration"), ctlSetup).rbTank.PerformClick()
+            s.Pump()
+            s.Open("Controllers")
+            Assert.Same(c, s.Open("PIC1"))
+            Assert.Null(c.cmbPVType.SelectedItem)
+            Pick(s, c.cmbPVType, "Pot temperature")
+            Assert.Equal("Pot temperature", CStr(Value(s, "ContParam(""PIC1"").PVType")))
         End Using
     End Sub
 

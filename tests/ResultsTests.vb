@@ -183,6 +183,15 @@ Public Class ResultsTests
             Assert.Equal(120.0, Num(g, 1, 2), 6)
             Assert.Equal(100.0, Num(g, 1, 3), 6)
             Assert.Equal(60.0, Num(g, 3, 3), 6)
+            ' The column's tray/packing columns go with a switch to a pot.
+            Dim headers = Function() Enumerable.Range(0, g.ColumnsCount).Select(Function(c) CStr(g(0, c).Value)).ToArray()
+            Assert.Contains("Tray/Pack Liq.", headers())
+            CType(s.Open("Configuration"), ctlSetup).rbTankOverheadCondenser.PerformClick()
+            s.Pump()
+            s.Open("Holdup Summary Results")
+            Update(s)
+            Assert.DoesNotContain("Tray/Pack Liq.", headers())
+            Assert.DoesNotContain("Tray/Pack Vap.", headers())
         End Using
     End Sub
 
