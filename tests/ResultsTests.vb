@@ -189,7 +189,6 @@ Public Class ResultsTests
             CType(s.Open("Configuration"), ctlSetup).rbTankOverheadCondenser.PerformClick()
             s.Pump()
             s.Open("Holdup Summary Results")
-            Update(s)
             Assert.DoesNotContain("Tray/Pack Liq.", headers())
             Assert.DoesNotContain("Tray/Pack Vap.", headers())
         End Using
