@@ -32,6 +32,9 @@ Friend NotInheritable Class Session
         Window.Controls.Add(Control)
         Window.Show()
         Control.ControlContext = Block
+        ' The component timer's first tick (CheckComponentListChange) reinitialises the open page
+        ' 3 s after the start; a user acts after it, and so does a test however slowly it runs.
+        If Control.ComponentChangeTimer.Enabled Then Control.CheckComponentListChange()
         Pump()
     End Sub
 
