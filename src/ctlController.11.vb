@@ -35,6 +35,8 @@ Partial Friend Class ctlController
             If item.StartsWith("External exchanger cooling ") AndAlso Not ht.ExtHXCooling.value Then keep = False
             If Not keep Then cmbPVType.Items.RemoveAt(i)
         Next
+        ' Each removal can shift the selection: the boxes follow the final one.
+        cmbPVType_SelectedValueChanged(cmbPVType, EventArgs.Empty)
         Utils.IsInitialising = wasInitialising
     End Sub
 
@@ -88,20 +90,23 @@ Partial Friend Class ctlController
             (condType <> "Partial" AndAlso (pvType.StartsWith("Distillate ") OrElse pvType.StartsWith("Condenser ")))
 
         cmbPVPhase.Items.Clear()
-        For Each phase As String In phaseVar.ValidValues
-            Select Case phase
-                Case " ", ""
-                    ' Added once at the end.
-                Case "Liquid"
-                    If validPhases = "Vapor-Liquid" Then cmbPVPhase.Items.Add(phase)
-                Case "Liquid 1", "Liquid 2"
-                    If validPhases <> "Vapor-Liquid" Then cmbPVPhase.Items.Add(phase)
-                Case "Vapor"
-                    If Not noVapor Then cmbPVPhase.Items.Add(phase)
-                Case Else
-                    cmbPVPhase.Items.Add(phase)
-            End Select
-        Next
+        ' Only the types that take a phase, as the PV type handler has them, list any.
+        If pvType.EndsWith(" fraction") OrElse (pvType = "Reflux ratio" AndAlso validPhases <> "Vapor-Liquid") Then
+            For Each phase As String In phaseVar.ValidValues
+                Select Case phase
+                    Case " ", ""
+                        ' Added once at the end.
+                    Case "Liquid"
+                        If validPhases = "Vapor-Liquid" Then cmbPVPhase.Items.Add(phase)
+                    Case "Liquid 1", "Liquid 2"
+                        If validPhases <> "Vapor-Liquid" Then cmbPVPhase.Items.Add(phase)
+                    Case "Vapor"
+                        If Not noVapor Then cmbPVPhase.Items.Add(phase)
+                    Case Else
+                        cmbPVPhase.Items.Add(phase)
+                End Select
+            Next
+        End If
         cmbPVPhase.Items.Add(" ")
         If cmbPVPhase.Items.Contains(current) Then cmbPVPhase.SelectedItem = current
     End Sub

@@ -167,7 +167,7 @@ Partial Friend Class ctlHeatTransfer
     ''' </summary>
     Private Sub tpgHeatLoss_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpgHeatLoss.Validated
         Dim oldValid As Boolean = Utils.PageValidP(tpgHeatLoss)
-        Dim newValid As Boolean = Not (grdHeatLoss.Visible AndAlso grdHeatLoss.Enabled AndAlso Not grdHeatLoss.Validate())
+        Dim newValid As Boolean = Not (grdHeatLoss.Enabled AndAlso Not grdHeatLoss.Validate())
         If Not newValid Then AppendMsg("Stage heat loss table is not complete")
         If oldValid <> newValid Then RaiseEvent PageValidChanged(tpgHeatLoss, newValid)
     End Sub
@@ -177,7 +177,7 @@ Partial Friend Class ctlHeatTransfer
     ''' </summary>
     Private Sub tpgHeatCapacity_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpgHeatCapacity.Validated
         Dim oldValid As Boolean = Utils.PageValidP(tpgHeatCapacity)
-        Dim newValid As Boolean = Not (grdHeatCap.Visible AndAlso grdHeatCap.Enabled AndAlso Not grdHeatCap.Validate())
+        Dim newValid As Boolean = Not (grdHeatCap.Enabled AndAlso Not grdHeatCap.Validate())
         If Not newValid Then AppendMsg("Stage heat capacity table is not complete")
         If oldValid <> newValid Then RaiseEvent PageValidChanged(tpgHeatCapacity, newValid)
     End Sub

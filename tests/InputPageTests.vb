@@ -780,6 +780,12 @@ Public Class InputPageTests
             Assert.True(CBool(b.HeatTransferValid.Value))
             EditCell(s, g, 1, "StartStage", "1")
             Assert.False(CBool(b.HeatTransferValid.Value))
+            ' Shown on another tab, and reloaded there, the incomplete table still counts.
+            page.tabHeatTransfer.SelectedTab = page.tpgConfiguration
+            s.Open("Pressure/Holdups")
+            s.Open("Heat Transfer")
+            Assert.False(CBool(b.HeatTransferValid.Value))
+            page.tabHeatTransfer.SelectedTab = page.tpgHeatLoss
             ' Row 1 selected, Delete, Yes: without the out-of-range section the page is valid again.
             Dim delete = Sub(grid As ctlARMGridInf)
                              grid.Grid.Rows(1).Selected = True

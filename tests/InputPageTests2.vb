@@ -497,7 +497,8 @@ Public Class InputPageTests2
     End Sub
 
     ' Controller page: the PV type chosen stays over reopenings, while the types the column lacks
-    ' are taken off its list; after a switch to a pot, a type it lacks leaves the page blank.
+    ' are taken off its list, with phase and component boxes only for a type that takes them;
+    ' after a switch to a pot, a type it lacks leaves the page blank.
     <Fact>
     Public Sub ControllerPVTypeStaysAsChosenOverReopenings()
         Using s As New Session(Sub(h, b) SetValue(b, "UserControllers", {"PIC1"}))
@@ -511,6 +512,8 @@ Public Class InputPageTests2
             Assert.Equal("Reflux ratio", CStr(Value(s, "ContParam(""PIC1"").PVType")))
             Assert.Equal("Reflux ratio", CStr(c.cmbPVType.SelectedItem))
             Assert.DoesNotContain("Drum liquid level", c.cmbPVType.Items.Cast(Of String)())
+            Assert.False(c.cmbPVPhase.Enabled)
+            Assert.Equal("", Trim(CStr(c.cmbPVPhase.SelectedItem)))
             ' A pot has no reflux ratio: the page opens with no PV type, and a later pick is written.
             CType(s.Open("Configuration"), ctlSetup).rbTank.PerformClick()
             s.Pump()
@@ -519,6 +522,14 @@ Public Class InputPageTests2
             Assert.Null(c.cmbPVType.SelectedItem)
             Pick(s, c.cmbPVType, "Pot temperature")
             Assert.Equal("Pot temperature", CStr(Value(s, "ContParam(""PIC1"").PVType")))
+            ' Reopened on a type that takes neither, the phase and component boxes stay off.
+            Pick(s, c.cmbPVType, "Pot pressure")
+            s.Open("Controllers")
+            s.Open("PIC1")
+            Assert.False(c.cmbPVPhase.Enabled)
+            Assert.False(c.cmbPVComponent.Enabled)
+            Assert.Equal("", c.ErrProvider.GetError(c.lblPVPhase))
+            Assert.Equal("", c.ErrProvider.GetError(c.lblPVComponent))
         End Using
     End Sub
 
