@@ -53,8 +53,8 @@ Public Class ACMEventHandler
 
     Public Property ACMObject() As AspenCustomModelerLibrary.AspenCustomModeler
         Set(value As AspenCustomModelerLibrary.AspenCustomModeler)
-            ' The sink is removed only when the object is cleared to Nothing.
-            If Not mvarACMObject Is Nothing And value Is Nothing Then RemoveEventSink()
+            ' The sink is removed when the object is cleared to Nothing or replaced by another object.
+            If Not mvarACMObject Is Nothing And Not value Is mvarACMObject Then RemoveEventSink()
             mvarACMObject = value
             ' AddEventSink registers at most once while the sink flag is set.
             If Not mvarACMObject Is Nothing Then AddEventSink()
