@@ -65,12 +65,12 @@ Partial Friend Class ctlOperatingSteps
                 Case "Liquid distillate receiver", "Liquid 1 distillate receiver", "Liquid 2 distillate receiver", _
                      "Vapor distillate receiver", "2nd condenser liquid receiver", "2nd condenser liquid 1 receiver", _
                      "2nd condenser liquid 2 receiver", "2nd condenser vapor receiver", "Reflux drum dump", _
-                     "Reflux drum dump receiver", "Reflux drum liquid 1 dump deceiver", "Reflux drum liquid 2 dump receiver"
+                     "Reflux drum dump receiver", "Reflux drum liquid 1 dump receiver", "Reflux drum liquid 2 dump receiver"
                     ' Receiver locations take neither a dependency nor a variable.
                     cmbDepends.Enabled = False
                     cmbVar.Enabled = False
                 ' This case enables only cmbVar and leaves cmbDepends in whatever state it was in.
-                Case "Condenser", "Pot", "2nd condenser", "Reflux Drum", "Column"
+                Case "Condenser", "Pot", "2nd condenser", "Reflux drum", "Column"
                     cmbVar.Enabled = True
                 Case "Reflux splitter", "Side stream receiver", "Charge stream", _
                     "Controller", "Jacket", "Coils", "External exchanger", "Reflux Drum"
@@ -168,6 +168,7 @@ Partial Friend Class ctlOperatingSteps
             ' Three extra characters give each item some padding.
             drx = CInt(Max(drx, g.MeasureString(s & "XXX", flt).Width()))
         Next
+        g.Dispose()
         ' The drop-down is never narrower than the combo itself.
         cmb.DropDownWidth = Max(cmb.Width, drx)
     End Sub
