@@ -221,6 +221,7 @@ Partial Class ctlReactionModel
         Dim currentRow As Integer
         Dim currentDataRow As DataRow
         Dim iNewIRxn As Integer = 0
+        Dim iOldIRxn As Integer = iRxn
         Try
             RowCount = TableRxnCfg.Rows.Count
             If RowCount > 0 Then
@@ -229,10 +230,13 @@ Partial Class ctlReactionModel
                     If currentDataRow.RowState <> DataRowState.Deleted Then
                         iNewIRxn = iNewIRxn + 1
                         currentDataRow("IRxn") = iNewIRxn
+                        If currentRow = iOldIRxn - 1 Then
+                            iRxn = iNewIRxn
+                        End If
                     End If
-                    If iRxn <> 0 Then
+                    If iOldIRxn <> 0 Then
                         ' check if iRxn was deleted
-                        If TableRxnCfg.Rows(iRxn - 1).RowState = DataRowState.Deleted Then
+                        If TableRxnCfg.Rows(iOldIRxn - 1).RowState = DataRowState.Deleted Then
                             iRxn = 0
                         End If
                     End If
