@@ -405,6 +405,23 @@ Partial Public Class KinProcUtil
             Target.EnableIncrementalUpdate()
 
         Catch ex As Exception
+            ' Remove the temporary reaction and class slot if they are still in the target, then
+            ' pass the error on to the caller.
+            If Last_pKinCls > 0 Then
+                Target.DisableIncrementalUpdate()
+                If Target.NCls.value = Last_pKinCls Then
+                    RxnSetValues = Target.RxnSet.value
+                    Try
+                        RxnSetValues.RemoveValues(RxnSetName)
+                        Target.RxnSet.value = RxnSetValues
+                        Target.NRxn.value = RxnSetValues.count
+                    Catch
+                    End Try
+                    Target.NCls.value = Last_pKinCls - 1
+                End If
+                Target.EnableIncrementalUpdate()
+            End If
+            Throw
         End Try
     End Sub
 
