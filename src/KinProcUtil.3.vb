@@ -99,6 +99,7 @@ Partial Public Class KinProcUtil
             Call PutKinGrp(Varx, Pfx, Class_Renamed.NDCls)
         End If
 
+        K = Nothing
         On Error Resume Next
             K = Target.RxnParam(RxnSeed)
         On Error GoTo 0
