@@ -41,7 +41,7 @@ Partial Public Class KinProcUtil
                 Next Reactant
 
                 For Each Reactant In Reaction.Products
-                    If Not InTheSet(Reactant.name, KinProc.KinModule.Component) Then
+                    If Not InTheSet(Reactant.name, ComponentList) Then
                         Bad = True
                         Exit For
                     End If
@@ -99,6 +99,8 @@ E99:
         RemoveProducts = New KINPROCLib.StrColl
 
         For Each Reaction In KinProc.RxnCfg
+            RemoveReactants = New KINPROCLib.StrColl
+            RemoveProducts = New KINPROCLib.StrColl
             For Each Reactant In Reaction.Reactants
                 If Not InTheSet(Reactant.name, KinProc.KinModule.Component) Then
                     RemoveReactants.Add(Reactant.name)
