@@ -6,7 +6,7 @@ Partial Public Class KinProcUtil
 
 	''' <summary>
 	''' Copies the whole KinProc setup into ACMRxnCfgStruct. Any exception inside the Try ends the
-	''' copy at that point, and nothing is reported to the caller, so the structure can be left
+	''' copy at that point and is reported to the user, so the structure can be left
 	''' partly updated.
 	''' </summary>
 	Public Sub UpdateACMFromKinProc(ByVal ACMRxnCfgStruct As Object, ByRef KinProc As KINPROCLib.ProcCfg)
@@ -237,7 +237,11 @@ Partial Public Class KinProcUtil
 
 
         Catch ex As Exception
-
+            Try
+                ACMRxnCfgStruct.EnableIncrementalUpdate()
+            Catch
+            End Try
+            Utilities.ABMDlgMsgBox(ex.Message)
         End Try
 
 	End Sub
