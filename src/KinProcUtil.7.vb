@@ -66,7 +66,7 @@ Partial Public Class KinProcUtil
                 nAdsTerm = CShort(Cls.NDCls.Param(VarName).value)
                 ClsPrm.GLHHW(iGLHHW).NAdsTerm.value = nAdsTerm
                 For ic = 1 To nAdsTerm
-                    path = "GLHHW(" & iClsParam & ").AdsParam(" & ic & ").Exponent"
+                    path = "GLHHW(" & iGLHHW & ").AdsParam(" & ic & ").Exponent"
                     sst = New KINPROCLib.VarColl
                     Call ExtractParamSet(Cls.NDCls.Var, path, sst)
                     NewStrSet = ACMRxnCfgStruct.NewStringSet
@@ -273,10 +273,11 @@ Partial Public Class KinProcUtil
 
     Public Sub UpdateRxnFromDataRow(ByRef theRow As DataRow, ByVal Rxn As KINPROCLib.Rxn)
         Rxn.Name = theRow.Item("Name")
-        ' An unchecked box sets the status to Off. A checked box leaves the status as it was and
-        ' never turns it back On.
+        ' An unchecked box sets the status to Off. A checked box sets the status to On.
         If Not theRow.Item("Active") = True Then
             Rxn.Status = "Off"
+        Else
+            Rxn.Status = "On"
         End If
         Rxn.Stoic = theRow.Item("Stoichiometry")
     End Sub
