@@ -78,7 +78,7 @@ Partial Public Class KinProcUtil
 
             .ValidRevParamCalc.Add("Automatic")
 
-            .ValidPresUnit.Add("User-Specified")
+            .ValidRevParamCalc.Add("User-Specified")
         End With
 
     End Sub
