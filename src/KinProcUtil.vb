@@ -6,7 +6,7 @@ Imports KINPROCLib
 Partial Public Class KinProcUtil
 
     Public Sub InitKinProcFromACM(ByVal ACMRxnCfgStruct As Object, ByRef KinProc As KINPROCLib.ProcCfg)
-        ' An exception in any step ends the whole setup with no message, and the steps after it do
+        ' An exception in any step ends the whole setup with a message, and the steps after it do
         ' not run.
         Try
             InitKinModule(ACMRxnCfgStruct, KinProc)
@@ -37,6 +37,7 @@ Partial Public Class KinProcUtil
             ParseStoic(KinProc)
             SetValidAttr(ACMRxnCfgStruct, KinProc)
         Catch ex As Exception
+            Utilities.ABMDlgMsgBox(ex.Message)
         End Try
     End Sub
     Private Sub ParseStoic(ByRef KinProc As KINPROCLib.ProcCfg)
@@ -103,7 +104,7 @@ Partial Public Class KinProcUtil
 
             For IKinCls = 1 To ACMClsID.count
                 ClassID = ACMClsID.item(IKinCls)
-                If Not Utilities.StringSetContains(ClassID, ACMClsID) Then
+                If Not Utilities.StringSetContains(ClassID, ActiveKinClsID) Then
                     RmKinClsID.Add(ClassID)
                 End If
             Next
@@ -127,7 +128,7 @@ Partial Public Class KinProcUtil
             Next
 
         Catch ex As Exception
-
+            Utilities.ABMDlgMsgBox(ex.Message)
         End Try
     End Sub
     Private Sub InitActiveKinCls(ByRef Target As Object, ByRef ActiveKinCls As KINPROCLib.StrColl, ByRef KinProc As KINPROCLib.ProcCfg)
