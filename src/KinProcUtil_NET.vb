@@ -43,7 +43,7 @@ Partial Public Class KinProcUtil
             RxnParam.CBasis.value = Rxn.CBasis.Name
             RxnParam.RBasis.value = Rxn.RBasis.Name
             ' 8/15/00 Could we ever want a kinetic method for equilibrium reactions???
-            If StrComp(Rxn.Class, "Equil", VB.CompareMethod.Text) = 1 Then RxnParam.KMethod.value = Rxn.KMethod
+            If StrComp(Rxn.Class, "Equil", VB.CompareMethod.Text) <> 0 Then RxnParam.KMethod.value = Rxn.KMethod
             ' 10/31/02 Isn't every reaction reversible these days ?????  ' 8/15/00
             If (StrComp(Rxn.Class, "Equil", VB.CompareMethod.Text) = 0) Or Rxn.Reversible Then
                 ' The equilibrium method is written only for Equil class or reversible reactions.
@@ -186,6 +186,11 @@ Partial Public Class KinProcUtil
                 End If
             Next GivenName
         Catch ex As Exception
+            Try
+                ACMRxnCfgStruct.EnableIncrementalUpdate()
+            Catch
+            End Try
+            Throw
         End Try
     End Sub
 #End Region
