@@ -250,7 +250,7 @@ Public Class TPSARPack
                                             If numPackSizes > 0 Then
                                                 Dim sizeCntr As Integer
 
-                                                For sizeCntr = 0 To numPackSizes
+                                                For sizeCntr = 0 To numPackSizes - 1
                                                     Dim size As New CodeName
                                                     If getPackSizeByIndexC(packTypeP, vendorP, materialP, sizeCntr, size) = 0 Then
                                                         If Not mvarPackSizes.Contains(size.code) Then _
@@ -268,9 +268,9 @@ Public Class TPSARPack
 
                                                 Next sizeCntr
 
-                                            Else 'pack has "blank" size code #9999  which needs to be converted to "STANDARD"
-                                                If Not mvarPackSizes.Contains(9999) Then _
-                                                    mvarPackSizes.Add(9999, New CodeNameP(9999, "STANDARD"))
+                                            Else 'pack has "blank" size code #99999 which needs to be converted to "STANDARD"
+                                                If Not mvarPackSizes.Contains(99999) Then _
+                                                    mvarPackSizes.Add(99999, New CodeNameP(99999, "STANDARD"))
 
                                                 'Add default size & values
                                                 AddPackingData(packTypeP.code, packTypeP.name, vendorP.code, vendorP.name, materialP.code, materialP.name, 99999, "STANDARD", _
