@@ -283,8 +283,7 @@ Friend Class Utilities
           theCombo.SelectedItem = curr
         End If
         SetTextColour(theCombo, theObj)
-        ' Each call attaches the handler again; every copy runs on drop-down, and the handler only
-        ' recolours.
+        RemoveHandler theCombo.DropDown, AddressOf DropDownHandler
         AddHandler theCombo.DropDown, AddressOf DropDownHandler
         If Not tt Is Nothing Then
           tt.SetToolTip(theCombo, theObj.Description())
@@ -322,6 +321,7 @@ Friend Class Utilities
           theCombo.DropDownStyle = ComboBoxStyle.DropDownList
           If theCombo.Items.Count > 0 Then theCombo.SelectedIndex = 0
         End If
+        RemoveHandler theCombo.DropDown, AddressOf DropDownHandler
         AddHandler theCombo.DropDown, AddressOf DropDownHandler
         If Not tt Is Nothing Then
           tt.SetToolTip(theCombo, theObj.Description())
@@ -1173,7 +1173,7 @@ Friend Class Utilities
       u2 = ControlContext.resolve(newRoute).units
       ' Each side is read in its own current units. Units are copied before the value so v1 is
       ' taken in the source's units.
-      If Not v1 = v2 Then
+      If Not v1 = v2 Or Not u1 = u2 Then
         If Not u1 = "" Then
           ControlContext.resolve(newRoute).units = u1
           ControlContext.resolve(newRoute).value("CurrentUnits") = v1
@@ -1564,6 +1564,7 @@ Friend Class Utilities
         If newName = previous Then
           Exit Do
         Else
+          dlg.Dispose()
           Return newName
         End If
       Catch bsEx As BatchSepBadACMName
@@ -1580,6 +1581,7 @@ Friend Class Utilities
       End Try
       Exit Do
     Loop While (0 = 0)
+    dlg.Dispose()
     Return Nothing
   End Function
 
@@ -1609,6 +1611,7 @@ Friend Class Utilities
         If newName = previous Then
           Exit Do
         Else
+          dlg.Dispose()
           Return newName
         End If
       Catch bsEx As BatchSepBadACMName
@@ -1624,6 +1627,7 @@ Friend Class Utilities
       End Try
       Exit Do
     Loop While (0 = 0)
+    dlg.Dispose()
     Return Nothing
   End Function
 
@@ -1641,6 +1645,7 @@ Friend Class Utilities
       fieldWidth = CInt(Math.Max(fieldWidth, theGraphics.MeasureString(theCombo.Items(itemIndex) & "XXX", theFont).Width))
     Next
 
+    theGraphics.Dispose()
     Return fieldWidth
   End Function
 
@@ -1673,6 +1678,7 @@ Friend Class Utilities
       Catch ex As Exception
       End Try
     Next col
+    barGraphics.Dispose()
   End Sub
 
   Public Sub ResizeGrid(ByVal grid As DataGrid)
@@ -1709,6 +1715,7 @@ Friend Class Utilities
     ElseIf TypeOf (grid.DataSource) Is DataView Then
       dTable = CType(grid.DataSource, DataView).Table()
     Else
+      barGraphics.Dispose()
       Exit Sub
     End If
     For indx = 0 To dTable.Columns.Count - 1
@@ -1738,6 +1745,7 @@ Friend Class Utilities
       End If
 
     Next indx
+    barGraphics.Dispose()
   End Sub
 
   Private Function GetLongestString(ByVal val As String) As String
@@ -1816,8 +1824,8 @@ Friend Class Utilities
   End Sub
 
   Public Shared Sub EnableGrid(ByVal grd As DataGrid, ByVal state As Boolean)
-    ' Colours follow grd.Enabled.
-    If grd.Enabled Then
+    ' Colours follow state.
+    If state Then
       For Each style As DataGridTableStyle In grd.TableStyles
         style.BackColor = SystemColors.Window
         style.AlternatingBackColor = SystemColors.Window
@@ -1845,7 +1853,7 @@ Friend Class Utilities
   Public Shared Sub SetTextColour(ByVal ctl As Control, ByVal Value As Double, ByVal defaultValue As Double)
     ' Relative tolerance: a default of 100 grays any value within 1e-8 of it. With a zero default,
     ' only an exact match grays.
-    If Math.Abs(defaultValue - Value) > 0.0000000001 * defaultValue Then
+    If Math.Abs(defaultValue - Value) > 0.0000000001 * Math.Abs(defaultValue) Then
       ctl.ForeColor = SystemColors.WindowText
     Else
       ctl.ForeColor = Color.Gray
