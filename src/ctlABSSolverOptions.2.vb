@@ -22,16 +22,19 @@ Partial Public Class ctlABSSolverOptions
     Private Sub HH_tpgIntegrator(ByVal sender As Object, _
         ByVal e As HelpEventArgs) Handles tpgIntegrator.HelpRequested
         callHTMLHelp(ControlContext, tpgIntegrator, HelpProviderAbsSolverOptions)
+        e.Handled = True
     End Sub
 
     Private Sub HH_tpgEstimator(ByVal sender As Object, _
         ByVal e As HelpEventArgs) Handles tpgEstimator.HelpRequested
         callHTMLHelp(ControlContext, tpgEstimator, HelpProviderAbsSolverOptions)
+        e.Handled = True
     End Sub
 
     Private Sub HH_tpgNonLinearSolver(ByVal sender As Object, _
         ByVal e As HelpEventArgs) Handles tpgNonLinearSolver.HelpRequested
         callHTMLHelp(ControlContext, tpgNonLinearSolver, HelpProviderAbsSolverOptions)
+        e.Handled = True
     End Sub
 
 #Region "   Initialisation Code"
@@ -302,6 +305,7 @@ Partial Public Class ctlABSSolverOptions
                 SetTextColour(theCombo, anItem)
 
                 'Sets the method used to deal with the drop down event
+                RemoveHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
                 AddHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
 
                 If tt IsNot Nothing Then
@@ -396,6 +400,7 @@ Partial Public Class ctlABSSolverOptions
                     ' The units combo is already populated and selected, so reassigning
                     ' SelectedItem below keeps that selection.
                     prefValue = theCombo.SelectedItem
+                    intValue = prefValue
                     prefIntValue = "hr"
                     theToolTip = "Integrator communication interval. Reduce communication interval if you wish the results to be updated more frequently."
             End Select
@@ -403,6 +408,7 @@ Partial Public Class ctlABSSolverOptions
             SetTextColour(theCombo, intValue, prefIntValue)
 
             'Sets the method used to deal with the drop down event
+            RemoveHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
             AddHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
 
             If tt IsNot Nothing Then
