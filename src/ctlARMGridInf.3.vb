@@ -33,7 +33,7 @@ Partial Public Class ctlARMGridInf
                         Dim gridcolinfo As ARMGridColInfo
                         Dim gridcolname As String
                         gridcolinfo = DirectCast(grdcol.Tag, ARMGridColInfo)
-                        If (Not gridcolinfo Is Nothing) And (Not gridcolinfo.Route Is Nothing) And (gridcolinfo.ColumnType = "CellCombo") Then
+                        If (Not gridcolinfo Is Nothing) AndAlso (Not gridcolinfo.Route Is Nothing) AndAlso (gridcolinfo.ColumnType = "CellCombo") Then
                             Dim valids As Object
                             gridcolname = gridcolinfo.Name
                             ' The button is always shown, so the drop-down arrow is visible before
@@ -63,7 +63,7 @@ Partial Public Class ctlARMGridInf
 
                             Dim cellcomboitemcount As Integer = 0
 
-                            If (Not valids Is Nothing) And (valids.count > 0) Then
+                            If (Not valids Is Nothing) AndAlso (valids.count > 0) Then
                                 For Each sl As String In valids
                                     ' Blank entries are skipped and not counted, so a list holding
                                     ' only blanks locks the cell the same way an empty one does.
@@ -78,6 +78,7 @@ Partial Public Class ctlARMGridInf
                             ' background. Otherwise it is made read-only and shown in the Control
                             ' colour.
                             If (cellcomboitemcount > 0) Then
+                                Grid.Rows(currowindex).Cells(grdcol).Activation = Infragistics.Win.UltraWinGrid.Activation.AllowEdit
                                 Grid.Rows(currowindex).Cells(grdcol).ValueList = vlist
                                 Grid.Rows(currowindex).Cells(grdcol).Appearance.BackColor = System.Drawing.SystemColors.Window
                             Else
@@ -151,7 +152,7 @@ Partial Public Class ctlARMGridInf
                 Dim gridcolinfo As ARMGridColInfo
                 Dim gridcolname As String
                 gridcolinfo = DirectCast(grdcol.Tag, ARMGridColInfo)
-                If Not gridcolinfo Is Nothing And Not gridcolinfo.Route Is Nothing Then
+                If Not gridcolinfo Is Nothing AndAlso Not gridcolinfo.Route Is Nothing Then
                     ' The upper bound is inclusive. Without a units row, rows 0 to count-1 are
                     ' filled. With one, row 0 holds units and items fill rows 1 to count, so 5
                     ' items fill rows 1..5.
@@ -185,7 +186,7 @@ Partial Public Class ctlARMGridInf
                     Table.AcceptChanges()
                 End If
             End While
-            ' Cleared only after every column has been written.
+            ' Cleared after every column has been written, and also when the refresh fails.
             Me.IsInitialising = False
 
         Catch ex As Runtime.InteropServices.COMException
@@ -194,6 +195,8 @@ Partial Public Class ctlARMGridInf
         Catch ex As Exception
             Dim msg As String = ex.Message + vbCrLf + ex.Source + vbCrLf + ex.StackTrace
             ABMDlgMsgBox("Unhandled exception: " + vbCrLf + msg)
+        Finally
+            Me.IsInitialising = False
         End Try
 
     End Sub
@@ -222,7 +225,7 @@ Partial Public Class ctlARMGridInf
                 Dim gridcolinfo As ARMGridColInfo
                 Dim gridcolname As String
                 gridcolinfo = DirectCast(grdcol.Tag, ARMGridColInfo)
-                If (Not gridcolinfo Is Nothing) And (Not gridcolinfo.Route Is Nothing) And (gridcolinfo.ColumnType = "CellCombo") Then
+                If (Not gridcolinfo Is Nothing) AndAlso (Not gridcolinfo.Route Is Nothing) AndAlso (gridcolinfo.ColumnType = "CellCombo") Then
                     Dim valids As Object
                     gridcolname = gridcolinfo.Name
                     Dim route As String
@@ -240,7 +243,7 @@ Partial Public Class ctlARMGridInf
                     End If
                     vlist.ValueListItems.Clear()
 
-                    If (Not valids Is Nothing) And (valids.count > 0) Then
+                    If (Not valids Is Nothing) AndAlso (valids.count > 0) Then
                         For Each sl As String In valids
                             ' Blank entries are added here too. Each string serves as both the
                             ' stored value and the display text.
@@ -311,7 +314,7 @@ Partial Public Class ctlARMGridInf
                 End If
                 vlist.ValueListItems.Clear()
 
-                If (Not cellvalids Is Nothing) And (cellvalids.count > 0) Then
+                If (Not cellvalids Is Nothing) AndAlso (cellvalids.count > 0) Then
                     For Each sl As String In cellvalids
                         vlist.ValueListItems.Add(sl, sl)
                     Next

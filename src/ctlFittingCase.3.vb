@@ -39,9 +39,9 @@ Partial Friend Class ctlFittingCase
 			'' Populate the Base Parameters Set with all unfixed parameters until this has data
 			'' Or, if the base parameters set does not contain at least all unfixed parameters
 			UpdateBaseParametersSet()
-			DisableBaseParam()
 
 			grdParameterEstimates.FinishInitialisation()
+			DisableBaseParam()
 
 			grdParameterEstimates.Grid.DisplayLayout.Bands(0).Columns("Parameter").Width = 150
 			grdParameterEstimates.Grid.DisplayLayout.Bands(0).Columns("Initial value").Width = 160
