@@ -115,11 +115,13 @@ Partial Public Class ctlARMGridInf
             ' Starting at 1 leaves the index column out of the totals.
             For c = 1 To DisplayBand.Columns.Count - 1
                 DisplayBand.Columns(c).AllowRowSummaries = Infragistics.Win.UltraWinGrid.AllowRowSummaries.True
-                s = DisplayBand.Summaries.Add(SummaryType.Sum, DisplayBand.Columns(c))
-                s.SummaryType = SummaryType.Sum
-                ' The sum is rounded to at most four decimals: 12.345678 shows as "Total=12.3457"
-                ' and 3 shows as "Total=3".
-                s.DisplayFormat = "Total={0:0.####}"
+                If Not DisplayBand.Summaries.Exists("Total" & DisplayBand.Columns(c).Key) Then
+                    s = DisplayBand.Summaries.Add("Total" & DisplayBand.Columns(c).Key, SummaryType.Sum, DisplayBand.Columns(c))
+                    s.SummaryType = SummaryType.Sum
+                    ' The sum is rounded to at most four decimals: 12.345678 shows as "Total=12.3457"
+                    ' and 3 shows as "Total=3".
+                    s.DisplayFormat = "Total={0:0.####}"
+                End If
                 DisplayBand.Override.SummaryFooterCaptionVisible = DefaultableBoolean.False
             Next
         End If
@@ -705,14 +707,16 @@ Partial Public Class ctlARMGridInf
                 If cell.Style <> Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox _
                         AndAlso col.Style <> Infragistics.Win.UltraWinGrid.ColumnStyle.DropDownList Then
                     If sEntry.Length > 0 Then
-                        Select Case Type.GetTypeCode(Gridcolcpe.DataType)
-                            Case TypeCode.Int32
-                                bValid = Int32.TryParse(sEntry, valInt)
-                            Case TypeCode.Single
-                                bValid = Single.TryParse(sEntry, valSingle)
-                            Case TypeCode.Double
-                                bValid = Double.TryParse(sEntry, valDouble)
-                        End Select
+                        If Not Gridcolcpe Is Nothing Then
+                            Select Case Type.GetTypeCode(Gridcolcpe.DataType)
+                                Case TypeCode.Int32
+                                    bValid = Int32.TryParse(sEntry, valInt)
+                                Case TypeCode.Single
+                                    bValid = Single.TryParse(sEntry, valSingle)
+                                Case TypeCode.Double
+                                    bValid = Double.TryParse(sEntry, valDouble)
+                            End Select
+                        End If
                     Else
                         bValid = False
                     End If

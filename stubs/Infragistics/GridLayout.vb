@@ -543,6 +543,7 @@ Namespace Infragistics.Win.UltraWinGrid
             SourceColumn = column
         End Sub
 
+        Public Property Key As String
         Public Property SummaryType As SummaryType
         Public Property DisplayFormat As String = "{0}"
         Public ReadOnly Property SourceColumn As UltraGridColumn
@@ -575,10 +576,18 @@ Namespace Infragistics.Win.UltraWinGrid
         Private ReadOnly mList As New List(Of SummarySettings)
 
         Public Function Add(type As SummaryType, column As UltraGridColumn) As SummarySettings
-            Dim s As New SummarySettings(type, column)
+            Return Add(Nothing, type, column)
+        End Function
+
+        Public Function Add(key As String, type As SummaryType, column As UltraGridColumn) As SummarySettings
+            Dim s As New SummarySettings(type, column) With {.Key = key}
             mList.Add(s)
             column.Grid.InvalidateLater()
             Return s
+        End Function
+
+        Public Function Exists(key As String) As Boolean
+            Return mList.Exists(Function(s) String.Equals(s.Key, key, StringComparison.OrdinalIgnoreCase))
         End Function
 
         Public Sub Clear()
