@@ -218,6 +218,8 @@ Partial Public Class ctlARMGridInf
         Dim theValue As String
         Dim bFind As Boolean = False
 
+        If Grid.Rows.Count = 0 Then Exit Sub
+
         For iField = 0 To theUnitField.Length - 1
             For iCol = iLast To Grid.ActiveColScrollRegion.VisibleHeaders.Count - 1
 
@@ -331,7 +333,7 @@ Partial Public Class ctlARMGridInf
                     ' When the first line is not a set of known units, it is dropped from the
                     ' clipboard and pasting starts at the second row.
                     If bAllFind = False Then
-                        strValue = strValue.Substring(strValue.IndexOf(vbCrLf) + 2)
+                        If strValue.IndexOf(vbCrLf) >= 0 Then strValue = strValue.Substring(strValue.IndexOf(vbCrLf) + 2)
                         Clipboard.SetText((strValue), TextDataFormat.Text)
                         If Grid.Rows.Count < 2 Then
                             Return (True)
@@ -353,7 +355,7 @@ Partial Public Class ctlARMGridInf
                 End If
             End If
         Else
-            If bCopyUnit Then
+            If bCopyUnit AndAlso strValue.IndexOf(vbCrLf) >= 0 Then
                 strValue = strValue.Substring(strValue.IndexOf(vbCrLf) + 2)
                 Clipboard.SetText((strValue), TextDataFormat.Text)
                 If Grid.Rows.Count >= 2 Then
