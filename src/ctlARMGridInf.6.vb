@@ -189,13 +189,15 @@ Partial Public Class ctlARMGridInf
                         'If user has added interval, then we no longer adding row, so :
                         If e.Row.RowState = DataRowState.Added Then
                             Me.IsInitialising = True
-                            Me.UpdateNewRowFromACM(e.Row)
-                            Me.IsInitialising = False
+                            Try
+                                Me.UpdateNewRowFromACM(e.Row)
+                            Finally
+                                Me.IsInitialising = False
+                            End Try
                             Me.UpdateValuesFromRow(e.Row)
                             Me.IsInitialising = True
                             e.Row.AcceptChanges()
                             Me.IsInitialising = False
-                            RaiseEvent TableRowAddComplete(sender, e)
                         Else
                             e.Row.EndEdit()
                         End If
@@ -234,6 +236,7 @@ Partial Public Class ctlARMGridInf
 
                 ' Keeps the writes to theRow below from being handled as user edits.
                 Me.IsInitialising = True
+                Try
                 If GridColInfo.DataType Is GetType(Single) Then
                     If GridColInfo.HasUnits Then
                         ' Set the model's units to those shown in the grid's units row first, so
@@ -250,7 +253,9 @@ Partial Public Class ctlARMGridInf
                     End If
                 End If
 
-                Me.IsInitialising = False
+                Finally
+                    Me.IsInitialising = False
+                End Try
             End If
         Next
     End Sub
