@@ -30,7 +30,7 @@ Partial Public Class ctlARMGridInf
         ' Any exception ends the whole pass, so cells not reached yet keep their old colour.
         Try
             For i As Integer = startRow To EndRow
-                dataRow = Table.Rows(i)
+                If i < Table.Rows.Count Then dataRow = Table.Rows(i)
                 For Each col In grid.DisplayLayout.Bands(0).Columns
                     If Not col.Hidden Then
 
