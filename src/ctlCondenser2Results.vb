@@ -610,7 +610,7 @@ Friend Class ctlCondenser2Results
     End Sub
 
     Public Overrides Sub UpdateResults()
-        If Regex.IsMatch(ControlContext.Condenser.CondenserType.value, "2nd condenser") = True Then
+        If Regex.IsMatch(ControlContext.Condenser.CondenserType.value, "2nd condenser") = True And ControlContext.Configuration.value <> "Pot" Then
             cmbCoolBasis.Enabled = True
             cmbCompBasis.Enabled = True
 
@@ -753,7 +753,9 @@ Friend Class ctlCondenser2Results
         'get the list of units for this variable
         If Not uUnits Is Nothing Then
             If Not uUnits.Items.Count = 0 Then
+                isNavigating = True
                 uUnits.Items.Clear()
+                isNavigating = False
             End If
 
             ' Row 0 is the header row, so grid row n maps to list entry n - 1. For example, focus
