@@ -143,6 +143,7 @@ Partial Class ctlController
 				r = "External exchanger cooling T diff" & " XXX"
 			End If
 			Dim w As Double = rg.MeasureString(r, rf).Width
+			rg.Dispose()
 			cmbPVType.DropDownWidth = CInt(w)
 		Else
 			' With no external exchanger, the list falls back to the box's own width.
