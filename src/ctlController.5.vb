@@ -175,6 +175,7 @@ Partial Friend Class ctlController
 
         ' Each location compares only its own process variable names against the mode. A heating
         ' PV with the Cooling mode, or a cooling PV with the Heating mode, is flagged.
+        ErrProvider.SetError(lblOPHTMode, "")
         If PrevSt = "Jacket" Then
             If (PVType = "Jacket heating T diff" Or PVType = "Jacket heating duty") AndAlso cmbOPHTMode.SelectedItem = "Cooling" Then
                 valid = False
