@@ -649,6 +649,7 @@ Friend Class ctlDistillateResults
     ''' Only the visible tab is refreshed; the other one refreshes when its tab is selected.
     ''' </summary>
     Public Overrides Sub UpdateResults()
+        If listMain Is Nothing OrElse listComp Is Nothing Then Return
 
         'build the appropriate table
         Select Case tabDistillateResults.SelectedTab.Text
@@ -731,7 +732,7 @@ Friend Class ctlDistillateResults
                             If ControlContext.Condenser.lf2.value < 0.000000001 Then isComplete = True
                             If isC2 Then If ControlContext.Condenser2(1).lf2.value < 0.000000001 Then isComplete = True
                         End If
-                    Case "Vapor"
+                    Case "Vapor", "Vapor condenser 2"
                         If isC2 Then
                             If ControlContext.Condenser2(1).vf.value < 0.000000001 Then isComplete = True
                         Else
