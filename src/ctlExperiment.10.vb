@@ -12,8 +12,8 @@ Partial Friend Class ctlExperiment
 
     ''' <summary>
     ''' Checks the data cells of grid column j against the range low to high. One bad value
-    ''' clears the whole column. Only a non-numeric value shows a message; the range exceptions
-    ''' are caught here and their text is not shown.
+    ''' clears the whole column. A non-numeric value or a value out of range shows a message
+    ''' before the column is cleared.
     ''' </summary>
     Private Sub CheckMeasValidation(ByVal j As Integer, ByVal high As Double, ByVal low As Double, ByVal strCol As String)
         Dim strTemp As String = String.Empty
@@ -44,8 +44,10 @@ Partial Friend Class ctlExperiment
             Utils.ABMMsgBox("Value for " + strCol + " is not a number")
             DeleteAllDataInOneColumnFromTable(j)
         Catch ex As BatchSepTooHighValueException
+            Utils.ABMMsgBox(ex.Message)
             DeleteAllDataInOneColumnFromTable(j)
         Catch ex As BatchSepTooLowValueException
+            Utils.ABMMsgBox(ex.Message)
             DeleteAllDataInOneColumnFromTable(j)
         End Try
     End Sub
