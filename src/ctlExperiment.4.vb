@@ -239,7 +239,7 @@ Partial Friend Class ctlExperiment
                         ' Times are rounded to 5 decimal places, so 12.3456789 is stored as
                         ' 12.34568; the Select lookup and arrRowSel use the same rounding, and all
                         ' three must change together.
-                        row("Time") = Math.Round(Convert.ToDouble(object1.value("CurrentUnits")), 5)
+                        row("Time") = Math.Round(Convert.ToDouble(object1.value(Tunit)), 5)
                         mTable.Rows.Add(row)
                     Next
                 End If
@@ -273,8 +273,7 @@ Partial Friend Class ctlExperiment
 
             If lCount2 > 0 Then
                 For j = 1 To lCount2
-                    ' Times are read in Tunit here, while the Time rows were filled using
-                    ' CurrentUnits.
+                    ' Times are read in Tunit here, the same units used to fill the Time rows.
                     objMeas = ControlContext.resolve(theRoute & ".Times(" & j & ")").value(Tunit)
 
                     ' Only a point whose rounded time equals an existing Time row is written; a
@@ -295,6 +294,7 @@ Partial Friend Class ctlExperiment
                         value = Utilities.FormatValue(CType(objMeas.value(Units_Set), Double))
 
                         row(key) = value
+                        row.EndEdit()
                     End If
                 Next j
             End If
@@ -383,7 +383,7 @@ Partial Friend Class ctlExperiment
                 grdMeasurements.Rows(i).Selected = True
                 ' The rounding here must match that used when the Time rows were filled, or the
                 ' excluded time will not match its row.
-                stime = Math.Round(Convert.ToDouble(oExperiment.Times(i - 5).value("CurrentUnits")), 5)
+                stime = Math.Round(Convert.ToDouble(oExperiment.Times(i - 5).value(Tunit)), 5)
                 ' Each excluded time is recorded once, however often this runs.
                 If arrRowSel.Contains(stime) = False Then
                     arrRowSel.Add(stime)
