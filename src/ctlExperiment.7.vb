@@ -160,9 +160,14 @@ Partial Friend Class ctlExperiment
                         Next
                         Exit For
                     Else
-                        ' The match is the last measurement, so the new pair is appended after it.
+                        ' The match is the last measurement, so it moves to iTypeCount + 1 and the
+                        ' new pair takes its slot.
+                        strOneMeasValue = oMeasurement.Times(k).value(Tunit)
+                        strOneMeasValue1 = ControlContext.Resolve(strRouteType & strValue & "(" & k & ")").value("CurrentUnits")
+                        strOnePath = strRouteType & strValue & "(" & k & ")"
+                        UpdateMeasTimeAndValue(oMeasurement, k, strOnePath, CStr(dTimeiRow), strCell)
                         strOnePath = strRouteType & strValue & "(" & iTypeCount + 1 & ")"
-                        UpdateMeasTimeAndValue(oMeasurement, iTypeCount + 1, strOnePath, CStr(dTimeiRow), strCell)
+                        UpdateMeasTimeAndValue(oMeasurement, iTypeCount + 1, strOnePath, strOneMeasValue, strOneMeasValue1)
 
                     End If
 
@@ -210,13 +215,14 @@ Partial Friend Class ctlExperiment
 
     Private Sub AbortThread()
         If Not SavingThread Is Nothing Then
+            ' The dialog is closed on the thread that owns it before that thread is stopped.
+            If Not frm Is Nothing AndAlso frm.IsHandleCreated Then
+                frm.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf CloseIt))
+            End If
             SavingThread.Abort()
             ' With the reference cleared, another AbortThread without a new StartThread does
             ' nothing.
             SavingThread = Nothing
-            If Not frm Is Nothing Then
-                Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf CloseIt), New Object() {frm})
-            End If
         End If
     End Sub
 
