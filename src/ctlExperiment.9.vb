@@ -114,7 +114,7 @@ Partial Friend Class ctlExperiment
                             strColNameFull = "Molar concentration"
                             AddToTempDataTable(dtTemp, strColName, strColNameFull, c2)
                         Case "massconcentration"
-                            strColName = "massconcentration" & "_" & tbWorking.Rows(1)(c2).ToLower.Replace(" ", "") & "_" & tbWorking.Rows(2)(c2).ToString.ToLower.Replace(" ", "")
+                            strColName = "massconcentration" & "_" & tbWorking.Rows(1)(c2).ToString.ToLower.Replace(" ", "") & "_" & tbWorking.Rows(2)(c2).ToString.ToLower.Replace(" ", "")
                             strColNameFull = "Mass concentration"
                             AddToTempDataTable(dtTemp, strColName, strColNameFull, c2)
                         Case "massflow"
