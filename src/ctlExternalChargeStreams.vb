@@ -51,6 +51,7 @@ Friend Class ctlExternalChargeStreams
 
             PopulateAddFeeds()
 
+            RemoveHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             Validate()
