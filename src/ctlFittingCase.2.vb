@@ -39,6 +39,7 @@ Partial Friend Class ctlFittingCase
             Return mIsEnabled
         End Get
         Set(ByVal value As Boolean)
+            mIsEnabled = value
             ' Enabling always brings the Fit button forward. Disabling during a fit swaps in the
             ' Interrupt button only on the page whose case is being fitted; every other fitting
             ' case just greys out.
@@ -89,6 +90,7 @@ Partial Friend Class ctlFittingCase
         ' exit.
         isInitialising = True
         Try
+            RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             MyBase.InitialiseFields()
 
@@ -321,6 +323,8 @@ Partial Friend Class ctlFittingCase
         Catch ex As System.Exception
             Dim Message As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & Message)
+        Finally
+            grd.IsInitialising = False
         End Try
     End Sub
 
