@@ -200,6 +200,8 @@ Partial Friend Class ctlFittingCase
 			Dim msg As String
 			msg = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
 			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & msg)
+		Finally
+			grd.IsInitialising = False
 		End Try
 	End Sub
 
