@@ -234,10 +234,6 @@ Partial Friend Class ctlFittingCase
 
     End Sub
 
-    ''' <summary>
-    ''' Unlike the ".SelectedVarsSet" lookups, these set names are appended to Route with no
-    ''' separator.
-    ''' </summary>
     Private Sub SwitchFittingOption(ByVal NewFittingOption As String)
         Dim Params As Object, Param As String, Choices As Collection
 
@@ -247,15 +243,15 @@ Partial Friend Class ctlFittingCase
         Params = Nothing
         Select Case NewFittingOption
             Case "Rate constants"
-                Params = ControlContext.Resolve(Route & "RateConstantsSet").value
+                Params = ControlContext.Resolve(Route & ".RateConstantsSet").value
             Case "Reaction orders and K"
-                Params = ControlContext.Resolve(Route & "OrdersSet").value
+                Params = ControlContext.Resolve(Route & ".OrdersSet").value
             Case "Arrhenius constants"
-                Params = ControlContext.Resolve(Route & "ArrheniusSet").value
+                Params = ControlContext.Resolve(Route & ".ArrheniusSet").value
             Case "Heats of reaction"
-                Params = ControlContext.Resolve(Route & "DHRxnSet").value
+                Params = ControlContext.Resolve(Route & ".DHRxnSet").value
             Case "Custom"
-                Params = ControlContext.Resolve(Route & "CustomSet").value
+                Params = ControlContext.Resolve(Route & ".CustomSet").value
         End Select
 
         'Move parameters to the Selected list to match the fitting option
@@ -443,7 +439,7 @@ Partial Friend Class ctlFittingCase
         Selection = (CType(sender, ListBox)).SelectedItems
 
         Choices = New Collection
-        If Selection.Count <> 0 Then
+        If Selection.Count <> 0 AndAlso rbCustom.Checked Then
             For i = 0 To Selection.Count - 1
                 Item = CStr(Selection.Item(i))
                 Choices.Add(Item)
