@@ -190,6 +190,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
     End Sub
 
     Public Sub EndACMRunHandlerDelegate(ByVal sUserString As String)
+        Dim bInCriticalRegion As Boolean = False
         Try
             ' Every fitting case panel may get this callback; only the case recorded in
             ' CurrentFittingCase goes on to show results.
@@ -197,6 +198,7 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
 
             'Protect the following code block by the critical region
             Thread.BeginCriticalRegion()
+            bInCriticalRegion = True
 
             If Me.ControlContext.Converged.value Then
                 ControlContext.Resolve(Route & ".FittingResultsPresent").value = True
@@ -223,10 +225,14 @@ Partial Friend Class ctlFittingCase : Inherits ATNodeControl
             End If
 
             Validate()
+            bInCriticalRegion = False
             Thread.EndCriticalRegion()
 
         Catch ex As Exception
-            Return
+            If bInCriticalRegion Then Thread.EndCriticalRegion()
+            Dim s As String
+            s = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
+            Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & s)
         End Try
     End Sub
 
