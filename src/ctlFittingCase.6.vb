@@ -40,6 +40,7 @@ Partial Class ctlFittingCase
 
     Private Sub cmbMeasurement_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMeasurement.SelectedValueChanged
         Dim strCurrentMeasurement As String
+        If cmbMeasurement.SelectedItem Is Nothing Then Exit Sub
         strCurrentMeasurement = cmbMeasurement.SelectedItem.ToString()
         Try
             If Not htDSAll Is Nothing Then
@@ -316,7 +317,7 @@ Partial Class ctlFittingCase
                 bExponent = True
             End If
             With grdComparison.Table
-                For RowCountNum = 2 To .Rows.Count - 1
+                For RowCountNum = 1 To .Rows.Count - 1
                     MvalueTemp = .Rows(RowCountNum).Item("Measured")
                     If MvalueTemp IsNot System.DBNull.Value Then
                         ' ElseIf is enough here, because a value above the current max cannot also
