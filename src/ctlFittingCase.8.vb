@@ -134,8 +134,15 @@ Partial Friend Class ctlFittingCase
         ' Setting the value to 1 and then switching units makes the value read back the conversion
         ' factor. For example, kg to g reads back 1000, so an estimate of 2.5 becomes 2500.
         oOldUnits.value("CurrentUnits") = 1.0 'reset units to 1 for conversion purpose
-        oOldUnits.Units = NewUnits
-        NewValue = oOldUnits.value("CurrentUnits")
+        Try
+            oOldUnits.Units = NewUnits
+            NewValue = oOldUnits.value("CurrentUnits")
+        Catch
+            'set back to original units
+            oOldUnits.Value(OldUnits) = OldValue
+            oOldUnits.Units = OldUnits
+            Throw
+        End Try
 
         OldEstimatedValue = oVariable.EstimatedVal.value
         NewEstimatedValue = OldEstimatedValue * NewValue
