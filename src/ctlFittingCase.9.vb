@@ -150,6 +150,8 @@ Partial Friend Class ctlFittingCase
 
         End If
 
+        ErrorMsg = ErrorMsgLocal
+
         ' PageValidChanged is raised only when validity flips against the state read before this
         ' pass. When the run mode is not "Fitting", ValidPage stays True, so a page that was
         ' invalid is then reported valid.
