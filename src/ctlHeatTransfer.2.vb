@@ -39,7 +39,7 @@ Partial Friend Class ctlHeatTransfer
         InitializeComponent()
         'Setup handlers that monitor changes
         InitialiseHandlers()
-        isInitialising = True
+        isInitialising = False
     End Sub
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Managed components are released only on an explicit Dispose; on the finalizer path
