@@ -77,6 +77,7 @@ Partial Friend Class ctlInitialConditions
                 tabInitialConditions.TabPages.Remove(tpgReceiverRecycle)
             End If
 
+            RemoveHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             Validate()
