@@ -34,6 +34,7 @@ Partial Friend Class ctlInitialConditions
             If ControlContext.inert.value <> "" Then
                 Dim theComponentName As String = CType(ControlContext.inert.value, String)
                 Dim theComponent As String
+                InertOK = False
                 For Each theComponent In ControlContext.ComponentList.components
                     If theComponent = theComponentName Then
                         ' A match found
@@ -71,7 +72,7 @@ Partial Friend Class ctlInitialConditions
 
 
                 If theCondensertype2 <> "" AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(theCondensertype2, "^(Partial)") Then
-                    errMsg = vbCrLf & _
+                    errMsg = errMsg & vbCrLf & _
                     "Condenser 2 type = Partial"
                 End If
 
@@ -361,10 +362,13 @@ Partial Friend Class ctlInitialConditions
                     ' RejectChanges undoes every uncommitted edit in the table, not just this
                     ' value.
                     mTable.RejectChanges()
+                    Utils.ABMMsgBox(sr.Message)
                 Catch hr As BatchSepTooHighValueException
                     mTable.RejectChanges()
+                    Utils.ABMMsgBox(hr.Message)
                 Catch ex As Exception
                     theValue = currentVal
+                    mTable.RejectChanges()
                     ' Can't save again 
                     Utils.ABMMsgBox("Unhandled exception in validation")
                 End Try
