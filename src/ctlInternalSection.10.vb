@@ -111,6 +111,11 @@ Partial Friend Class ctlInternalSection
                                 ErrProvider.SetError(cboVPackDimen, "")
                             End If
 
+                        Else
+                            msg = "No packing type selected"
+                            AppendMsg(msg)
+                            ErrProvider.SetError(cboVPackType, msg)
+                            ok = False
                         End If
                     End If
 
