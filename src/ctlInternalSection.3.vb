@@ -189,7 +189,7 @@ Partial Friend Class ctlInternalSection
                                 zCurrentUOM = cboVTrayDownDistUOM.Text
                                 dMaxVal = ControlContext.Resolve(Route & ".D").value(zCurrentUOM) 'VB2015UPD: moved after replacement of "Framework.": "Framework." after this is from incorrect Imported namespace 
                                 If dCurrent > dMaxVal - 0.0001 Then
-                                    zMessage = Utilities.FormatValue(ControlContext.Resolve(Route & ". TrayOffCD").value(zCurrentUOM)) 'VB2015UPD: moved after replacement of "Framework.": "Framework." after this is from incorrect Imported namespace 
+                                    zMessage = Utilities.FormatValue(ControlContext.Resolve(Route & ".TrayOffCD").value(zCurrentUOM)) 'VB2015UPD: moved after replacement of "Framework.": "Framework." after this is from incorrect Imported namespace 
                                     Throw New BatchSepTooHighValueException("Off-center distance to wall must be less than the Tray Diameter")
                                 End If
                         End Select
