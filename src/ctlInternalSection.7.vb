@@ -253,6 +253,9 @@ Partial Class ctlInternalSection
             txtVPackSize.ForeColor = SystemColors.WindowText
             cboVPackSizeUOM.Enabled = LblvPackSize.Enabled
             lblVPackShtThck.Enabled = True
+            lblVPackShtThck.Visible = True
+            txtVPackShtThck.Visible = True
+            cboVPackShtThckUOM.Visible = True
             txtVPackShtThck.Enabled = lblVPackShtThck.Enabled
             txtVPackShtThck.Text = ""
             txtVPackShtThck.ForeColor = SystemColors.WindowText
