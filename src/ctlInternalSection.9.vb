@@ -254,11 +254,12 @@ Partial Friend Class ctlInternalSection
     ''' </summary>
     Private Function MeasureTextWidth(ByVal value As String, ByVal root As Object) As Integer
         Dim f As Font = root.Parent.font
-        Dim g As Graphics = root.Parent.CreateGraphics()
+        Using g As Graphics = root.Parent.CreateGraphics()
 
-        ' Convert.ToInt32 on a Single rounds to nearest even. For example, 56.5 becomes 56 and
-        ' 57.5 becomes 58.
-        Return Convert.ToInt32(g.MeasureString(value & "WW", f).Width)
+            ' Convert.ToInt32 on a Single rounds to nearest even. For example, 56.5 becomes 56 and
+            ' 57.5 becomes 58.
+            Return Convert.ToInt32(g.MeasureString(value & "WW", f).Width)
+        End Using
     End Function
 
     Public Overrides Function Validate() As Boolean
