@@ -85,9 +85,10 @@ Partial Friend Class ctlInternalSection
                     End If
                 Else
                     If Value.Equals("") Then
-                        ' DefaultValue is held in base units and converted to the current units
-                        ' only for display.
+                        ' DefaultValue is held in base units; it is written back to the object in
+                        ' base units and converted to the current units for display.
                         Dim DefaultUOMValue As Double = CDbl(mvarSideObj.DefaultValue)
+                        mvarSideObj.Value("BaseUnits") = DefaultUOMValue
                         ' A default of 1.0E+35 or more is not shown as a number; the field is left
                         ' blank instead.
                         If DefaultUOMValue < 1.0E+35 Then
@@ -117,13 +118,14 @@ Partial Friend Class ctlInternalSection
                     Else
                         UpperLimitVal = CDbl(mvarSpacingObj.Value(Value))
                     End If
-                    If mvarSide < mvarSideObj.Lower(Value) Or CDbl(mvarSide) > UpperLimitVal Then
+                    If mvarSide <> "" AndAlso (CDbl(mvarSideObj.Value(Value)) < mvarSideObj.Lower(Value) Or CDbl(mvarSideObj.Value(Value)) > UpperLimitVal) Then
                         Utilities.ABMDlgMsgBox(mvarDescription & " (Side) must be less than Tray " & UpperLimitSpec)
                     Else
                         mvarSideUOM = Value
                         ' The object's unit changes only after the check passes, so a rejected
                         ' unit leaves both the field and the object unchanged.
                         mvarSideObj.Units = Value
+                        If mvarSide <> "" Then mvarSide = Utilities.FormatValue(mvarSideObj.Value("CurrentUnits"))
                         ' Refresh is raised only for an accepted unit change, so listeners can
                         ' redraw in the new unit.
                         RaiseEvent Refresh()
@@ -185,14 +187,14 @@ Partial Friend Class ctlInternalSection
                     Else
                         UpperLimitVal = CDbl(mvarSpacingObj.Value(Value))
                     End If
-                    If mvarCenter < mvarCenterObj.Lower(Value) Or CDbl(mvarCenter) > UpperLimitVal Then
+                    If mvarCenter <> "" AndAlso (CDbl(mvarCenterObj.Value(Value)) < mvarCenterObj.Lower(Value) Or CDbl(mvarCenterObj.Value(Value)) > UpperLimitVal) Then
                         Utilities.ABMDlgMsgBox(mvarDescription & " (Center)must be less than Tray " & UpperLimitSpec)
                     Else
                         mvarCenterUOM = Value
                         mvarCenterObj.Units = Value
                         ' After the unit switch, the text is reread from the object so it shows
                         ' the converted number rather than the old figure.
-                        mvarCenter = Utilities.FormatValue(mvarCenterObj.Value("CurrentUnits"))
+                        If mvarCenter <> "" Then mvarCenter = Utilities.FormatValue(mvarCenterObj.Value("CurrentUnits"))
                         RaiseEvent Refresh()
                     End If
                 End If
@@ -250,12 +252,12 @@ Partial Friend Class ctlInternalSection
                     Else
                         UpperLimitVal = CDbl(mvarSpacingObj.Value(Value))
                     End If
-                    If mvarOffCenter < mvarOffCenterObj.Lower(Value) Or CDbl(mvarOffCenter) > UpperLimitVal Then
+                    If mvarOffCenter <> "" AndAlso (CDbl(mvarOffCenterObj.Value(Value)) < mvarOffCenterObj.Lower(Value) Or CDbl(mvarOffCenterObj.Value(Value)) > UpperLimitVal) Then
                         Utilities.ABMDlgMsgBox(mvarDescription & " (Off-Center) must be less than Tray " & UpperLimitSpec)
                     Else
                         mvarOffCenterUOM = Value
                         mvarOffCenterObj.Units = Value
-                        mvarOffCenter = Utilities.FormatValue(mvarOffCenterObj.Value("CurrentUnits"))
+                        If mvarOffCenter <> "" Then mvarOffCenter = Utilities.FormatValue(mvarOffCenterObj.Value("CurrentUnits"))
                         RaiseEvent Refresh()
                     End If
                 End If
