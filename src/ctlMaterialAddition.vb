@@ -156,6 +156,7 @@ Friend Class ctlMaterialAddition
         ApplyToolTips(lblChargeStage)
         ApplyToolTips(lblType)
 
+        RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         Me.Validate()
         isInitialising = False
@@ -999,6 +1000,7 @@ Friend Class ctlMaterialAddition
             Utils.CopyRealValue("C(""" & comp & """)", oldRoute, newRoute)
             Utils.CopyRealValue("Cm(""" & comp & """)", oldRoute, newRoute)
             Utils.CopyRealValue("Z(""" & comp & """)", oldRoute, newRoute)
+            Utils.CopyRealValue("ZR(""" & comp & """)", oldRoute, newRoute)
             Utils.CopyRealValue("ZmR(""" & comp & """)", oldRoute, newRoute)
         Next
     End Sub

@@ -217,6 +217,7 @@ Public Class NodeManagerTests
     Public Sub ChargeStreamPageAndRenameReachOpStepsAndExperimentDoses()
         Using s As New Session(Sub(h, b)
                                    SetValue(b, "ChargeStreams", {"FEED"})
+                                   SetValue(b, "Charge(""FEED"").ZR(""WATER"")", 0.4)
                                    OpStepWithReferences(b, "", "FEED")
                                    SetValue(b, "ExperimentsSet", {"E1"})
                                    SetValue(b, "Experiments(""E1"").NDoses", 1)
@@ -237,6 +238,7 @@ Public Class NodeManagerTests
             Assert.Equal("[DOSE1, FEED2]", SetText(s, "ChargeStreams").Replace("FEED2, DOSE1", "DOSE1, FEED2"))
             Assert.Equal("FEED2", CStr(Value(s, "OpStep(""S1"").Change(2).Charge")))
             Assert.Equal("FEED2", CStr(Value(s, "Experiments(""E1"").DosesBS(1).Material")))
+            Assert.Equal(0.4, CDbl(Value(s, "Charge(""FEED2"").ZR(""WATER"")")), 6)
         End Using
     End Sub
 
