@@ -598,8 +598,8 @@ Friend Class ctlOpStepManager
             ' Outside stand-alone mode, each step control is also notified.
             If Not Utilities.IsStandAlone Then
                 For Each theRow In NodeTable.Rows
-                    Name = theRow("Name")
-                    CType(Nodes(Name), ctlOperatingSteps).ACMValueChanged(var)
+                    Dim stepName As String = theRow("Name")
+                    CType(Nodes(stepName), ctlOperatingSteps).ACMValueChanged(var)
                 Next
             End If
         End If
