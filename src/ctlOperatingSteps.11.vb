@@ -474,6 +474,7 @@ Next_Location:
         ' to Message, so one row can collect several duplicate messages.
         For Each r In DataTable.Rows
             If Not r Is row Then
+                TempMsg = ""
                 If r("Location") = loc AndAlso HTLoc.Contains(loc) Then
                     ' At one heat-transfer location, Heating and Cooling rows may not set the same
                     ' variable. For example, Jacket/Heating/Temperature conflicts with
