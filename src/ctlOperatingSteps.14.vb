@@ -24,11 +24,11 @@ Partial Friend Class ctlOperatingSteps
             "NewMoleFlow", "NewPressure", "NewTemperature", "NewCoolMassFlow", _
             "NewDistMassFlow", "NewDistMoleFlow", "NewPotDuty", "NewPotTMed", _
             "NewSubcooling", "NewPotHTC", "NewRefluxMassFlow", "NewRefluxMoleFlow", _
-            "NewPotTMedIn", "NewPotPSteam", "NewPotTSteam", _
+            "NewPotTMedIn", "NewPotPSteam", "NewPotTSteam", "NewPotFmMed", _
             "NewPotFmSteam", "NewMassFraction", "NewMoleFraction", "NewLevel", _
             "NewDPCol", "NewDPStage", "NewStageDuty", "NewMassHoldup", "NewMoleHoldup", _
-            "NewVolumeHoldup", "NewSubCooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", _
-            "NewDoseMass", "NewDoseMole", "NewPotTemperature"
+            "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", _
+            "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure"
 
                 ' Builds the model path of this step's change entry. For example, Index "S1" and
                 ' row Index 3 give ACMAttribute & ("S1").Change(3).
