@@ -543,9 +543,13 @@ Partial Class ctlOperatingSteps
         ' Randomize seeds from the timer, so each instance can draw a different suffix.
         Randomize()
         ' Suffix range is 1..1001, e.g. Rnd 0.4567 gives 456.7, rounded to 457, plus 1 is 458. If
-        ' the resulting name already exists, no table or style is built.
+        ' the resulting name already exists, the suffix is increased until the name is free.
         Dim idx As Integer = CInt(Rnd() * 1000) + 1
         Dim tName As String = Index & "Parameters" & CStr(idx)
+        Do While DataSet.Tables.Contains(tName)
+            idx += 1
+            tName = Index & "Parameters" & CStr(idx)
+        Loop
         If Not DataSet.Tables.Contains(tName) Then
             InitialiseParameterTable(tName)
             InitialiseParameterStyle(tName)
