@@ -102,7 +102,7 @@ Partial Friend Class ctlOperatingSteps
                         .value = theValue
 
                         If Not ControlContext.ReInit.value Then
-                            ControlContext.ReInit = True
+                            ControlContext.ReInit.value = True
                         End If
                     End If
                 End If
@@ -215,7 +215,7 @@ Partial Friend Class ctlOperatingSteps
         'This fixes a problem with the NUD control
         'Basically, you change a value and hit tab, so that the grid loses the focus
         'It doesn't take the value of the NUD unless you press enter in it.
-        Dim rowCol As DataGridCell
+        Dim rowCol As DataGridCell = grdParms.CurrentCell
         ' Ending the edit pushes the NUD value into the grid; moving the current cell one column
         ' right then takes the grid off the edited cell.
         Dim ncolstyle = Style.GridColumnStyles(rowCol.ColumnNumber)
