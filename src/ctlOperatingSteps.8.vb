@@ -63,7 +63,7 @@ Partial Friend Class ctlOperatingSteps
 		Validate()
 		' The location combo is rebuilt only while this step's node is selected, and from the
 		' grid's current row.
-		If Me.BSTop.tvwNodeTree.SelectedNode Is Me.TreeNode Then
+		If Me.BSTop.tvwNodeTree.SelectedNode Is Me.TreeNode AndAlso Me.grdParms.CurrentRowIndex >= 0 AndAlso Me.grdParms.CurrentRowIndex < Me.DataTable.Rows.Count Then
 			Dim txt As String
 			row = Me.DataTable.Rows.Item(Me.grdParms.CurrentRowIndex)
 			txt = opStep & ".Change(" & row("Index") & ")"
@@ -74,7 +74,7 @@ Partial Friend Class ctlOperatingSteps
 
 
 	Private Sub CondTypeChangeHandler(var As String)
-		If Me.BSTop.tvwNodeTree.SelectedNode Is Me.TreeNode Then
+		If Me.BSTop.tvwNodeTree.SelectedNode Is Me.TreeNode AndAlso Me.grdParms.CurrentRowIndex >= 0 AndAlso Me.grdParms.CurrentRowIndex < Me.DataTable.Rows.Count Then
 			Dim txt As String
 			Dim row As DataRow
 
@@ -106,7 +106,7 @@ Partial Friend Class ctlOperatingSteps
 					' rowIndex counts every row, not just matching ones, so it stays equal to the
 					' grid row index.
 					For Each row In Me.DataTable.Rows
-						If row("Location") = "Charge stream" Then
+						If row("Location").ToString() = "Charge stream" Then
 							' An empty list clears every row at this location. Otherwise only rows
 							' whose Depends is no longer listed are cleared, by selecting "" in
 							' the location combo.
@@ -121,7 +121,7 @@ Partial Friend Class ctlOperatingSteps
 					Next
 				Case "UserControllers"
 					For Each row In Me.DataTable.Rows
-						If row("Location") = "Controller" Then
+						If row("Location").ToString() = "Controller" Then
 							If al.Count = 0 OrElse Not al.Contains(row("Depends")) Then
 								row.BeginEdit()
 								Me.grdParms.CurrentRowIndex = rowIndex
@@ -133,7 +133,7 @@ Partial Friend Class ctlOperatingSteps
 					Next
 				Case "SDRec"
 					For Each row In Me.DataTable.Rows
-						If row("Location") = "Side stream receiver" Then
+						If row("Location").ToString() = "Side stream receiver" Then
 							If al.Count = 0 OrElse Not al.Contains(row("Depends")) Then
 								row.BeginEdit()
 								Me.grdParms.CurrentRowIndex = rowIndex
