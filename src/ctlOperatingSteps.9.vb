@@ -49,8 +49,10 @@ Partial Friend Class ctlOperatingSteps
                     'changed parameters list (get logic to figure out which grid it should be added to later)
                     NewRow = FindMissingSetMember(resolveVar)
                     ' FindMissingSetMember returns Nothing when every row is still in the set.
-                    DataTable.Rows.Remove(NewRow)
-                    originator = False
+                    If NewRow IsNot Nothing Then
+                        DataTable.Rows.Remove(NewRow)
+                        originator = False
+                    End If
                 End If
                 isInitialising = False
 
