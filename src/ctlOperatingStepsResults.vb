@@ -354,11 +354,11 @@ Friend Class ctlOperatingStepsResults
                         If stepNumber = 1 Then
                             previousTime = 0
                         Else
-                            ' Uses the step whose Index is one below this one as the previous
+                            ' Uses the step on the row above this one as the previous
                             ' step. The threshold is that step's end time plus this duration, both
                             ' in stringTime units. For example, a previous end of 10 min and a
                             ' duration of 5 min gives 15. The first row starts from 0.
-                            previousTime = ControlContext.OpStep(stepOrderedList.Item(outerloop - 1)).EndTime.value(stringTime)
+                            previousTime = ControlContext.OpStep(stepOrderedList.GetByIndex(stepNumber - 2)).EndTime.value(stringTime)
                         End If
 
                         dat.Value = FormatValue(previousTime + duration)
@@ -431,9 +431,8 @@ Friend Class ctlOperatingStepsResults
     End Sub
 
     ''' <summary>
-    ''' Runs through the units cell delegate when the end-time combo opens. The grid row is used as
-    ''' the Index key into stepOrderedList, so this relies on row numbers matching step Index
-    ''' values.
+    ''' Runs through the units cell delegate when the end-time combo opens. The grid row picks the
+    ''' step by its position in stepOrderedList.
     ''' </summary>
     Private Sub UpdateComboUnits()
 
@@ -443,9 +442,9 @@ Friend Class ctlOperatingStepsResults
 
         'Get the valid end time units of the focused step
 
-        b = ControlContext.OpStep(stepOrderedList.Item(grdOperatingStepResults.FocusCellPosition.Row)).EndTime.ValidValues("units")
+        b = ControlContext.OpStep(stepOrderedList.GetByIndex(grdOperatingStepResults.FocusCellPosition.Row - 1)).EndTime.ValidValues("units")
 
-        sS = ControlContext.OpStep(stepOrderedList.Item(grdOperatingStepResults.FocusCellPosition.Row)).EndTime.Units("CurrentUnits")
+        sS = ControlContext.OpStep(stepOrderedList.GetByIndex(grdOperatingStepResults.FocusCellPosition.Row - 1)).EndTime.Units("CurrentUnits")
 
         For Each unitName In b
             OSRUnits.Items.Add(unitName)
@@ -526,8 +525,8 @@ Friend Class ctlOperatingStepsResults
             ' step is updated.
             If OSRUnits.Tag >= 1 And OSRUnits.Tag <= stepOrderedList.Count Then
 
-                ' The row number held in Tag is used as the Index key, as in UpdateComboUnits.
-                ControlContext.OpStep(stepOrderedList.Item(OSRUnits.Tag)).EndTime.Units = OSRUnits.SelectedItem
+                ' The row number held in Tag picks the step by position, as in UpdateComboUnits.
+                ControlContext.OpStep(stepOrderedList.GetByIndex(CInt(OSRUnits.Tag) - 1)).EndTime.Units = OSRUnits.SelectedItem
 
             End If
 
