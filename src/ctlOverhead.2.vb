@@ -60,8 +60,9 @@ Partial Friend Class ctlOverhead
             Utils.InitialiseCheckBoxYesNo(chkRefluxDrumRequired, "")
             InitialiseRefluxDrum()
 
-            ' AddHandler adds a new subscription on every pass. A page initialised twice calls the
-            ' base handler twice for each PageValidChanged.
+            ' Any earlier subscription is removed first, so a page initialised twice still calls
+            ' the base handler once for each PageValidChanged.
+            RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             ' The handler is attached first, so any PageValidChanged raised during this validation
