@@ -46,9 +46,9 @@ Partial Friend Class ctlOverhead
     End Sub
     Private Sub InitialiseLiquids()
         Utils.InitialiseText(txtLiquid1, "", Nothing)
-        ' Liquid 2 is initialised only if EnableDisableLiquid2 has enabled it. In
-        ' InitialiseRefluxDrum that call comes after this one, so the enabled state from the
-        ' earlier pass applies here.
+        ' Liquid 2 is initialised only if EnableDisableLiquid2 has enabled it. That call is made
+        ' here first, so the enabled state follows the current valid phases.
+        EnableDisableLiquid2()
         If txtLiquid2.Enabled Then
             Utils.InitialiseText(txtLiquid2, "", Nothing)
         End If
