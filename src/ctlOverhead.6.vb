@@ -204,7 +204,7 @@ Partial Friend Class ctlOverhead
                 fpDiam = -Math.PI / 2 * x * l
             Case 3
                 'Top Elliptical
-                fpDiam = -Math.PI / 8 * x * (8 * l + x)
+                fpDiam = -Math.PI / 8 * x * (4 * l + x)
             Case 4
                 'Bottom Elliptical
                 fpDiam = -Math.PI * x * (2 * l + x) / 4
@@ -351,7 +351,7 @@ Partial Friend Class ctlOverhead
         ' Operation and time variables return at once, with no validation at all.
         If var.ToUpper.Contains("_OP(") Or var.ToUpper.Contains("_TIME(") Then GoTo ExitSub
         ' In Pot configuration the overhead pages are never updated, only revalidated.
-        If ControlContext.Configuration.value = "Pot" Then Validate() : GoTo ExitSub
+        If ControlContext.Configuration.value = "Pot" AndAlso var <> "Configuration" Then Validate() : GoTo ExitSub
 
         Select Case var
             Case ACMValidAtt
@@ -512,6 +512,7 @@ ExitSub:
             End If
         Else
             ErrProvider.SetError(cmbCondenserType, "")
+            ErrProvider.SetError(cmbPartialCondenserSpec, "")
         End If
         'Notify change of page valid state
         If oldValid <> newValid Then RaiseEvent PageValidChanged(CType(sender, TabPage), newValid)
