@@ -1039,7 +1039,8 @@ NextMeasurement:
     ''' <summary>
     ''' Writes names and descriptions back as two ";"-joined strings built in the same pass, so
     ''' entry N of one belongs to entry N of the other. Example: {"A": "first", "B": "x"} gives
-    ''' "A;B" and "first;x". A ";" inside a name or description is read back as two entries.
+    ''' "A;B" and "first;x". A ";" inside a description is stored as ",". A ";" inside a name is
+    ''' read back as two entries.
     ''' </summary>
     Public Sub UpdateCustomPlotNames()
         Dim p As String
@@ -1052,7 +1053,7 @@ NextMeasurement:
                 PlotDesc &= ";"
             End If
             PlotNames &= p
-            PlotDesc &= CustomPlotDescColl(p)
+            PlotDesc &= Replace(CustomPlotDescColl(p), ";", ",")
 
             i += 1
         Next p
