@@ -1012,13 +1012,13 @@ Friend Class ctlPotGeometry
             Case HeadType.Hemispherical + HeadType.Hemispherical
                 Return Math.PI / 12 * x * x * (2 * x + 3 * l)
             Case HeadType.Flat + HeadType.Conical
-                Return Math.PI / 12 * x * x * (3 * l + 2 * Ch)
+                Return Math.PI / 12 * x * x * (3 * l + Ch)
             Case HeadType.Elliptical + HeadType.Conical
-                Return Math.PI / 24 * x * x * (6 * l + 4 * Ch + x)
+                Return Math.PI / 24 * x * x * (6 * l + 2 * Ch + x)
             Case HeadType.Hemispherical + HeadType.Conical
-                Return Math.PI / 12 * x * x * (3 * l + 2 * Ch + x)
+                Return Math.PI / 12 * x * x * (3 * l + Ch + x)
             Case HeadType.Conical + HeadType.Conical
-                Return Math.PI / 12 * x * x * (3 * l + 4 * Ch)
+                Return Math.PI / 12 * x * x * (3 * l + 2 * Ch)
             Case HeadType.Flat + HeadType.Torispherical
                 Return Math.PI * x * x * (l / 4 + Ta * x)
             Case HeadType.Elliptical + HeadType.Torispherical
@@ -1026,7 +1026,7 @@ Friend Class ctlPotGeometry
             Case HeadType.Hemispherical + HeadType.Torispherical
                 Return Math.PI * x * x * (l / 4 + Ta * x + x / 12)
             Case HeadType.Conical + HeadType.Torispherical
-                Return Math.PI * x * x * (l / 4 + Ta * x + Ch / 6)
+                Return Math.PI * x * x * (l / 4 + Ta * x + Ch / 12)
             Case HeadType.Torispherical + HeadType.Torispherical
                 Return Math.PI * x * x * (l / 4 + 2 * Ta * x)
             ' Any sum not listed here returns 0, and so does any sum that contains an unknown head
@@ -1047,7 +1047,7 @@ Friend Class ctlPotGeometry
             Case HeadType.Flat + HeadType.Flat
                 Return -Math.PI / 2 * x * l
             Case HeadType.Flat + HeadType.Elliptical
-                Return -Math.PI / 8 * x * (8 * l + x)
+                Return -Math.PI / 8 * x * (4 * l + x)
             Case HeadType.Elliptical + HeadType.Elliptical
                 Return -Math.PI / 4 * x * (2 * l + x)
             Case HeadType.Flat + HeadType.Hemispherical
@@ -1057,13 +1057,13 @@ Friend Class ctlPotGeometry
             Case HeadType.Hemispherical + HeadType.Hemispherical
                 Return -Math.PI / 2 * x * (x + l)
             Case HeadType.Flat + HeadType.Conical
-                Return -Math.PI / 6 * x * (3 * l + 2 * Ch)
+                Return -Math.PI / 6 * x * (3 * l + Ch)
             Case HeadType.Elliptical + HeadType.Conical
-                Return -Math.PI / 24 * x * (8 * Ch + 3 * (4 * l + x))
+                Return -Math.PI / 24 * x * (4 * Ch + 3 * (4 * l + x))
             Case HeadType.Hemispherical + HeadType.Conical
-                Return -Math.PI / 12 * x * (6 * l + 4 * Ch + 3 * x)
+                Return -Math.PI / 12 * x * (6 * l + 2 * Ch + 3 * x)
             Case HeadType.Conical + HeadType.Conical
-                Return -Math.PI / 6 * x * (3 * l + 4 * Ch)
+                Return -Math.PI / 6 * x * (3 * l + 2 * Ch)
             Case HeadType.Flat + HeadType.Torispherical
                 Return -(Math.PI * x / 2) * (l + 6 * Ta * x)
             Case HeadType.Elliptical + HeadType.Torispherical
@@ -1071,7 +1071,7 @@ Friend Class ctlPotGeometry
             Case HeadType.Hemispherical + HeadType.Torispherical
                 Return -(Math.PI * x / 4) * (2 * l + 12 * Ta * x + x)
             Case HeadType.Conical + HeadType.Torispherical
-                Return -(Math.PI * x / 6) * (2 * Ch + 3 * (l + 6 * Ta * x))
+                Return -(Math.PI * x / 6) * (Ch + 3 * (l + 6 * Ta * x))
             Case HeadType.Torispherical + HeadType.Torispherical
                 Return -(Math.PI * x / 2) * (l + 12 * Ta * x)
             Case Else

@@ -418,6 +418,27 @@ Public Class InputPageTests
         End Using
     End Sub
 
+    ' Pot Geometry, length + volume with two conical heads: each cone holds pi d² Ch/12, so the
+    ' diameter found holds the cylinder and both cones.
+    <Fact>
+    Public Sub PotGeometryDiameterFromLengthAndVolumeWithConicalHeads()
+        Using s As New Session(Sub(h, blk)
+                                   Dim b As Object = blk
+                                   b.Pot.TopHead.Value = "Conical"
+                                   b.Pot.BottomHead.Value = "Conical"
+                                   b.Pot.ConeHeight.Value = 1.0
+                                   b.Pot.GeometrySpec.Value = "LV"
+                                   b.Pot.L.Value = 3.0
+                               End Sub)
+            Dim b As Object = s.Block
+            Dim page As ctlPotGeometry = CType(s.Open("Pot Geometry"), ctlPotGeometry)
+            ' d = 2: 3 pi in the cylinder and pi/3 in each cone.
+            s.Type(page.txtPotVolume, CStr(3 * Math.PI + 2 * Math.PI / 3))
+            Assert.Equal(2.0, CDbl(b.Pot.D.Value), 4)
+            Assert.True(CBool(b.PotGeometryValid.Value))
+        End Using
+    End Sub
+
     ' Pot Geometry: a vessel exported to a library file is imported back; an export
     ' without a vessel ID is refused.
     <Fact>
