@@ -32,7 +32,7 @@ Partial Friend Class ctlPotResults
         Dim units As Object
         Dim varPath As String = ""
         Dim grdFont As Font = grdHoldup.Font
-        Dim grdGraphics As Drawing.Graphics = grdHoldup.CreateGraphics()
+        Dim grdGraphics As Drawing.Graphics = Nothing
         Dim maxWidth As Integer = 0
 
         ' The list is cleared before refilling so units from the previously focused row are not
@@ -91,12 +91,14 @@ Partial Friend Class ctlPotResults
         units = ControlContext.resolve(varPath).ValidValues("units")
         currentUnit = ControlContext.resolve(varPath).units("CurrentUnits")
 
+        grdGraphics = grdHoldup.CreateGraphics()
         For Each aUnit In units
             HoldupUnits.Items.Add(aUnit)
             ' Each unit is measured with three extra characters of padding, so the widest entry
             ' fits in the combo box.
             maxWidth = Max(maxWidth, grdGraphics.MeasureString(aUnit + "XXX", grdFont).Width)
         Next
+        grdGraphics.Dispose()
 
         'retain the same unit as before
         isNavigating = True
@@ -258,6 +260,12 @@ Partial Friend Class ctlPotResults
         col += 1
         grdHldComposition(ColumnHeaders.Top, col) = New CellColHeaderResultsGrid("Liquid")
         InitialiseLiquid()
+
+        If mValidPhases = "Solid-Liquid" Or mValidPhases = "Vapor-Liquid-Solid" Then
+            col += 1
+            grdHldComposition(ColumnHeaders.Top, col) = New CellColHeaderResultsGrid("Solid")
+            InitialiseSolid()
+        End If
 
         If mValidPhases = "Vapor-Liquid-Liquid" Or mValidPhases = "Vapor-Liquid-FreeWater" Then
             col += 1
