@@ -366,6 +366,7 @@ Partial Friend Class ctlPotResults
             ' unit.
             width = Math.Max(width, gfx.MeasureString(unitAbbrev & "XXX", font).Width)
         Next
+        gfx.Dispose()
 
         isNavigating = True
         ConditionsUnits.SelectedItem = currentUnit
@@ -396,7 +397,7 @@ Partial Friend Class ctlPotResults
             Case 5 : varPath = "Pot.HeatTransfer.QEnv"
             Case 6 : varPath = "Pot.HeatTransfer.QNet"
             ' Rows outside 1-6 leave here, after the list has already been cleared.
-            Case Else : Exit Sub
+            Case Else : gfx.Dispose() : Exit Sub
         End Select
         unitlist = ControlContext.resolve(varPath).ValidValues("units")
         currentUnit = ControlContext.resolve(varPath).units("CurrentUnits")
@@ -405,6 +406,7 @@ Partial Friend Class ctlPotResults
             SummaryUnits.Items.Add(unitAbbrev)
             width = Math.Max(width, gfx.MeasureString(unitAbbrev & "XXX", font).Width)
         Next
+        gfx.Dispose()
 
         isNavigating = True
         SummaryUnits.SelectedItem = currentUnit
@@ -443,6 +445,7 @@ Partial Friend Class ctlPotResults
             combo.Items.Add(unitAbbrev)
             width = Math.Max(width, gfx.MeasureString(unitAbbrev & "XXX", font).Width)
         Next
+        gfx.Dispose()
 
         isNavigating = True
         combo.SelectedItem = currentUnit
