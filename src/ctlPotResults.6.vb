@@ -51,6 +51,7 @@ Partial Friend Class ctlPotResults
 			textSize = g.MeasureString(sVal & "XXX", fnt)
 			colWidth = CInt(Math.Max(CSng(colWidth), textSize.Width))
 		Next sVal
+		g.Dispose()
 		
 		' Setting SelectedItem raises the combo's selection events, so the flag marks this change
 		' as made by code rather than by the user.
@@ -102,6 +103,7 @@ Partial Friend Class ctlPotResults
 			textSize = g.MeasureString(sVal & "XXX", fnt)
 			colWidth = CInt(Math.Max(CSng(colWidth), textSize.Width))
 		Next sVal
+		g.Dispose()
 		
 		isNavigating = True
 		unitsCombo.SelectedItem = sUnits
