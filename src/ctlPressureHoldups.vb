@@ -84,6 +84,7 @@ Public Class ctlPressureHoldups
 		' The profile combo comes after the other inputs because its handler turns many of them on
 		' or off.
 		Utils.InitialiseCombo(cmbPressureProfile, "", Nothing)
+		RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 		AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 		Me.Validate()
 		grdHoldups.IsInitialising = False
@@ -122,6 +123,7 @@ Public Class ctlPressureHoldups
 		grdHoldups.CreateTableColumns(colHoldups)
 		' Rows.Contains and Rows.Find in PopulateStageHoldup need this primary key.
 		grdHoldups.SetPrimaryKey("Index")
+		RemoveHandler grdHoldups.ValidChanged, AddressOf ValidChangeHandler
 		AddHandler grdHoldups.ValidChanged, AddressOf ValidChangeHandler
 	End Sub
 
@@ -792,9 +794,9 @@ Public Class ctlPressureHoldups
 				ErrProvider.SetError(chkStage2Pressure, "")
 			End If
 
-			' The pot pressure is checked only while its input is visible, that is, under a fixed
-			' profile with "Pot pressure" as the specification.
-			If Me.txtPotPressure.Visible Then
+			' The pot pressure is checked only under a fixed profile with "Pot pressure" as the
+			' specification.
+			If ControlContext.PressureHoldups.value <> "Calculated" AndAlso ControlContext.PDropSpec.value = "Pot pressure" Then
 				If stage2Spec Then
 					' For example, condenser 1.0, stage 2 at 1.2 and pot at 1.1 fail here.
 					If PotPressure < Stage2Pressure Then
