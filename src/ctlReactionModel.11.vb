@@ -69,7 +69,7 @@ Partial Friend Class ctlReactionModel
 
 
       iRowCount = TableAdsConcExp.Rows.Count
-      For ij = 1 To iColCount - 1
+      For ij = 1 To iColCount - 2
 
         ' A failure on one term column shows its stack trace and moves on to the next column
         ' instead of abandoning the whole update.
@@ -104,6 +104,7 @@ Partial Friend Class ctlReactionModel
       ' ActiveComps is set for every term before any Exponent(name) is assigned below. Incremental
       ' update stays off until all terms have their component lists.
       ControlContext.DisableIncrementalUpdate()
+      Try
 
       For ij = 1 To iAdsTerms
         sAdsParamChildPath = "LHHW(1).AdsParam(" & ij & ").Exponent"
@@ -119,7 +120,9 @@ Partial Friend Class ctlReactionModel
         oLHHW.AdsParam(ij).ActiveComps.value = oActiveCmps
 
       Next
-      ControlContext.EnableIncrementalUpdate()
+      Finally
+        ControlContext.EnableIncrementalUpdate()
+      End Try
 
 
       For ij = 1 To iAdsTerms
@@ -173,7 +176,7 @@ Partial Friend Class ctlReactionModel
       ' new-row line are not copied into the table.
       If TableAdsConcExp.Rows.Count > e.Cell.Row.Index AndAlso svalue.Trim <> "" Then ' then the gird is just being edited with current values 
         'don't set table values for the gridrow out of scope because the LHHW has not changed
-        If e.Cell.Column.Index <> 1 Then
+        If e.Cell.Column.Index <> 0 Then
           'Check that the value is within bounds
           CheckBounds(svalue)
         End If
@@ -433,6 +436,11 @@ Partial Friend Class ctlReactionModel
     vvRxn = KinProc.RxnCfg.Item(iRxn)
 
     path = "LHHW(1).KAdsCoef(" & termno & "," & iKads & ")"
+
+    If Not IsNumeric(Value) Then
+      Utils.ABMMsgBox("Value " & Value & " is not a number")
+      Return
+    End If
 
     ' The value is written both to the reaction's variable and to the control context parameter at
     ' the same path, so the two stay in step.
