@@ -304,7 +304,9 @@ Partial Friend Class ctlReactionModel
                 ' Only reaction parameters keep a value in the grid, so leaving that type clears
                 ' it.
                 If e.Cell.OriginalValue = "Reaction Parameter" Then
+                    bChangingType = True
                     e.Cell.Row.Cells("Value").Value = String.Empty
+                    bChangingType = False
                 End If
             End If
         End If
@@ -330,7 +332,11 @@ Partial Friend Class ctlReactionModel
         Select Case strType
             Case "Concentration"
                 Row.Cells("Value").Value = String.Empty
-                Row.Cells("Units").Value = txtCUnit.Text
+                If CmbCBasis.SelectedItem = "Partial pressure" Then
+                    Row.Cells("Units").Value = cmbPresUnit.SelectedItem
+                Else
+                    Row.Cells("Units").Value = txtCUnit.Text
+                End If
             Case "Pressure"
                 Row.Cells("Value").Value = String.Empty
                 Row.Cells("Units").Value = "bar"
