@@ -23,7 +23,7 @@ Partial Friend Class ctlReactionModel
             Dim bFound As Boolean
 
             For Each directRow As String In dataRow
-                dataCell = directRow.Trim(vbTab).Split(vbTab)
+                dataCell = directRow.TrimEnd(vbTab).Split(vbTab)
 
 				If arrValueList.Count > 0 Then
 
@@ -108,6 +108,8 @@ Partial Friend Class ctlReactionModel
 
             Dim strMsg As String = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & strMsg)
+        Finally
+            isInitialising = False
         End Try
     End Sub
 
