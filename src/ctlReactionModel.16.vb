@@ -67,7 +67,7 @@ Partial Friend Class ctlReactionModel
         Next
 
 
-        If iMaxCol > 0 Then
+        If iMaxCol > 2 Then
             btnActDel.Enabled = True
         Else
             btnActDel.Enabled = False
@@ -463,7 +463,7 @@ Partial Friend Class ctlReactionModel
         Dim NewCol As DataColumn
 
         ' Columns are only ever added here, never removed.
-        For iCol = TableRxnAct.Columns.Count + 1 To iMaxCol + 1
+        For iCol = TableRxnAct.Columns.Count + 1 To iMaxCol + 2
             NewCol = New System.Data.DataColumn("", GetType(System.String))
             NewCol.DefaultValue = ""
             TableRxnAct.Columns.Add(NewCol)
