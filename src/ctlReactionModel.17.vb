@@ -302,7 +302,9 @@ Partial Friend Class ctlReactionModel
 
         ' Rates must be specified
         ' All reactions must have a driving force specified
+        ErrProvider.SetError(pnlDrivingForceTitle, "")
         For i = 1 To KinProc.RxnCfg.Count
+            errMsg = ""
             Rxn = KinProc.RxnCfg.Item(i)
             With Rxn
                 ' Custom and Equil reactions need no driving force. Every other class needs at
@@ -314,8 +316,8 @@ Partial Friend Class ctlReactionModel
                     IKinProcUtil.ExtractParamSet(v, "Exponent", VC)
                     ' Test for a root rate
                     If VC.Count = 0 Then
-                        ' errMsg is not reset in this loop, so messages from earlier reactions
-                        ' carry into later ones without a separator.
+                        ' errMsg is reset for each reaction, so each message covers one
+                        ' reaction only.
                         errMsg = errMsg + .Name + " : Driving force must be specified"
                         AppendMsg(errMsg)
                         NewPageValid = False
@@ -325,8 +327,6 @@ Partial Friend Class ctlReactionModel
                     ' panel.
                     If i = iRxn Then
                         ErrProvider.SetError(pnlDrivingForceTitle, errMsg)
-                    Else
-                        ErrProvider.SetError(pnlDrivingForceTitle, "")
                     End If
 
                 End If
