@@ -137,6 +137,7 @@ Partial Friend Class ctlReactionModel
 			' fields and clears isInitialising before the lines below run.
 			TabReactionModel.SelectedIndex = 0 'the keyboard input will start with Kinetics
 
+			RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 			AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 			isUpToDate = True
 			IsACMUpToDate = True
@@ -261,8 +262,9 @@ Partial Friend Class ctlReactionModel
             End If
         End If
         Validate()
-        ' Switching tabs marks the engine as current, so UpdateACM does nothing afterwards until
-        ' this flag is cleared again.
+        ' Switching tabs pushes pending edits to the engine and marks it as current, so UpdateACM
+        ' does nothing afterwards until this flag is cleared again.
+        UpdateACM()
         IsACMUpToDate = True
         isInitialising = False
     End Sub
