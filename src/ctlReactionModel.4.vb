@@ -359,6 +359,7 @@ Partial Friend Class ctlReactionModel
 
 
             End If
+            frmReac.Dispose()
 
             'update driving forces and kinetics
             isInitialising = True
@@ -381,6 +382,9 @@ Partial Friend Class ctlReactionModel
 			Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & ss)
 
 
+		Finally
+			IsEditingRxn = False
+			isInitialising = False
 		End Try
 	End Sub
 
@@ -461,6 +465,8 @@ Partial Friend Class ctlReactionModel
         Catch excep As Exception
             Dim ss As String = excep.Message & vbCrLf & excep.Source & vbCrLf & excep.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & ss)
+        Finally
+            IsEditingRxn = False
         End Try
 
 	End Sub
