@@ -466,9 +466,23 @@ Partial Friend Class ctlReactionModel
         Catch ex As System.InvalidCastException
             ' In ColumnChanged, ProposedValue is the text the user entered.
             Utils.ABMMsgBox("Validation error" & vbCrLf & "Value " & e.ProposedValue & " is not a number")
-            ' RejectChanges reverts every row in the table to its state at the last AcceptChanges.
-            ' That point is the end of InitialisegrdKineticSummary.
-            TableKineticSummary.RejectChanges()
+            ' Only the edited cell is put back, from the value the kinetics model still holds.
+            ' Write-back is suspended while the cell is restored.
+            isInitialising = True
+            Try
+                Select Case e.Column.ColumnName
+                    Case "Ar"
+                        e.Row("Ar") = Utilities.FormatValue(CurrentRxn.NDRxn.Var("Pre_exp").Value)
+                    Case "n"
+                        e.Row("n") = Utilities.FormatValue(CurrentRxn.NDRxn.Var("Temp_exp").Value)
+                    Case "E"
+                        e.Row("E") = Utilities.FormatValue(CurrentRxn.NDRxn.Var("Act_Energy").Value)
+                    Case "To"
+                        e.Row("To") = Utilities.FormatValue(CurrentRxn.NDRxn.Var("Tref").Value)
+                End Select
+            Finally
+                isInitialising = False
+            End Try
         Catch exc As COMException
             Dim s1 As String = exc.Message & vbCrLf & exc.Source & vbCrLf & exc.StackTrace
             Utils.ABMMsgBox("COM exception: " & vbCrLf & s1)
