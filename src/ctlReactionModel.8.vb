@@ -49,7 +49,7 @@ Partial Friend Class ctlReactionModel
             row = TableOrderForward.Rows(iRow)
             ' Deleted rows and rows with no component or no order are skipped, so a blank row
             ' removes that component's order rather than writing a value.
-            If row.RowState <> DataRowState.Deleted AndAlso Not TypeOf row("Component") Is System.DBNull And Not TypeOf row("Order") Is System.DBNull Then
+            If row.RowState <> DataRowState.Deleted AndAlso Not TypeOf row("Component") Is System.DBNull AndAlso Not TypeOf row("Order") Is System.DBNull Then
                Dim comp As String = CStr(row("Component"))
                ' For component A this gives the name Exponent("A"), with the quotes in the name.
                Dim exp As String = "Exponent(""" & comp & """)"
@@ -129,7 +129,7 @@ Partial Friend Class ctlReactionModel
          Dim iRow As Integer
          For iRow = 0 To TableOrderReverse.Rows.Count - 1
             row = TableOrderReverse.Rows(iRow)
-            If row.RowState <> DataRowState.Deleted AndAlso Not TypeOf row("Component") Is System.DBNull And Not TypeOf row("Order") Is System.DBNull Then
+            If row.RowState <> DataRowState.Deleted AndAlso Not TypeOf row("Component") Is System.DBNull AndAlso Not TypeOf row("Order") Is System.DBNull Then
                Dim comp As String = CStr(row("Component"))
                ' For component A this gives ExponentRev("A").
                Dim exp As String = "ExponentRev(""" & comp & """)"
