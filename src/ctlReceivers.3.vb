@@ -111,6 +111,7 @@ Partial Friend Class ctlReceivers
                 CType(grdSideDraws.DataSource, DataTable).DefaultView.AllowNew = False
             End If
 
+            RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             Validate()
