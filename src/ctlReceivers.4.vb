@@ -147,8 +147,8 @@ Partial Friend Class ctlReceivers
         Dim ProdStreamStyle As DataGridComboBoxColumnWithDefault
         Dim tb As System.Data.DataColumn
 
-        config = ControlContext.Configuration.value
         If Not (ControlContext Is Nothing) Then
+            config = ControlContext.Configuration.value
             NStage = ControlContext.Nstage.value
             If config = "Batch distillation column" Then
                 MolComponentStyle = CType(Style.GridColumnStyles("Stage"), DataGridNumberUpDownColumn)
