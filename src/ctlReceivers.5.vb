@@ -265,6 +265,7 @@ Partial Friend Class ctlReceivers
             Utils.NumberUpdate(nud, "", False, False)
             Me.Validate()
             If Not bInPopulateDistProducts And ControlContext.UseExternalStreams.value Then
+                ControlContext.DistRecvs.Reset("value")
                 PopulateDistProducts()
             End If
             nRecChanged = False
