@@ -64,9 +64,10 @@ Partial Friend Class ctlReceivers
         Dim changedName As String = Utilities.FindMissingName(aList, ACMSetCache)
         receiver = ControlContext.OpSteps.value
         For Each GroupName In receiver
+            isValid = True
             Dim GroupRef As String = "OpStepsValid(""" & GroupName & """)"
             ' The group's flag is read before any edits so that it is written back only when it
-            ' actually changes.
+            ' turns invalid.
             Dim accept As Boolean = ControlContext.resolve(GroupRef).value
             GroupRef = "OpStep(""" & GroupName & """)"
             ' A trigger on a deleted receiver stays in place but marks the group invalid, while a
@@ -84,7 +85,7 @@ Partial Friend Class ctlReceivers
                 End If
             Next
             GroupRef = "OpStepsValid(""" & GroupName & """)"
-            If accept <> isValid Then
+            If accept AndAlso Not isValid Then
                 ControlContext.resolve(GroupRef).value = isValid
             End If
         Next
