@@ -104,7 +104,7 @@ Partial Friend Class ctlReceivers
                 ErrProvider.SetError(lblLiquidReceiver, "")
             End If
 
-            If nudLiquid1Receiver.Enabled Then
+            If nudLiquid1receiver2.Enabled Then
                 lnReceiver = ControlContext.resolve(nudLiquid1receiver2.Tag).value
                 If lnReceiver > lnNDistRec Then
                     lbPageValid = False
@@ -118,7 +118,7 @@ Partial Friend Class ctlReceivers
                 ErrProvider.SetError(lblLiquid1Receiver, "")
             End If
 
-            If nudLiquid2Receiver.Enabled Then
+            If nudLiquid2Receiver2.Enabled Then
                 lnReceiver = ControlContext.resolve(nudLiquid2Receiver2.Tag).value
                 If lnReceiver > lnNDistRec Then
                     lbPageValid = False
@@ -132,7 +132,7 @@ Partial Friend Class ctlReceivers
                 ErrProvider.SetError(lblLiquid2Receiver, "")
             End If
 
-            If nudVaporReceiver.Enabled Then
+            If nudVaporReceiver2.Enabled Then
                 lnReceiver = ControlContext.resolve(nudVaporReceiver2.Tag).value
                 If lnReceiver > lnNDistRec Then
                     lbPageValid = False
