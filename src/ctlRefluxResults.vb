@@ -697,6 +697,8 @@ Friend Class ctlRefluxResults
     ''' refreshed when their tab is selected.
     ''' </summary>
     Public Overrides Sub UpdateResults()
+        If listReflux Is Nothing OrElse listHoldup Is Nothing OrElse listComp Is Nothing Then Return
+
         'Update the data in the grid
         Select Case tabRefluxResults.SelectedTab.Text
             Case "Reflux"
