@@ -232,7 +232,7 @@ Partial Friend Class ctlSetup
             lstKeyComponentsAPlus.Items.Add(item)
         Next
 
-        EnableRemoveButtons(lstAllComponentsAPlus.Enabled)
+        EnableRemoveButtonsAPlus(lstAllComponentsAPlus.Enabled)
 
     End Sub
 
