@@ -548,15 +548,17 @@ Partial Friend Class ctlSetup
                     Next
 
                     CL = ControlContext.KeyComps.value
+                    Dim keyMissing As Boolean = False
                     For Each c In CL
                         ' Each missing key component adds its own message. For example, two
                         ' missing names give two lines in help.
                         If Not CompList.Contains(c) Then
                             isValid = False
+                            keyMissing = True
                             msg = "Key component " & c & " not in component set"
                             AppendMsg(msg)
                             ErrProvider.SetError(grpKeyCompAPlus, msg)
-                        Else
+                        ElseIf Not keyMissing Then
                             ErrProvider.SetError(grpKeyCompAPlus, "")
                         End If
 
