@@ -50,7 +50,7 @@ Partial Friend Class ctlSetup
                         errMsg = "Key component " + strComp + " not in component set"
                         AppendMsg(errMsg)
                         ErrProvider.SetError(gpbKeyComp, errMsg)
-                    Else
+                    ElseIf Valid Then
                         ErrProvider.SetError(gpbKeyComp, "")
                     End If
                 Next
