@@ -1091,7 +1091,7 @@ Friend Class ctlSpecies
                         "Do you wish to continue?", MsgBoxStyle.OkCancel, "Aspen Batch Modeler")
                     End If
 
-                    If sConfig <> "Pot" Then
+                    If res = MsgBoxResult.Ok AndAlso sConfig <> "Pot" Then
                         res = MsgBox("Simple property option is not supported for Configuration = " & sConfig & "." & vbCrLf & _
                         "Do you wish to continue?", MsgBoxStyle.OkCancel, "Aspen Batch Modeler")
                     End If
