@@ -139,7 +139,7 @@ Public Class dlgExportVessel
         myXmlTextWriter.Formatting = Formatting.Indented
         myXmlTextWriter.Indentation = 2
         myXmlTextWriter.WriteStartDocument()
-        ' This comment is the first top-level node, which the append loop in btnOK_Click steps
+        ' This comment is the first top-level node, which btnOK_Click steps
         ' past to reach VesselTable.
         myXmlTextWriter.WriteComment("File exported on " & System.DateTime.Now)
         myXmlTextWriter.WriteStartElement("VesselTable")
@@ -196,13 +196,12 @@ Public Class dlgExportVessel
                 End If
             End If
 
-            ' The Vessel is appended to every top-level node after the first one. In a library
-            ' made by CreateNewLibrary the first is the export comment and the next is
-            ' VesselTable, so a file whose root element comes first gets no vessel written.
+            ' The Vessel is appended to the root element. In a library made by
+            ' CreateNewLibrary the export comment comes first and is stepped past to reach
+            ' VesselTable.
             navigator.MoveToRoot()
-            navigator.MoveToFirstChild()
 
-            While (navigator.MoveToNext())
+            If navigator.MoveToChild(XPathNodeType.Element) Then
                 writer = navigator.AppendChild()
                 writer.WriteStartElement("Vessel")
                 writer.WriteAttributeString("VesselID", VesselID)
@@ -259,7 +258,7 @@ Public Class dlgExportVessel
                 ' before doc.Save.
                 writer.Close()
 
-            End While
+            End If
             doc.Save(UserLibrarypath)
             ' The path is stored on the pot so the next export starts from this library.
             ControlContext.Pot.VesselLibraryPath.value = UserLibrarypath
