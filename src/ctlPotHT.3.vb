@@ -188,6 +188,7 @@ Partial Friend Class ctlPotHT
           If theCombo.Items.Count > 0 Then theCombo.SelectedItem = theVal.value
         End If
 			
+        RemoveHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
         AddHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
       End If
 			
