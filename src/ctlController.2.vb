@@ -88,6 +88,7 @@ Partial Friend Class ctlController
 
         ' AddHandler does not look for an existing subscription, so each run of this method
         ' subscribes again.
+        RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddGenericHandlers()
         Me.Validate()

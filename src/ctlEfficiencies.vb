@@ -75,6 +75,7 @@ Partial Class ctlEfficiencies
         PopulateCompEff()
 
         ' The handler is attached before Validate, so the base receives the initial page state.
+        RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         ' Validate still runs during initialisation; only the table-change handlers are silenced.
         Validate()

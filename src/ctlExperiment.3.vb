@@ -34,6 +34,7 @@ Partial Friend Class ctlExperiment
 
             PopulateDosesTable()
 
+            RemoveHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
         Catch ex As Exception

@@ -102,6 +102,7 @@ Friend Class ctlFinalConditions
         'We've finished initialising, so reset the module level variable
         isInitialising = False
 
+        RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         'Validate the data on the control
         Validate()

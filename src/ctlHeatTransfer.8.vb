@@ -104,7 +104,7 @@ Partial Friend Class ctlHeatTransfer
         Utils.InitialiseUnitsCombo(cmbVesselWallThermalConductUOM)
         EnableFixFilmCoefficient(fixedFilm)
 
-        ' AddHandler adds a new subscription on every pass, as on the sibling pages.
+        RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
         Validate()
 

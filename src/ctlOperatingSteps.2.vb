@@ -664,6 +664,7 @@ Partial Class ctlOperatingSteps
 
         ' update maximum value
         Nud.Maximum = ControlContext.NDistRecv.value
+        RemoveHandler PageValidChanged, AddressOf PageValidChangedHandler
         AddHandler PageValidChanged, AddressOf PageValidChangedHandler
         grdParms.CurrentRowIndex = 0
         mRow = 0

@@ -57,6 +57,7 @@ Friend Class ctlPotGeometry
             InitialisePotGeometry()
 
             ' wire up control event here so that first time through it isn't fired
+            RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
             AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             Validate()

@@ -146,6 +146,7 @@ Partial Friend Class ctlPotHT
 		' Handlers are attached only after all values are loaded, so loading itself does not go
 		' through them.
 		InitialiseHandlers()
+		RemoveHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 		AddHandler Me.PageValidChanged, New PageValidChangedEventHandler(AddressOf MyBase.PageValidChangedHandler)
 		
 		' The heating option and validation are applied while isInitialising is still True. It is

@@ -35,6 +35,7 @@ Partial Friend Class ctlSetup
             End If
 
 			'Set up the control state events
+			RemoveHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 			AddHandler PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 
             'Validate the page

@@ -97,6 +97,7 @@ Friend Class ctlSpecies
                 End If
 
                 ' Register event handler to be fired when Valid property changes 
+                RemoveHandler PageValidChanged, AddressOf PageValidChangedHandler
                 AddHandler PageValidChanged, AddressOf PageValidChangedHandler
             Catch ex As Exception
                 Dim errTxt As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
