@@ -452,9 +452,9 @@ Partial Class ctlReactionModel
             Dim iCopyRowsCount As Integer = strRowArr.Length
             Dim iCopyColsCount As Integer
             If iCopyRowsCount > 0 Then
-                ' The column count comes from the first row only, with outer tabs trimmed. For
+                ' The column count comes from the first row only, with trailing tabs trimmed. For
                 ' example, "1<tab>2<tab>3" gives 3.
-                iCopyColsCount = strRowArr(0).Trim(ControlChars.Tab).Split(ControlChars.Tab).Length
+                iCopyColsCount = strRowArr(0).TrimEnd(ControlChars.Tab).Split(ControlChars.Tab).Length
                 Dim colArr As UltraGrid = grd
                 Dim iSelectedColIndex As Integer
                 If colArr.Selected.Columns.Count > 0 Then
