@@ -212,6 +212,8 @@ Partial Class ctlFittingCase
         Catch ex As Exception
             Dim Msg As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & Msg)
+        Finally
+            grd.IsInitialising = False
         End Try
     End Sub
 
@@ -340,6 +342,8 @@ Partial Class ctlFittingCase
         Catch ex As Exception
             Dim Msg As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & Msg)
+        Finally
+            grd.IsInitialising = False
         End Try
     End Sub
 
@@ -422,6 +426,8 @@ Partial Class ctlFittingCase
         Catch ex As Exception
             Dim Msg As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " & vbCrLf & Msg)
+        Finally
+            grd.IsInitialising = False
         End Try
     End Sub
 
