@@ -112,7 +112,7 @@ Partial Friend Class ctlOperatingSteps
                     "NewPotHTC", "NewRefluxMassFlow", "NewRefluxMoleFlow", _
                     "NewMassFraction", "NewMoleFraction", "NewLevel", "NewDPCol", _
                     "NewDPStage", "NewStageDuty", "NewPotFmSteam", "NewPotPSteam", _
-                    "NewPotTSteam", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", _
+                    "NewPotTSteam", "NewPotTMedIn", "NewPotFmMed", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", _
                     "NewBoilupMassFlow", "NewBoilupMoleFlow", "NewSubcooledT", _
                     "NewDoseMass", "NewDoseMole", "NewPotTemperature", _
                     "NewVentPressure", "NewTDiff"
