@@ -407,6 +407,9 @@ Partial Friend Class ctlInternalSection
             cboVPackSizeUOM.Enabled = lblVPackFac.Enabled
 
             lblVPackShtThck.Enabled = True
+            lblVPackShtThck.Visible = True
+            txtVPackShtThck.Visible = True
+            cboVPackShtThckUOM.Visible = True
             txtVPackShtThck.Enabled = lblVPackShtThck.Enabled
             txtVPackShtThck.Text = ""
             txtVPackShtThck.ForeColor = SystemColors.WindowText
