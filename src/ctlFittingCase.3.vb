@@ -39,9 +39,9 @@ Partial Friend Class ctlFittingCase
 			'' Populate the Base Parameters Set with all unfixed parameters until this has data
 			'' Or, if the base parameters set does not contain at least all unfixed parameters
 			UpdateBaseParametersSet()
-			DisableBaseParam()
 
 			grdParameterEstimates.FinishInitialisation()
+			DisableBaseParam()
 
 			grdParameterEstimates.Grid.DisplayLayout.Bands(0).Columns("Parameter").Width = 150
 			grdParameterEstimates.Grid.DisplayLayout.Bands(0).Columns("Initial value").Width = 160
@@ -200,6 +200,8 @@ Partial Friend Class ctlFittingCase
 			Dim msg As String
 			msg = ex.Message & vbNewLine & ex.Source & vbNewLine & ex.StackTrace
 			Utils.ABMMsgBox("Unhandled exception: " & vbNewLine & msg)
+		Finally
+			grd.IsInitialising = False
 		End Try
 	End Sub
 

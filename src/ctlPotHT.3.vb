@@ -146,6 +146,7 @@ Partial Friend Class ctlPotHT
 		' Handlers are attached only after all values are loaded, so loading itself does not go
 		' through them.
 		InitialiseHandlers()
+		RemoveHandler Me.PageValidChanged, AddressOf MyBase.PageValidChangedHandler
 		AddHandler Me.PageValidChanged, New PageValidChangedEventHandler(AddressOf MyBase.PageValidChangedHandler)
 		
 		' The heating option and validation are applied while isInitialising is still True. It is
@@ -188,6 +189,7 @@ Partial Friend Class ctlPotHT
           If theCombo.Items.Count > 0 Then theCombo.SelectedItem = theVal.value
         End If
 			
+        RemoveHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
         AddHandler theCombo.DropDown, AddressOf Utilities.DropDownHandler
       End If
 			

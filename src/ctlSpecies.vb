@@ -97,6 +97,7 @@ Friend Class ctlSpecies
                 End If
 
                 ' Register event handler to be fired when Valid property changes 
+                RemoveHandler PageValidChanged, AddressOf PageValidChangedHandler
                 AddHandler PageValidChanged, AddressOf PageValidChangedHandler
             Catch ex As Exception
                 Dim errTxt As String = ex.Message & vbCrLf & ex.Source & vbCrLf & ex.StackTrace
@@ -1091,7 +1092,7 @@ Friend Class ctlSpecies
                         "Do you wish to continue?", MsgBoxStyle.OkCancel, "Aspen Batch Modeler")
                     End If
 
-                    If sConfig <> "Pot" Then
+                    If res = MsgBoxResult.Ok AndAlso sConfig <> "Pot" Then
                         res = MsgBox("Simple property option is not supported for Configuration = " & sConfig & "." & vbCrLf & _
                         "Do you wish to continue?", MsgBoxStyle.OkCancel, "Aspen Batch Modeler")
                     End If
