@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Status prompt that ctlExperiment shows on its own thread while measurement data is written to
-''' the model (ctlExperiment.7.vb SavingThreadProc). It has no buttons: the page closes it when
+''' the model (ctlExperiment.MeasurementPoints.vb SavingThreadProc). It has no buttons: the page closes it when
 ''' the work ends (CloseIt).
 ''' </summary>
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

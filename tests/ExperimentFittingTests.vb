@@ -46,7 +46,7 @@ Public Class ExperimentFittingTests
     End Function
 
     ''' <summary>The grid column of a measurement: the one whose header row names it (new columns go
-    ''' right of the "New measurement" placeholder, ctlExperiment.6.vb:462-466).</summary>
+    ''' right of the "New measurement" placeholder, ctlExperiment.MeasurementGridEvents.vb:462-466).</summary>
     Private Shared Function MeasColumn(ByVal g As DataGridView, ByVal name As String) As Integer
         Return Enumerable.Range(0, g.ColumnCount).Last(Function(c) CStr(g.Rows(0).Cells(c).Value) = name)
     End Function

@@ -1,5 +1,5 @@
 ' Stand-in for the ADODB data-access library (a COM library). Only code that nothing calls
-' uses it (src/Module1.vb, src/KinProcUtil.7.vb): a flat Recordset over a DataTable with a row
+' uses it (src/Module1.vb, src/KinProcUtil.RxnCfgRecordSets.vb): a flat Recordset over a DataTable with a row
 ' cursor. There is no SHAPE (hierarchical recordset) engine: opening SHAPE text raises
 ' NotSupportedException.
 Imports System.Data
