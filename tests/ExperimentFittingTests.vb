@@ -215,7 +215,7 @@ Public Class ExperimentFittingTests
         Using s As New Session(AddressOf Measured)
             Dim p = OpenExperiment(s, Function(x) x.tpgMeasurements)
             Dim g As DataGridView = p.grdMeasurements
-            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13b-E1.xlsx")
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "E1-roundtrip.xlsx")
             IO.File.Delete(file)
             FileDialog(s, file)
             Click(s, p.btnMeasExport)

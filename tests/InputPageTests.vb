@@ -443,7 +443,7 @@ Public Class InputPageTests
     ' without a vessel ID is refused.
     <Fact>
     Public Sub PotGeometryExportsAndImportsAVessel()
-        Dim libFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "t12a-" & Guid.NewGuid().ToString("N") & ".vsll")
+        Dim libFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "vessels-" & Guid.NewGuid().ToString("N") & ".vsll")
         Try
             Using s As New Session(Sub(h, blk)
                                        Dim b As Object = blk

@@ -78,7 +78,7 @@ Public Class InputPageTests2
         s.Pump()
     End Sub
 
-    ' §3.7: pressures and the holdup sections grid (units row, one row a section).
+    ' Pressure/Holdups: pressures and the holdup sections grid (units row, one row a section).
     <Fact>
     Public Sub PressureHoldupsLoadsAndWritesPressuresAndHoldupSections()
         Using s As New Session(Sub(h, blk)
@@ -135,7 +135,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.9: method and type, stage sections grid, component sections grid.
+    ' Efficiencies: method and type, stage sections grid, component sections grid.
     <Fact>
     Public Sub EfficienciesWriteStageAndComponentSections()
         Using s As New Session(Sub(h, blk)
@@ -184,7 +184,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.10: number of receivers and the side draws table: add, rename, delete, bad and duplicate names.
+    ' Receivers: number of receivers and the side draws table: add, rename, delete, bad and duplicate names.
     <Fact>
     Public Sub ReceiversCountAndSideDrawsAddRenameDelete()
         Using s As New Session(Sub(h, blk)
@@ -253,7 +253,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.12: initial condition, charge and composition grid, distillate receivers' initial contents.
+    ' Initial Conditions: initial condition, charge and composition grid, distillate receivers' initial contents.
     <Fact>
     Public Sub InitialConditionsWriteChargeCompositionAndReceiverContents()
         Using s As New Session(Sub(h, blk)
@@ -312,7 +312,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.13: the page exists only with external streams; charge stream basis and additional feeds grid.
+    ' External Charge Streams: the page exists only with external streams; charge stream basis and additional feeds grid.
     <Fact>
     Public Sub ExternalChargeStreamsWriteBasisAndFeedStages()
         Using s As New Session(Sub(h, blk)
@@ -345,7 +345,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.16: where pot and internals contents go, their receivers, and the empty-start rule.
+    ' Final Conditions: where pot and internals contents go, their receivers, and the empty-start rule.
     <Fact>
     Public Sub FinalConditionsWriteDestinationsAndRefuseRecycleAfterEmptyStart()
         Using s As New Session(Sub(h, blk)
@@ -385,7 +385,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.22: total-reflux initialisation switches and the per-step results switch.
+    ' Advanced: total-reflux initialisation switches and the per-step results switch.
     <Fact>
     Public Sub AdvancedWritesSwitchesAndRefusesABadTolerance()
         Using s As New Session(Sub(h, blk)
@@ -414,7 +414,7 @@ Public Class InputPageTests2
         End Using
     End Sub
 
-    ' §3.21: integrator (simulation options and the block's SolverOptions), estimator choice and its fields.
+    ' Solver options: integrator (simulation options and the block's SolverOptions), estimator choice and its fields.
     <Fact>
     Public Sub SolverOptionsWriteIntegratorAndEstimatorSettings()
         Using s As New Session(Sub(h, blk)

@@ -329,7 +329,7 @@ Public Class NodeManagerTests
             SelectRow(s, m, 0)
             NameDialog(s, m, m.btnCopy, "RM2")
             Assert.Equal("[RM1, RM2]", SetText(s, "ReactionModelsSet"))
-            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-RM1.xml")
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "RM1-export.xml")
             IO.File.Delete(file)
             FileDialog(s, file)
             SelectRow(s, m, 0)
@@ -377,7 +377,7 @@ Public Class NodeManagerTests
             Dim rows = p.grdMeasurements.Rows.Count
             Click(s, p, p.btnInsertOneRow)
             Assert.Equal(rows + 1, p.grdMeasurements.Rows.Count)
-            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t13-E1.xlsx")
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "E1-export.xlsx")
             IO.File.Delete(file)
             FileDialog(s, file)
             Click(s, p, p.btnMeasExport)
