@@ -178,7 +178,7 @@ Partial Public Class KinProcUtil
                         'Init KinClsVarSet for class objects
                         InitClsVarSet(KinCls)
                     End If
-                    'I don't understand why KinCls was added to KinProc.KinModule.KinCls not in the loop. 20061211
+                    'I don't understand why KinCls was added to KinProc.KinModule.KinCls not in the loop.
                     IRxnCfg = KinProc.KinModule.KinCls.Add(KinCls)
                 Else
                     For ISubCls = 1 To NKinClsObj

@@ -86,7 +86,7 @@ Partial Public Class ctlARMGridInf
             Next
         End If
 
-        ' Disable index cells (first column) - added 20101116
+        ' Disable index cells (first column)
         ' Note - takes care of all rows, not just fixed row 
         If Not Me.AllowIndexEdit Then
             DisplayBand.Columns(0).CellActivation = Activation.Disabled

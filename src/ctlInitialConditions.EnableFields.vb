@@ -339,7 +339,7 @@ Partial Friend Class ctlInitialConditions
             Utils.InitialiseUnitsCombo(cmbFreshChargeUOM, "")
 
         Else ' not standalone
-            'Bug 5347 extremely unlikely that these radio buttons will be enabled if cond = Empty, i.e. done
+            'Extremely unlikely that these radio buttons will be enabled if cond = Empty, i.e. done
             If cmbCondition.SelectedItem <> "Empty" Then
                 pnlChargeTime.Enabled = True
             Else

@@ -219,7 +219,7 @@ Partial Friend Class ctlInitialConditions
         Col = grd.Grid.DisplayLayout.Bands(0).Columns(key)
         table = grd.Table
         CI = CType(Col.Tag, ARMGridColInfo)
-        CI.Route = Route  ' Fb#86155
+        CI.Route = Route
 
         'Add units row first
         If grd.HasUnitsRow Then
@@ -286,7 +286,7 @@ Partial Friend Class ctlInitialConditions
                 index += 1
                 ' index is raised before use, so component n goes to grid row n and row 0 stays
                 ' the units row; the third component is written to Rows(3).
-                grd.SetCellColour(grd.Grid.DisplayLayout.Rows(index).Cells(key), newValue) ' fb#86155
+                grd.SetCellColour(grd.Grid.DisplayLayout.Rows(index).Cells(key), newValue)
 
                 'Set up tool tip
                 Description = newValue.description
@@ -361,7 +361,7 @@ Partial Friend Class ctlInitialConditions
         Dim RecvNo As Integer
         Dim value1 As Boolean = False
         Dim addToInitialCharge As Boolean = False, test As String
-        Dim NoDistRecv As Integer = CInt(ControlContext.NDistRecv.value) 'Changed the data type of NoDistRecv as Integer, fb 52960.
+        Dim NoDistRecv As Integer = CInt(ControlContext.NDistRecv.value) 'Changed the data type of NoDistRecv as Integer.
 
         'List holdup in receivers
         clbDistReceivers.Items.Clear()

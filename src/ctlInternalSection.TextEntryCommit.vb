@@ -25,7 +25,6 @@ Partial Friend Class ctlInternalSection
                 objSR.Value("Baseunits") = 1.0E+35
                 Select Case txtThis.Name
                     Case "txtVPackFac"
-                        'fix bug 10295
                         If cTPSARPack.PackData.Factor <> 1.0E+35 Then
                             ' The PackData factor is read as 1/m, taken to base units, and then
                             ' shown in the unit chosen in the combo box.

@@ -62,7 +62,7 @@ Partial Friend Class ctlOperatingSteps
                     Call ClearCombo(cmbDepends)
                     Exit Select
                 Else
-                    isNavigating = True 'needed, otherwise index changed fires twice, undoing part of the change (same problem as in #6017)
+                    isNavigating = True 'needed, otherwise index changed fires twice, undoing part of the change
                     If cmbDepends.SelectedItem <> e.ProposedValue Then
                         cmbDepends.SelectedItem = e.ProposedValue
                     End If

@@ -185,7 +185,7 @@ Partial Friend Class ctlOperatingSteps
 			Case "Change"
 				row.Item("Variable") = ControlContext.resolve(var).value
 				Me.isNavigating = True
-				Me.SetValueTag(row)		'Changing the variable, so we need to fix valuetag again. Testcase 4, 20100903
+				Me.SetValueTag(row)		'Changing the variable, so we need to fix valuetag again.
 				Me.SetRowValue(row)
 				Me.SetRampValue(row)
 				Me.isNavigating = False

@@ -11,7 +11,7 @@ Partial Friend Class ctlPotResults
     ''' ComboBox to a field moves those handlers to the new instance.
     ''' </summary>
     Private WithEvents HoldupUnits As New System.Windows.Forms.ComboBox
-    Private WithEvents ConditionsUnits As New System.Windows.Forms.ComboBox    'R4.6.1 Bug 6635 (removed column)
+    Private WithEvents ConditionsUnits As New System.Windows.Forms.ComboBox
     Private WithEvents HoldupSummaryUnits As New System.Windows.Forms.ComboBox
     Private WithEvents HldCompositionUnits As New System.Windows.Forms.ComboBox
     Private WithEvents SummaryUnits As New System.Windows.Forms.ComboBox
@@ -33,7 +33,7 @@ Partial Friend Class ctlPotResults
     Private listLiquid1s As List(Of displayInfo)
     Private listLiquid2s As List(Of displayInfo)
 
-    'R3.0.1    Will prvent the user from selecting another tab during a navigate Event.
+    'Will prevent the user from selecting another tab during a navigate Event.
     Private isNavigating As Boolean = False
 
     ''' <summary>

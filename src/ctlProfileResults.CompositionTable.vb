@@ -118,7 +118,7 @@ Partial Friend Class ctlProfileResults
                 Next
         End If
 
-        '102217 change 1 to number of stages
+        'change 1 to number of stages
         grdCompositions.Redim(numberStages + rowBase + 1, listComposition.Count + 1)
         ' Row 0 and column 0 hold the headers. Data starts at row 1 and column 1.
         grdCompositions.FixedRows = 1
@@ -145,7 +145,7 @@ Partial Friend Class ctlProfileResults
                 If bHasCondenser2 = True Then
                     .CBText &= rootPath & "." & String.Format(displayInfo.VarPath, -1) & vbCrLf
                 End If
-                '102217 indexed to 1 to number of stages
+                'indexed to 1 to number of stages
                 For r = 1 To numberStages
                     .CBText &= rootPath & "." & String.Format(displayInfo.VarPath, r)
                     ' No line break follows the last stage path.

@@ -1452,7 +1452,6 @@ Friend Class ctlSpecies
         End If
     End Function
 
-    ' Bug 306
     Private Sub tabSpecies_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabSpecies.Validated
         ' ErrorMsg is cleared first, so ShowHelp gets only text from this check.
         ErrorMsg = ""
