@@ -459,7 +459,7 @@ Partial Friend Class ctlExperiment
                 Case 0
 
                     iHeaderCellIndex = e.Cell.Column.Header.VisiblePosition
-                    Dim iOldColumnName As Integer = e.Cell.Column.Index
+                    Dim iOldColumnIndex As Integer = e.Cell.Column.Index
                     ' A measurement picked in the placeholder column is built into the column one
                     ' past the placeholder's visible position. The placeholder's header is then
                     ' reset to "New measurement" so it keeps offering new columns.
@@ -475,15 +475,15 @@ Partial Friend Class ctlExperiment
                             e.Cell.Value = "New measurement"
                         End If
                     Else
-                        strOldColumnName = mTable.Columns(iOldColumnName).ColumnName
+                        strOldColumnName = mTable.Columns(iOldColumnIndex).ColumnName
                         ' The header of an existing column is rebuilt only when the selection
                         ' actually changed. strOldMeasurement receives the new column key through
                         ' the ByRef parameter before it is used for the data update.
                         If strMeasurementcbo <> strOldMeasurementcbo Then
                             UpdatingTheOtherColumn(strMeasurementcbo, strOldMeasurementcbo, strOldColumnName, strOldMeasurement)
-                            Dim ARMInfo As ARMGridColInfo = CType(grid.DisplayLayout.Bands(0).Columns(iOldColumnName).Tag, ARMGridColInfo)
-                            UpdatingAllDataInOneColumnWhenSelectHeaders(ARMInfo, iOldColumnName, strOldMeasurement, True)
-                            EnableNewMeas(iOldColumnName, False)
+                            Dim ARMInfo As ARMGridColInfo = CType(grid.DisplayLayout.Bands(0).Columns(iOldColumnIndex).Tag, ARMGridColInfo)
+                            UpdatingAllDataInOneColumnWhenSelectHeaders(ARMInfo, iOldColumnIndex, strOldMeasurement, True)
+                            EnableNewMeas(iOldColumnIndex, False)
                         End If
                     End If
                 ' Rows 1 to 3 change only if CheckRepeatHeader passes; the picked text is then

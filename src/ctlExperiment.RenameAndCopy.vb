@@ -15,9 +15,9 @@ Partial Friend Class ctlExperiment
         CopyRouteValues(ControlContext, Route, newRoute)
 
         ' Read under the old attribute name before ACMValidAtt is repointed.
-        Dim flag As Boolean = ControlContext.resolve(ACMValidAtt).value
+        Dim wasValid As Boolean = ControlContext.resolve(ACMValidAtt).value
         ACMValidAtt = "ExperimentsValid(""" & newName & """)"
-        ControlContext.resolve(ACMValidAtt).value = flag
+        ControlContext.resolve(ACMValidAtt).value = wasValid
 
         ' Index and Route change last.
         Index = newName

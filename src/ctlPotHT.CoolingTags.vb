@@ -15,7 +15,7 @@ Partial Class ctlPotHT
 
         ' Declared As Object, so UOpt... and FilmHTCOpt... are resolved by late binding at run
         ' time. A misspelled member only fails when that branch executes.
-        Dim rblFilmHTC As Object = ControlContext.Pot.HeatTransfer
+        Dim heatTransfer As Object = ControlContext.Pot.HeatTransfer
 
         Select Case eType
             Case EquipmentType.Jacket
@@ -48,8 +48,8 @@ Partial Class ctlPotHT
                 grpHeatTransferCoefficient.Tag = "Pot.HeatTransfer.UOptCoolJacket"
                 ' And does not short-circuit, so both option values are read even when the first
                 ' test fails.
-                If rblFilmHTC.UOptCoolJacket.value = "Film" And _
-                    rblFilmHTC.FilmHTCOptCoolJacket.value = "Sieder-Tate correlation" Then
+                If heatTransfer.UOptCoolJacket.value = "Film" And _
+                    heatTransfer.FilmHTCOptCoolJacket.value = "Sieder-Tate correlation" Then
                     txtMedMassFlow.Tag = "Pot.HeatTransfer.FmMedCoolJacket"
                     cmbMedMassFlowUOM.Tag = txtMedMassFlow.Tag
                     lblMedMassFlow.Tag = txtMedMassFlow.Tag
@@ -116,8 +116,8 @@ Partial Class ctlPotHT
                 txtHeatTransferCoefficient.Tag = txtHeatingCoefficient.Tag
                 cmbHeatTransferCoefficientUOM.Tag = txtHeatingCoefficient.Tag
                 grpHeatTransferCoefficient.Tag = "Pot.HeatTransfer.UOptCoolCoils"
-                If rblFilmHTC.UOptCoolCoils.value = "Film" And _
-                    rblFilmHTC.FilmHTCOptCoolCoils.value = "Sieder-Tate correlation" Then
+                If heatTransfer.UOptCoolCoils.value = "Film" And _
+                    heatTransfer.FilmHTCOptCoolCoils.value = "Sieder-Tate correlation" Then
                     txtMedMassFlow.Tag = "Pot.HeatTransfer.FmMedCoolCoils"
                     cmbMedMassFlowUOM.Tag = txtMedMassFlow.Tag
                     lblMedMassFlow.Tag = txtMedMassFlow.Tag

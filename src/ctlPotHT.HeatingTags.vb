@@ -19,7 +19,7 @@ Partial Friend Class ctlPotHT
 
         ' Declared As Object, so UOpt... and FilmHTCOpt... are resolved by late binding at run
         ' time. A misspelled member only fails when that branch executes.
-        Dim rblFilmHTC As Object = ControlContext.Pot.HeatTransfer
+        Dim heatTransfer As Object = ControlContext.Pot.HeatTransfer
 
         Select Case eType
             Case EquipmentType.Jacket
@@ -52,8 +52,8 @@ Partial Friend Class ctlPotHT
                 grpHeatTransferCoefficient.Tag = "Pot.HeatTransfer.UOptHeatJacket"
                 ' And does not short-circuit, so both option values are read even when the first
                 ' test fails.
-                If rblFilmHTC.UOptHeatJacket.value = "Film" And _
-                    rblFilmHTC.FilmHTCOptHeatJacket.value = "Sieder-Tate correlation" Then
+                If heatTransfer.UOptHeatJacket.value = "Film" And _
+                    heatTransfer.FilmHTCOptHeatJacket.value = "Sieder-Tate correlation" Then
                     txtMedMassFlow.Tag = "Pot.HeatTransfer.FmMedHeatJacket"
                     cmbMedMassFlowUOM.Tag = txtMedMassFlow.Tag
                     lblMedMassFlow.Tag = txtMedMassFlow.Tag
@@ -144,8 +144,8 @@ Partial Friend Class ctlPotHT
                 txtHeatTransferCoefficient.Tag = txtHeatingCoefficient.Tag
                 cmbHeatTransferCoefficientUOM.Tag = txtHeatingCoefficient.Tag
                 grpHeatTransferCoefficient.Tag = "Pot.HeatTransfer.UOptHeatCoils"
-                If rblFilmHTC.UOptHeatCoils.value = "Film" And _
-                    rblFilmHTC.FilmHTCOptHeatCoils.value = "Sieder-Tate correlation" Then
+                If heatTransfer.UOptHeatCoils.value = "Film" And _
+                    heatTransfer.FilmHTCOptHeatCoils.value = "Sieder-Tate correlation" Then
                     txtMedMassFlow.Tag = "Pot.HeatTransfer.FmMedHeatCoils"
                     cmbMedMassFlowUOM.Tag = txtMedMassFlow.Tag
                     lblMedMassFlow.Tag = txtMedMassFlow.Tag

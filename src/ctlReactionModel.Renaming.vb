@@ -16,7 +16,7 @@ Partial Friend Class ctlReactionModel
         Utils.AddReactionModel(newName)
 
         ' Read under the old attribute name before ACMValidAtt is repointed.
-        Dim flag As Boolean = BSTop.ControlContext.resolve(ACMValidAtt).value
+        Dim wasValid As Boolean = BSTop.ControlContext.resolve(ACMValidAtt).value
 
         ' ACMValidAtt is cleared while ControlContext is swapped (as the import does), because the
         ' ControlContext setter resolves it on the new structure.
@@ -26,7 +26,7 @@ Partial Friend Class ctlReactionModel
         CopyReactionModel(oldContext)
 
         ACMValidAtt = "ReactionModelsValid(""" & newName & """)"
-        BSTop.ControlContext.resolve(ACMValidAtt).value = flag
+        BSTop.ControlContext.resolve(ACMValidAtt).value = wasValid
 
         Index = newName
         Utils.RemoveReactionModel(oldName)

@@ -85,7 +85,7 @@ Public Class NodeManagerTests
         Return b.Resolve(path).Value
     End Function
 
-    Private Shared Function SetText(ByVal s As Session, ByVal path As String) As String
+    Private Shared Function SetAsText(ByVal s As Session, ByVal path As String) As String
         Return Value(s, path).ToString()
     End Function
 
@@ -121,19 +121,19 @@ Public Class NodeManagerTests
             Dim m = CType(s.Open("Controllers"), ctlNodeManager)
             NameDialog(s, m, m.btnNew, "PID1")
             NameDialog(s, m, m.btnNew, "PID2")
-            Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
+            Assert.Equal("[PID1, PID2]", SetAsText(s, "UserControllers"))
             Assert.NotNull(s.Node("PID2"))
             Dim shown = NameDialog(s, m, m.btnNew, "1PID", "pid1")
             Assert.Equal({"Names should start with an alphabetic character", "Name pid1 is not unique in this table"}, shown)
-            Assert.Equal("[PID1, PID2]", SetText(s, "UserControllers"))
+            Assert.Equal("[PID1, PID2]", SetAsText(s, "UserControllers"))
             SelectRow(s, m, 1)
             NameDialog(s, m, m.btnRename, "PID3")
-            Assert.Equal("[PID1, PID3]", SetText(s, "UserControllers"))
+            Assert.Equal("[PID1, PID3]", SetAsText(s, "UserControllers"))
             Assert.Null(s.Node("PID2"))
             Assert.NotNull(s.Node("PID3"))
             SelectRow(s, m, 0)
             Click(s, m, m.btnDelete)
-            Assert.Equal("[PID3]", SetText(s, "UserControllers"))
+            Assert.Equal("[PID3]", SetAsText(s, "UserControllers"))
             Assert.Null(s.Node("PID1"))
             Click(s, m, m.btnEdit)
             Assert.Same(s.Node("PID3"), s.Control.tvwNodeTree.SelectedNode)
@@ -201,15 +201,15 @@ Public Class NodeManagerTests
             Assert.True(m.Enabled)
             NameDialog(s, m, m.btnNew, "1")
             NameDialog(s, m, m.btnNew, "2")
-            Assert.Equal("[1, 2]", SetText(s, "InternalsSec"))
+            Assert.Equal("[1, 2]", SetAsText(s, "InternalsSec"))
             Dim shown = NameDialog(s, m, m.btnNew, "A", "1")
             Assert.Equal({"Name must be an integer greater or equal than 1", "Name 1 is not unique in this table"}, shown)
             SelectRow(s, m, 1)
             NameDialog(s, m, m.btnRename, "3")
-            Assert.Equal("[1, 3]", SetText(s, "InternalsSec"))
+            Assert.Equal("[1, 3]", SetAsText(s, "InternalsSec"))
             SelectRow(s, m, 0)
             Click(s, m, m.btnDelete)
-            Assert.Equal("[3]", SetText(s, "InternalsSec"))
+            Assert.Equal("[3]", SetAsText(s, "InternalsSec"))
         End Using
     End Sub
 
@@ -232,10 +232,10 @@ Public Class NodeManagerTests
             Assert.Equal(55.0, CDbl(Value(s, "Charge(""FEED"").T")), 6)
             s.Open("Material Addition")
             NameDialog(s, m, m.btnNew, "DOSE1")
-            Assert.Equal("[FEED, DOSE1]", SetText(s, "ChargeStreams"))
+            Assert.Equal("[FEED, DOSE1]", SetAsText(s, "ChargeStreams"))
             SelectRow(s, m, 0)
             NameDialog(s, m, m.btnRename, "FEED2")
-            Assert.Equal("[DOSE1, FEED2]", SetText(s, "ChargeStreams").Replace("FEED2, DOSE1", "DOSE1, FEED2"))
+            Assert.Equal("[DOSE1, FEED2]", SetAsText(s, "ChargeStreams").Replace("FEED2, DOSE1", "DOSE1, FEED2"))
             Assert.Equal("FEED2", CStr(Value(s, "OpStep(""S1"").Change(2).Charge")))
             Assert.Equal("FEED2", CStr(Value(s, "Experiments(""E1"").DosesBS(1).Material")))
             Assert.Equal(0.4, CDbl(Value(s, "Charge(""FEED2"").ZR(""WATER"")")), 6)
@@ -248,11 +248,11 @@ Public Class NodeManagerTests
             Dim m = CType(s.Open("Operating Steps"), ctlOpStepManager)
             NameDialog(s, m, m.btnNew, "Heat")
             NameDialog(s, m, m.btnNew, "Boil")
-            Assert.Equal("[Heat, Boil]", SetText(s, "OpSteps"))
+            Assert.Equal("[Heat, Boil]", SetAsText(s, "OpSteps"))
             Assert.True(CBool(Value(s, "UpdateOpSteps")))
             SelectRow(s, m, 0)
             Click(s, m, m.btnCopy)
-            Assert.Equal("[Heat, Boil, Heat_1]", SetText(s, "OpSteps"))
+            Assert.Equal("[Heat, Boil, Heat_1]", SetAsText(s, "OpSteps"))
             Dim before = CInt(Value(s, "OpStep(""Boil"").Index"))
             SelectRow(s, m, 1)
             Click(s, m, m.btnUp)
@@ -303,7 +303,7 @@ Public Class NodeManagerTests
             Assert.True(m.btnExport.Visible)
             NameDialog(s, m, m.btnNew, "RM1")
             Assert.Equal({"Names cannot start with the characters AM_"}, NameDialog(s, m, m.btnNew, "AM_RM"))
-            Assert.Equal("[RM1]", SetText(s, "ReactionModelsSet"))
+            Assert.Equal("[RM1]", SetAsText(s, "ReactionModelsSet"))
             Dim p = CType(s.Open("RM1"), ctlReactionModel)
             Dim stoich As String = Nothing
             s.Answer = Nested(s, Sub(f)
@@ -328,7 +328,7 @@ Public Class NodeManagerTests
             s.Open("Reaction Models")
             SelectRow(s, m, 0)
             NameDialog(s, m, m.btnCopy, "RM2")
-            Assert.Equal("[RM1, RM2]", SetText(s, "ReactionModelsSet"))
+            Assert.Equal("[RM1, RM2]", SetAsText(s, "ReactionModelsSet"))
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "RM1-export.xml")
             IO.File.Delete(file)
             FileDialog(s, file)
@@ -349,7 +349,7 @@ Public Class NodeManagerTests
             SelectRow(s, m, 0)
             Dim shown = NameDialog(s, m, m.btnCopy, "exp1", "Exp2")
             Assert.Equal({"Name exp1 is not unique in this table"}, shown)
-            Assert.Equal("[Exp1, Exp2]", SetText(s, "ExperimentsSet"))
+            Assert.Equal("[Exp1, Exp2]", SetAsText(s, "ExperimentsSet"))
             Assert.Equal(2, m.NodeTable.Rows.Count)
             Assert.False(m.DoingCopy)
             Assert.NotNull(s.Node("Exp2"))
@@ -364,7 +364,7 @@ Public Class NodeManagerTests
             Assert.False(m.btnExport.Visible)
             NameDialog(s, m, m.btnNew, "E1")
             Assert.Equal({"Names can contain alphabetic, numeric or _ characters only"}, NameDialog(s, m, m.btnNew, "E 2"))
-            Assert.Equal("[E1]", SetText(s, "ExperimentsSet"))
+            Assert.Equal("[E1]", SetAsText(s, "ExperimentsSet"))
             Dim p = CType(s.Open("E1"), ctlExperiment)
             s.Type(p.txtExpDescription, "Run at 60 C")
             Assert.Equal("Run at 60 C", CStr(Value(s, "Experiments(""E1"").ExperimentDesc")))
@@ -396,7 +396,7 @@ Public Class NodeManagerTests
             Dim m = CType(s.Open("Fitting Cases"), ctlARMNodeManager)
             NameDialog(s, m, m.btnNew, "FC1")
             NameDialog(s, m, m.btnNew, "FC2")
-            Assert.Equal("[FC1, FC2]", SetText(s, "FittingCasesSet"))
+            Assert.Equal("[FC1, FC2]", SetAsText(s, "FittingCasesSet"))
             Dim p = CType(s.Open("FC1"), ctlFittingCase)
             p.cmbReactionModel.SelectedItem = "RM1"
             s.Pump()
@@ -470,13 +470,13 @@ Public Class NodeManagerTests
             Dim m = CType(s.Open("Experiments"), ctlARMNodeManager)
             SelectRow(s, m, 0)
             NameDialog(s, m, m.btnCopy, "Expc")
-            Assert.Equal("[t]", SetText(s, "Experiments(""Expc"").MeasurementSet"))
+            Assert.Equal("[t]", SetAsText(s, "Experiments(""Expc"").MeasurementSet"))
             Assert.Equal(20.0, CDbl(Value(s, "Experiments(""Expc"").Measurements(""t"").TemperatureValues(1)")), 6)
             Assert.Equal("first lab run", CType(s.Open("Expc"), ctlExperiment).txtExpDescription.Text)
             Dim f = CType(s.Open("Fitting Cases"), ctlARMNodeManager)
             SelectRow(s, f, 0)
             NameDialog(s, f, f.btnCopy, "Fitc")
-            Assert.Equal("[Exp]", SetText(s, "FittingCases(""Fitc"").ExperimentsSet"))
+            Assert.Equal("[Exp]", SetAsText(s, "FittingCases(""Fitc"").ExperimentsSet"))
             Assert.Equal("Rm", CStr(CType(s.Open("Fitc"), ctlFittingCase).cmbReactionModel.SelectedItem))
         End Using
     End Sub
@@ -518,16 +518,16 @@ Public Class NodeManagerTests
             page.grdSideDraws.CurrentCell = New DataGridCell(table.Rows.IndexOf(table.Rows.Find("MIDDLE")), 0)
             table.Rows.Find("MIDDLE")("Name") = "TOP"
             s.Pump()
-            Assert.Equal("[TOP, MIDDLE]", SetText(s, "SDRec"))
+            Assert.Equal("[TOP, MIDDLE]", SetAsText(s, "SDRec"))
             table.Rows.Find("MIDDLE").Delete()
             s.Pump()
-            Assert.Equal("[TOP]", SetText(s, "SDRec"))
+            Assert.Equal("[TOP]", SetAsText(s, "SDRec"))
             page.grdSideDraws.CurrentCell = New DataGridCell(0, 0)
             table.Rows(0)("Name") = "2ND"
             s.Pump()
             table.Rows(0).Delete()
             s.Pump()
-            Assert.Equal("[]", SetText(s, "SDRec"))
+            Assert.Equal("[]", SetAsText(s, "SDRec"))
         End Using
     End Sub
 
@@ -561,7 +561,7 @@ Public Class NodeManagerTests
             oh.chkRefluxDrumRequired.Checked = True
             s.Pump()
             Assert.True(oh.txtSetPointL2.Enabled)
-            Assert.Equal("[PID1, DrumLevel1, DrumLevel2]", SetText(s, "Controllers"))
+            Assert.Equal("[PID1, DrumLevel1, DrumLevel2]", SetAsText(s, "Controllers"))
         End Using
     End Sub
 
