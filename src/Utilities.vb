@@ -1320,8 +1320,8 @@ Friend Class Utilities
     If sender.Valid Then
       If TypeOf sender Is ctlNodeManager Then
         If CType(sender, ctlNodeManager).NodeTable.Rows.Count = 0 Then
-          sender.TreeNode.ImageIndex = 6
-          sender.TreeNode.SelectedImageIndex = 7
+          sender.TreeNode.ImageIndex = enumIcons.FolderClosed
+          sender.TreeNode.SelectedImageIndex = enumIcons.FolderOpen
         Else
           sender.TreeNode.ImageIndex = 2
           sender.TreeNode.SelectedImageIndex = 4
@@ -1333,8 +1333,8 @@ Friend Class Utilities
     Else
       If TypeOf sender Is ctlNodeManager Then
         If CType(sender, ctlNodeManager).NodeTable.Rows.Count = 0 Then
-          sender.TreeNode.ImageIndex = 6
-          sender.TreeNode.SelectedImageIndex = 7
+          sender.TreeNode.ImageIndex = enumIcons.FolderClosed
+          sender.TreeNode.SelectedImageIndex = enumIcons.FolderOpen
         Else
           sender.TreeNode.ImageIndex = 3
           sender.TreeNode.SelectedImageIndex = 5

@@ -532,8 +532,8 @@ Partial Friend Class ctlNodeManager
 			' When the last row goes, the buttons are switched off and the category's tree icons
 			' change.
 			EnableButtons(False)
-			TreeNode.SelectedImageIndex = 7
-			TreeNode.ImageIndex = 6
+			TreeNode.SelectedImageIndex = enumIcons.FolderOpen
+			TreeNode.ImageIndex = enumIcons.FolderClosed
 		End If
 		Validate()
 		If TypeOf Me Is ctlOpStepManager Then Utils.FlagOpStepsDirty()
