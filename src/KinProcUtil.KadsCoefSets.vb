@@ -222,7 +222,7 @@ Partial Public Class KinProcUtil
             varName = path & ".AdsParam(" & i & ")" & ".Exponent"
             Call ExtractParamSet(KinGrp.Var, varName, aVarColl)
             For Each aVar In aVarColl
-                xvarName = varName & "(""" & CType(aVar.Name, String) & """)"
+                xvarName = varName & "(""" & aVar.Name & """)"
                 Call KinGrpFindVar(KinGrp.Var, xvarName, bVar)
 
                 If IsReference(bVar) Then

@@ -465,7 +465,7 @@ Partial Friend Class ctlExperiment
                     ' reset to "New measurement" so it keeps offering new columns.
                     If iHeaderCellIndex = iColumnCount - 1 Then
                         If strMeasurementcbo <> "New measurement" Then
-                            Dim intNewLastColumn As Integer = CInt(iHeaderCellIndex) + 1
+                            Dim intNewLastColumn As Integer = iHeaderCellIndex + 1
                             UpdatingTheLastColumn(strMeasurementcbo, intNewLastColumn, grid) 'An extra column added
                             ' The next lines fully implement the header change list once a new header is clicked.
                             Dim ARMInfo As ARMGridColInfo = CType(grid.DisplayLayout.Bands(0).Columns(intNewLastColumn).Tag, ARMGridColInfo)

@@ -285,7 +285,7 @@ Partial Friend Class ctlInternalSection
         ' reports no overlaps.
         If ControlContext.Resolve(Route & ".StartStage").Value > ControlContext.Resolve(Route & ".EndStage").Value Then
             sMessage = sMessage & "The start stage in section " & Index.ToString & " is greater than the end stage"
-            AppendMsg(CStr(sMessage))
+            AppendMsg(sMessage)
         End If
 
         ' Only the middle stages must be covered; the first and last stage are excluded. For
@@ -361,7 +361,7 @@ Partial Friend Class ctlInternalSection
                     End If
                 Next
             Next
-            AppendMsg(CStr(sOverlapMsg))
+            AppendMsg(sOverlapMsg)
         End If
 
         ' The returned text joins the start/end, missing and overlap parts with " | ". These parts

@@ -5,6 +5,7 @@ Imports BatchSep
 ' block and the tree, and one harmless mistake the page checks.
 Public Class InputPageTests
 
+    Private Const Valid As Integer = 0
     Private Const Invalid As Integer = 1
 
     Private Shared Function Pot(ByVal h As Object, ByVal blk As Object) As Object
@@ -388,7 +389,7 @@ Public Class InputPageTests
             Assert.Equal(2.0, CDbl(b.Pot.D.Value), 6)
             Assert.Equal((10.0 - heads) / Math.PI, CDbl(b.Pot.L.Value), 6)
             Assert.True(CBool(b.PotGeometryValid.Value))
-            Assert.Equal(0, s.Node("Pot Geometry").ImageIndex)
+            Assert.Equal(Valid, s.Node("Pot Geometry").ImageIndex)
 
             page.rbDL.PerformClick()
             s.Pump()
@@ -553,7 +554,7 @@ Public Class InputPageTests
             s.Type(page.txtTemperature2, "20")
             Assert.Equal(20.0, CDbl(b.Condenser2(1).T.Value("C")), 6)
             Assert.True(CBool(b.OverHeadValid.Value))
-            Assert.Equal(0, s.Node("OverHead").ImageIndex)
+            Assert.Equal(Valid, s.Node("OverHead").ImageIndex)
         End Using
     End Sub
 
@@ -772,7 +773,7 @@ Public Class InputPageTests
             Assert.Equal(18.015, CDbl(b.Pot.HeatTransfer.ThermalFluidPropHeatJacket.MW.Value), 6)
             Assert.Equal("", page.ErrProvider.GetError(page.cmbSelectThermalFluid))
             Assert.True(CBool(b.JacketHeatingValid.Value))
-            Assert.Equal(0, s.Node("Jacket Heating").ImageIndex)
+            Assert.Equal(Valid, s.Node("Jacket Heating").ImageIndex)
         End Using
     End Sub
 

@@ -48,7 +48,7 @@ Public Class InputPageTests2
     Private Shared Function RowOf(ByVal g As ctlARMGridInf, ByVal name As String) As Integer
         Dim dgv As DataGridView = g.Grid
         For i As Integer = 0 To dgv.RowCount - 1
-            If CStr(g.Grid.Rows(i).Cells(0).Value.ToString()) = name Then Return i
+            If dgv.Rows(i).Cells(0).Value.ToString() = name Then Return i
         Next
         Return -1
     End Function
