@@ -148,18 +148,18 @@ Partial Friend Class ctlExperiment
     End Function
 
     Private Sub UpdatingTheColumnNameWithObject(ByVal ud As ARMGridColInfo, ByVal i As Integer, ByVal strOldColName As String, ByVal strColName As String)
-        Dim obj As Object = New Object()
-        Dim obj0 As Object = New Object()
-        Dim obj1 As Object = New Object()
-        Dim obj2 As Object = New Object()
-        Dim obj3 As Object = New Object()
-        Dim obj4 As Object = New Object()
+        Dim colTag As Object = New Object()
+        Dim measurementList As Object = New Object()
+        Dim componentList As Object = New Object()
+        Dim phaseList As Object = New Object()
+        Dim streamList As Object = New Object()
+        Dim unitsList As Object = New Object()
 
         ' The order matters. The value lists and tag are read under the old name, the column
         ' is renamed, and then they are reapplied under the new name.
         Try
             'Getting the objects before changing Column Nmae
-            GetObjectBeforeChangeColumnName(ud, i, obj, obj0, obj1, obj2, obj3, obj4)
+            GetObjectBeforeChangeColumnName(ud, i, colTag, measurementList, componentList, phaseList, streamList, unitsList)
 
             'Update DataTable
             ChangingColumnName(ud, strOldColName, strColName)
@@ -167,7 +167,7 @@ Partial Friend Class ctlExperiment
             'Update the DataTable ValuesList, Header and Tag in UltraGrid with the objects
             'Getting ValuesList and Header from formats table use mTable.TableName
             'update the ColumnName of Object and array
-            SetObjectAfterChangeColumnName(ud, strColName, obj, obj0, obj1, obj2, obj3, obj4)
+            SetObjectAfterChangeColumnName(ud, strColName, colTag, measurementList, componentList, phaseList, streamList, unitsList)
         Catch ex As Exception
             Dim strTemp As String = ex.Message + vbNewLine + ex.Source + vbNewLine + ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + strTemp)
@@ -175,32 +175,32 @@ Partial Friend Class ctlExperiment
 
     End Sub
     ''' <summary>
-    ''' obj1 to obj4 are read only when the tag says that row applies. Otherwise they keep the
+    ''' componentList to unitsList are read only when the tag says that row applies. Otherwise they keep the
     ''' placeholder objects made by the caller. An error shows a message and leaves the rest
     ''' unread.
     ''' </summary>
-    Private Sub GetObjectBeforeChangeColumnName(ByVal ud As ARMGridColInfo, ByVal i As Integer, ByRef obj As Object, ByRef obj0 As Object, _
-                                              ByRef obj1 As Object, ByRef obj2 As Object, ByRef obj3 As Object, ByRef obj4 As Object)
+    Private Sub GetObjectBeforeChangeColumnName(ByVal ud As ARMGridColInfo, ByVal i As Integer, ByRef colTag As Object, ByRef measurementList As Object, _
+                                              ByRef componentList As Object, ByRef phaseList As Object, ByRef streamList As Object, ByRef unitsList As Object)
         Try
-            obj0 = grdMeasurements.Rows(0).Cells(i).ValueList
+            measurementList = grdMeasurements.Rows(0).Cells(i).ValueList
             If ud.HasComponent Then
-                obj1 = grdMeasurements.Rows(1).Cells(i).ValueList
+                componentList = grdMeasurements.Rows(1).Cells(i).ValueList
             End If
             If ud.HasPhase Then
-                obj2 = grdMeasurements.Rows(2).Cells(i).ValueList
+                phaseList = grdMeasurements.Rows(2).Cells(i).ValueList
             End If
             If ud.HasStream Then
-                obj3 = grdMeasurements.Rows(3).Cells(i).ValueList
+                streamList = grdMeasurements.Rows(3).Cells(i).ValueList
             End If
             If ud.HasUnits Then
-                obj4 = grdMeasurements.Rows(4).Cells(i).ValueList
+                unitsList = grdMeasurements.Rows(4).Cells(i).ValueList
             End If
 
             If ud.HasStandardError Then
             Else
             End If
 
-            obj = grdMeasurements.DisplayLayout.Bands(0).Columns(i).Tag
+            colTag = grdMeasurements.DisplayLayout.Bands(0).Columns(i).Tag
 
         Catch ex As Exception
             Dim strTemp As String = ex.Message + vbNewLine + ex.Source + vbNewLine + ex.StackTrace

@@ -284,19 +284,19 @@ Partial Friend Class ctlExperiment
     ''' Puts the tag and value lists read by GetObjectBeforeChangeColumnName back on the renamed
     ''' column.
     ''' </summary>
-    Private Sub SetObjectAfterChangeColumnName(ByVal ud As ARMGridColInfo, ByVal strColName As String, ByVal obj As Object, ByVal obj0 As Object, _
-                                               ByVal obj1 As Object, ByVal obj2 As Object, ByVal obj3 As Object, ByVal obj4 As Object)
+    Private Sub SetObjectAfterChangeColumnName(ByVal ud As ARMGridColInfo, ByVal strColName As String, ByVal colTag As Object, ByVal measurementList As Object, _
+                                               ByVal componentList As Object, ByVal phaseList As Object, ByVal streamList As Object, ByVal unitsList As Object)
         Try
             Dim col As UltraGridColumn = grdMeasurements.DisplayLayout.Bands(0).Columns(strColName)
             ' The tag carries the column name, so it follows the rename.
-            If TypeOf obj Is ARMGridColInfo Then CType(obj, ARMGridColInfo).Name = strColName
-            col.Tag = obj
+            If TypeOf colTag Is ARMGridColInfo Then CType(colTag, ARMGridColInfo).Name = strColName
+            col.Tag = colTag
             col.Header.Caption = ""
-            grdMeasurements.Rows(0).Cells(strColName).ValueList = obj0
-            If ud.HasComponent Then grdMeasurements.Rows(1).Cells(strColName).ValueList = obj1
-            If ud.HasPhase Then grdMeasurements.Rows(2).Cells(strColName).ValueList = obj2
-            If ud.HasStream Then grdMeasurements.Rows(3).Cells(strColName).ValueList = obj3
-            If ud.HasUnits Then grdMeasurements.Rows(4).Cells(strColName).ValueList = obj4
+            grdMeasurements.Rows(0).Cells(strColName).ValueList = measurementList
+            If ud.HasComponent Then grdMeasurements.Rows(1).Cells(strColName).ValueList = componentList
+            If ud.HasPhase Then grdMeasurements.Rows(2).Cells(strColName).ValueList = phaseList
+            If ud.HasStream Then grdMeasurements.Rows(3).Cells(strColName).ValueList = streamList
+            If ud.HasUnits Then grdMeasurements.Rows(4).Cells(strColName).ValueList = unitsList
         Catch ex As Exception
             Dim strTemp As String = ex.Message + vbNewLine + ex.Source + vbNewLine + ex.StackTrace
             Utils.ABMMsgBox("Unhandled exception: " + vbNewLine + strTemp)
