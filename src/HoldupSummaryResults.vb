@@ -1271,7 +1271,7 @@ Partial Class HoldupSummaryResults
         ' Outside Aspen Plus fresh values are requested before the cells read them.
         If ControlContext.Application.Appname <> "Aspen Plus" Then
             ControlContext.UpdateVariables("MTotal", "McTotal", "ZTotal", "MmTotal", "MmcTotal", "ZmTotal")
-            ControlContext.UpdateVariables("Pot.Ml", "Mlc", "Pot.x", "Pot.Mv", "Pot.Mvc", "Pot.y", "Pot.Mml", "Mmlc", "Pot.xm", "Pot.Mmv", "Pot.Mmvc", "Pot.ym")
+            ControlContext.UpdateVariables("Pot.Ml", "Pot.Mlc", "Pot.x", "Pot.Mv", "Pot.Mvc", "Pot.y", "Pot.Mml", "Pot.Mmlc", "Pot.xm", "Pot.Mmv", "Pot.Mmvc", "Pot.ym")
             If listIntL IsNot Nothing Then ControlContext.UpdateVariables("MlStages", "MlcStages", "xStages", "MvStages", "MvcStages", "yStages", "MmlStages", "MmlcStages", "xmStages", "MmvStages", "MmvcStages", "ymStages")
             If listDrum IsNot Nothing Then ControlContext.UpdateVariables("Drum(1).Ml", "Drum(1).Mlc", "Drum(1).x", "Drum(1).Mml", "Drum(1).Mmlc", "Drum(1).xm")
         End If
