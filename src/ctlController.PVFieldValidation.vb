@@ -51,6 +51,7 @@ Partial Friend Class ctlController
 
         Descriptor = ACMAttribute & "(""" & Index & """)"
         PVPhaseValue = ControlContext.resolve(Descriptor).PVPhase.value
+        Variable = ControlContext.resolve(Descriptor & ".PVType").value
 		ValidPhases = ControlContext.ValidPhases.value
         [Partial] = ControlContext.Condenser.CondenserType.value
 

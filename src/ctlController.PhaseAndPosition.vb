@@ -42,7 +42,7 @@ Partial Friend Class ctlController
         Utils.CopyStringValue(Me.txtOPMin.Tag, oldRoute, newRoute)
         Utils.CopyStringValue(Me.txtOPMax.Tag, oldRoute, newRoute)
 
-        Utils.CopyStringValue(Me.txtPVMin.Tag, oldRoute, newRoute)
+        Utils.CopyStringValue(Me.txtPVSetPoint.Tag, oldRoute, newRoute)
         Utils.CopyStringValue(Me.txtGain.Tag, oldRoute, newRoute)
         Utils.CopyRealValue(Me.txtITime.Tag, oldRoute, newRoute)
         Utils.CopyRealValue(Me.txtDTime.Tag, oldRoute, newRoute)
