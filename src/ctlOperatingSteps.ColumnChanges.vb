@@ -188,7 +188,7 @@ Partial Friend Class ctlOperatingSteps
     Private Sub UpdateValue(ByVal e As DataColumnChangeEventArgs, ByVal route As String)
         Dim attribute As String = e.Row.Item("ValueTag")
         Select Case e.Row.Item("ValueTag")
-            Case "NewVolumeFlow", "NewMassFlow", "NewMoleFlow", "NewPressure", "NewTemperature", "NewCoolMassFlow", "NewDistMassFlow", "NewDistMoleFlow", "NewRefluxMassFlow", "NewRefluxMoleFlow", "NewPotDuty", "NewPotTMed", "NewPotHTC", "NewPotTMed", "NewPotTMedIn", "NewPotFmMed", "NewPotPSteam", "NewPotTSteam", "NewPotFmSteam", "NewSubcooling", "NewDPCol", "NewDPStage", "NewStageDuty", "NewLevel", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure"
+            Case "NewVolumeFlow", "NewMassFlow", "NewMoleFlow", "NewPressure", "NewTemperature", "NewCoolMassFlow", "NewDistMassFlow", "NewDistMoleFlow", "NewRefluxMassFlow", "NewRefluxMoleFlow", "NewPotDuty", "NewPotTMed", "NewPotHTC", "NewPotTMed", "NewPotTMedIn", "NewPotFmMed", "NewPotPSteam", "NewPotTSteam", "NewPotFmSteam", "NewSubcooling", "NewDPCol", "NewDPStage", "NewStageDuty", "NewLevel", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure", "NewTDiff"
                 Call UpdateValue(CDbl(e.ProposedValue), route, True)
             Case "NewVaporFraction", "NewFracVap", "NewRefluxRatio", "NewMoleFraction", "NewMassFraction"
                 Call UpdateValue(CDbl(e.ProposedValue), route, False)

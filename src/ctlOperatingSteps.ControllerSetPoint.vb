@@ -75,7 +75,7 @@ Partial Class ctlOperatingSteps
             Select Case Vtag
                 ' These are quantities with units. The value is read in the model's current units,
                 ' and the unit text comes from the same attribute.
-                Case "NewVolumeFlow", "NewMassFlow", "NewMoleFlow", "NewPressure", "NewTemperature", "NewCoolMassFlow", "NewDistMassFlow", "NewDistMoleFlow", "NewPotDuty", "NewPotTMed", "NewSubcooling", "NewPotHTC", "NewRefluxMassFlow", "NewRefluxMoleFlow", "NewPotTMedIn", "NewPotFmMed", "NewPotPSteam", "NewPotTSteam", "NewPotFmSteam", "NewMoleFraction", "NewMassFraction", "NewLevel", "NewDPCol", "NewDPStage", "NewStageDuty", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure"
+                Case "NewVolumeFlow", "NewMassFlow", "NewMoleFlow", "NewPressure", "NewTemperature", "NewCoolMassFlow", "NewDistMassFlow", "NewDistMoleFlow", "NewPotDuty", "NewPotTMed", "NewSubcooling", "NewPotHTC", "NewRefluxMassFlow", "NewRefluxMoleFlow", "NewPotTMedIn", "NewPotFmMed", "NewPotPSteam", "NewPotTSteam", "NewPotFmSteam", "NewMoleFraction", "NewMassFraction", "NewLevel", "NewDPCol", "NewDPStage", "NewStageDuty", "NewMassHoldup", "NewMoleHoldup", "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure", "NewTDiff"
                     row("Value") = Utilities.FormatValue(ControlContext.resolve(AttName).value("CurrentUnits"))
                     row("ValueUOM") = ControlContext.resolve(AttName).Units
                 ' These are ratios and fractions with no unit, so the UOM cell is cleared.

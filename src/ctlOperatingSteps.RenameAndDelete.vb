@@ -98,6 +98,7 @@ Partial Friend Class ctlOperatingSteps
             Utils.CopyStringValue("Controller", CurrentRoute, Attrib)
             Utils.CopyStringValue("Phase", CurrentRoute, Attrib)
             Utils.CopyStringValue("Change", CurrentRoute, Attrib)
+            Utils.CopyStringValue("Stage", CurrentRoute, Attrib)
             Utils.CopyStringValue("HTMode", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewVolumeFlow", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewMassFlow", CurrentRoute, Attrib)
@@ -119,6 +120,11 @@ Partial Friend Class ctlOperatingSteps
             Utils.CopyRealValue("NewMassFraction", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewMoleFraction", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewLevel", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewTDiff", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewMassHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewMoleHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewVolumeHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewFracVap", CurrentRoute, Attrib)
             Utils.CopyStringValue("NewMode", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewOutput", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewPotDuty", CurrentRoute, Attrib)
@@ -245,10 +251,9 @@ Partial Friend Class ctlOperatingSteps
         ControlContext.resolve(Attrib).Vars.value = dstvar
 
         Dim curridx As String = CurrentRoute, newidx As String = Attrib
-        ' Change indices are assumed to run 1 to the row count of this panel's table, unlike
-        ' Rename, which walks the stored index set. With an empty table no change attributes are
-        ' copied.
-        For [step] = 1 To DataTable.Rows.Count
+        ' Only the indices present in the stored list are copied, as in Rename, so gaps in the
+        ' numbering carry over unchanged.
+        For Each [step] In srcvar
             CurrentRoute = curridx & ".Change(" & [step] & ")"
             Attrib = newidx & ".Change(" & [step] & ")"
 
@@ -270,6 +275,7 @@ Partial Friend Class ctlOperatingSteps
             Utils.CopyIntegerValue("NewRefDumpLRec", CurrentRoute, Attrib)
             Utils.CopyIntegerValue("NewRefDumpL1Rec", CurrentRoute, Attrib)
             Utils.CopyIntegerValue("NewRefDumpL2Rec", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewVolumeFlow", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewMassFlow", CurrentRoute, Attrib)
             Utils.CopyStringValue("NewMode", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewMoleFlow", CurrentRoute, Attrib)
@@ -308,6 +314,11 @@ Partial Friend Class ctlOperatingSteps
             Utils.CopyRealValue("NewStageDuty", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewDoseMass", CurrentRoute, Attrib)
             Utils.CopyRealValue("NewDoseMole", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewTDiff", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewMassHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewMoleHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewVolumeHoldup", CurrentRoute, Attrib)
+            Utils.CopyRealValue("NewFracVap", CurrentRoute, Attrib)
         Next
 
         ' The target's fields are reloaded from the model so its controls show the copied values.

@@ -28,7 +28,7 @@ Partial Friend Class ctlOperatingSteps
             "NewPotFmSteam", "NewMassFraction", "NewMoleFraction", "NewLevel", _
             "NewDPCol", "NewDPStage", "NewStageDuty", "NewMassHoldup", "NewMoleHoldup", _
             "NewVolumeHoldup", "NewSubcooledT", "NewBoilupMassFlow", "NewBoilupMoleFlow", _
-            "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure"
+            "NewDoseMass", "NewDoseMole", "NewPotTemperature", "NewVentPressure", "NewTDiff"
 
                 ' Builds the model path of this step's change entry. For example, Index "S1" and
                 ' row Index 3 give ACMAttribute & ("S1").Change(3).
