@@ -56,8 +56,7 @@ Friend Class DataGridNumberUpDownColumn
                 End If
                 _isEditing = False
 
-                ' Commit and LeaveNumberUpDown store Value, while the Enter and cursor-check paths
-                ' store Text.
+                ' Every path stores Value, the text checked against the box's range.
                 SetColumnValueAtRow(dataSource, rowNum, ColumnNumberUpDown.Value)
             End If
             Return True
@@ -98,7 +97,7 @@ Friend Class DataGridNumberUpDownColumn
                     _source.CancelCurrentEdit()
                     _isEditing = False
                 Else
-                    SetColumnValueAtRow(_source, _rowNum, ColumnNumberUpDown.Text)
+                    SetColumnValueAtRow(_source, _rowNum, ColumnNumberUpDown.Value)
 
                     _isEditing = False
                     Invalidate()
@@ -130,7 +129,7 @@ Friend Class DataGridNumberUpDownColumn
         ' nothing but still ends the edit.
         If _source.Position = _rowNum Then
             If ColumnNumberUpDown.Text <> "" Then
-                SetColumnValueAtRow(_source, _rowNum, ColumnNumberUpDown.Text)
+                SetColumnValueAtRow(_source, _rowNum, ColumnNumberUpDown.Value)
             End If
         End If
         _isEditing = False
