@@ -33,10 +33,11 @@ Partial Public Class ctlARMGridInf
     End Sub
 
     Private Sub CopyWithHeadersTSMI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyWithHeadersTSMI.Click
-        ' The header mode applies only to this one copy and is set back to Copy afterwards.
+        ' The header mode applies only to this one copy and is set back as it was afterwards.
+        Dim operations As AllowMultiCellOperation = Grid.DisplayLayout.Override.AllowMultiCellOperations
         Grid.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.CopyWithHeaders
         Grid.PerformAction(UltraGridAction.Copy)
-        Grid.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.Copy
+        Grid.DisplayLayout.Override.AllowMultiCellOperations = operations
     End Sub
 
     Private Sub CopyTSMI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyTSMI.Click

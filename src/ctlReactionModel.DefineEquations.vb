@@ -376,11 +376,11 @@ Partial Class ctlReactionModel
     End Sub
 
     Private Sub CopyEntireGrid(ByVal grd As UltraGrid)
-        ' Headers are included for this copy only. The setting is left as plain Copy afterwards,
-        ' whatever it was before.
+        ' Headers are included for this copy only. The setting is put back as it was before.
+        Dim operations As AllowMultiCellOperation = grd.DisplayLayout.Override.AllowMultiCellOperations
         grd.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.CopyWithHeaders
         grd.PerformAction(UltraGridAction.Copy)
-        grd.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.Copy
+        grd.DisplayLayout.Override.AllowMultiCellOperations = operations
     End Sub
 
     ''' <summary>

@@ -19,6 +19,8 @@ Friend Class frmEditStoic
     Private WithEvents TableProducts As New DataTable
     Dim KinProc As KINPROCLib.ProcCfg
     Dim RxnName As String
+    ''' <summary>The name last accepted by the duplicate check, which a refused name gives way to.</summary>
+    Dim OldName As String
     Dim iRxn As Integer
     Dim boolNew As Boolean
     Dim boolOK As Boolean
@@ -103,6 +105,7 @@ Friend Class frmEditStoic
             InvokingForm = InInvokingForm
 
             RxnName = KinProc.RxnCfg(iRxn).Name
+            OldName = RxnName
 
             Route = ControlContext.GetPath()
 
@@ -647,6 +650,7 @@ Friend Class frmEditStoic
     Private Sub TableProducts_ColumnChanged(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) Handles TableProducts.ColumnChanged
         If isInitialising Then Exit Sub
         UpdateProducts()
+        StoicChanged = True
     End Sub
 
     Private Sub TableProducts_RowChanged(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles TableProducts.RowChanged
@@ -656,6 +660,7 @@ Friend Class frmEditStoic
             Select Case e.Action
                 Case DataRowAction.Add
                     UpdateProducts()
+                    StoicChanged = True
                 Case Else
             End Select
         Catch ex As Exception
@@ -892,12 +897,10 @@ Friend Class frmEditStoic
     Private Sub txtrxnname_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRxnName.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim I As Object
-        Dim OldName As String
         Try
             Cancel = False
             'Get rid of spaces
             txtRxnName.Text = Replace(txtRxnName.Text, " ", "")
-            OldName = RxnName
             For I = 1 To KinProc.RxnCfg.Count
                 If I <> iRxn Then
                     If KinProc.RxnCfg.Item(I).Name = txtRxnName.Text Then
@@ -912,6 +915,7 @@ Friend Class frmEditStoic
                     End If
                 End If
             Next I
+            If Not Cancel Then OldName = txtRxnName.Text
             eventArgs.Cancel = Cancel
         Catch ex As COMException
             Dim exMessage As String = ex.Message & Chr(13) & Chr(10) & ex.Source & Chr(13) & Chr(10) & ex.StackTrace
@@ -1056,11 +1060,12 @@ Friend Class frmEditStoic
     ''' the header text.
     ''' </summary>
     Private Sub CopyEntireGrid(ByVal grd As UltraGrid)
+        Dim operations As AllowMultiCellOperation = grd.DisplayLayout.Override.AllowMultiCellOperations
         grd.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.CopyWithHeaders
 
         grd.PerformAction(UltraGridAction.Copy)
 
-        grd.DisplayLayout.Override.AllowMultiCellOperations = AllowMultiCellOperation.Copy
+        grd.DisplayLayout.Override.AllowMultiCellOperations = operations
 
     End Sub
 
@@ -1172,7 +1177,7 @@ Friend Class frmEditStoic
 
                             dtBindTable.Rows.Add(row)
                             .Selected.Rows.Clear()
-                            .Rows(.Rows.Count - 2).Activate()
+                            .Rows(.Rows.Count - 2).Selected = True
 
                             gridRowCount = .Rows.Count - 1 - .Selected.Rows(0).Index
                         Else
