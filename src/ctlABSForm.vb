@@ -542,6 +542,7 @@ Public Class ctlABSForm
 
     Public Overridable Function Validate() As Boolean
         Valid = AllTabsValidP()
+        Return Valid
     End Function
 
     Public Overridable Sub UpdateResults()

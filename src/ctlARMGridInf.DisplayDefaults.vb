@@ -5,7 +5,7 @@ Partial Public Class ctlARMGridInf
 
     ''' <summary>
     ''' Shades each visible, tagged cell gray when its model value still equals its default, and
-    ''' sets WindowText as the back colour otherwise.
+    ''' sets the window colour as the back colour otherwise.
     ''' </summary>
     Public Sub DisplayDefaults()
         Dim grdColInf As ARMGridColInfo
@@ -64,23 +64,23 @@ Partial Public Class ctlARMGridInf
                                             If Math.Abs(objDef.DefaultValue - objDef.Value) < 0.00001 Then
                                                 grid.Rows(i).Cells(col).Appearance.BackColor = Color.Gray
                                             Else
-                                                grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.WindowText
+                                                grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.Window
                                             End If
                                         ElseIf grdColInf.DataType Is GetType(String) Then
                                             If objDef.DefaultValue = objDef.Value Then
                                                 grid.Rows(i).Cells(col).Appearance.BackColor = Color.Gray
                                             Else
-                                                grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.WindowText
+                                                grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.Window
                                             End If
                                         Else
-                                            grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.WindowText
+                                            grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.Window
                                         End If
                                     Else
-                                        grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.WindowText
+                                        grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.Window
                                     End If
                                 Else
                                     If Not grdColInf Is Nothing Then
-                                        grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.WindowText
+                                        grid.Rows(i).Cells(col).Appearance.BackColor = SystemColors.Window
                                     End If
                                 End If
                             End If
