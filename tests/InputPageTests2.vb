@@ -239,6 +239,18 @@ Public Class InputPageTests2
             Assert.True(CBool(b.ReceiversValid.Value))
             Assert.Equal(Valid, s.Node("Receivers").ImageIndex)
 
+            ' A stage typed in the cell's box past the last stage and entered is taken as the last stage.
+            Dim stage = CType(dg.TableStyles("SideDraws").GridColumnStyles("Stage"), DataGridNumberUpDownColumn).ColumnNumberUpDown
+            dg.Focus()
+            dg.CurrentCell = New DataGridCell(table.Rows.IndexOf(table.Rows.Find("Top")), 1)
+            s.Pump()
+            ' Typed, as a user's keys leave it: text the box has not checked yet.
+            stage.Text = "99"
+            GetType(UpDownBase).GetProperty("UserEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(stage, True)
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(stage, {New KeyPressEventArgs(ControlChars.Cr)})
+            s.Pump()
+            Assert.Equal(10, CInt(Value(s, "SDRecv(""Top"").Stage")))
+
             ' Deleting a row removes the receiver.
             table.Rows.Find("SD2").Delete()
             s.Pump()
@@ -530,6 +542,24 @@ Public Class InputPageTests2
             Assert.False(c.cmbPVComponent.Enabled)
             Assert.Equal("", c.ErrProvider.GetError(c.lblPVPhase))
             Assert.Equal("", c.ErrProvider.GetError(c.lblPVComponent))
+        End Using
+    End Sub
+
+    ' Controller page: a distillate fraction kept in the vapor is refused past a total condenser.
+    <Fact>
+    Public Sub ControllerVaporDistillateFractionRefusedPastATotalCondenser()
+        Using s As New Session(Sub(h, b)
+                                   SetValue(b, "UserControllers", {"PIC1"})
+                                   SetValue(b, "ValidPhases", "Vapor-Liquid-Liquid")
+                                   SetValue(b, "Condenser.CondenserType", "Total")
+                                   SetValue(b, "ContParam(""PIC1"").PVType", "Distillate mole fraction")
+                                   SetValue(b, "ContParam(""PIC1"").PVPhase", "Vapor")
+                               End Sub)
+            s.Open("Controllers")
+            Dim c As ctlController = CType(s.Open("PIC1"), ctlController)
+            Assert.Equal("No valid process variable phase selected", c.ErrProvider.GetError(c.lblPVPhase))
+            Pick(s, c.cmbPVPhase, "Liquid 1")
+            Assert.Equal("", c.ErrProvider.GetError(c.lblPVPhase))
         End Using
     End Sub
 

@@ -165,6 +165,8 @@ Public Class NodeManagerTests
     Public Sub ControllerTuningAndConnectionsReachTheBlockAndRenameReachesOpSteps()
         Using s As New Session(Sub(h, b)
                                    SetValue(b, "UserControllers", {"PID1"})
+                                   SetValue(b, "Cont(""PID1"").PVMax", 10.0)
+                                   SetValue(b, "Cont(""PID1"").SP", 3.0)
                                    OpStepWithReferences(b, "PID1", "")
                                End Sub)
             Assert.Equal("", String.Join(vbLf, s.Messages))
@@ -191,6 +193,7 @@ Public Class NodeManagerTests
             NameDialog(s, m, m.btnRename, "TC1")
             Assert.Equal("TC1", CStr(Value(s, "OpStep(""S1"").Change(1).Controller")))
             Assert.Equal("Condenser", CStr(Value(s, "ContParam(""TC1"").OPLoc")))
+            Assert.Equal(3.0, CDbl(Value(s, "Cont(""TC1"").SP")), 6)
         End Using
     End Sub
 
@@ -274,8 +277,16 @@ Public Class NodeManagerTests
     <Fact>
     Public Sub OperatingStepEndConditionAndChangedParameters()
         Using s As New Session(Sub(h, b)
+                                   SetValue(b, "UserControllers", {"PID1"})
+                                   SetValue(b, "ContParam(""PID1"").PVType", "Jacket heating T diff")
                                    SetValue(b, "OpSteps", {"S1"})
                                    SetValue(b, "OpStep(""S1"").Index", 1)
+                                   SetValue(b, "OpStep(""S1"").Vars", {"1", "3"})
+                                   SetValue(b, "OpStep(""S1"").Change(1).Loc", "Controller")
+                                   SetValue(b, "OpStep(""S1"").Change(1).Controller", "PID1")
+                                   SetValue(b, "OpStep(""S1"").Change(1).Change", "Set point")
+                                   SetValue(b, "OpStep(""S1"").Change(3).Loc", "Stage")
+                                   SetValue(b, "OpStep(""S1"").Change(3).Stage", 4)
                                End Sub)
             Assert.Equal("", String.Join(vbLf, s.Messages))
             s.Open("Operating Steps")
@@ -289,10 +300,24 @@ Public Class NodeManagerTests
             p.tabOpSteps.SelectedTab = p.tpgChangedParameters
             s.Pump()
             Dim view = CType(p.grdParms.DataSource, DataView)
+            ' A controller set point in a T difference is written as one.
+            view.Table.Rows.Find(1)("Value") = "4"
+            s.Pump()
+            Assert.Equal(4.0, CDbl(Value(s, "OpStep(""S1"").Change(1).NewTDiff")), 6)
             Dim rows = view.Count
             view.AddNew().EndEdit()
             s.Pump()
             Assert.Equal(rows + 1, view.Count)
+            ' A copy and a rename keep each change by its own index, with its stage and set point.
+            Dim m = CType(s.Open("Operating Steps"), ctlOpStepManager)
+            SelectRow(s, m, 0)
+            Click(s, m, m.btnCopy)
+            SelectRow(s, m, 0)
+            NameDialog(s, m, m.btnRename, "S2")
+            For Each name In {"S1_1", "S2"}
+                Assert.Equal(4, CInt(Value(s, "OpStep(""" & name & """).Change(3).Stage")))
+                Assert.Equal(4.0, CDbl(Value(s, "OpStep(""" & name & """).Change(1).NewTDiff")), 6)
+            Next
         End Using
     End Sub
 
@@ -306,6 +331,8 @@ Public Class NodeManagerTests
             Assert.Equal("[RM1]", SetAsText(s, "ReactionModelsSet"))
             Dim p = CType(s.Open("RM1"), ctlReactionModel)
             Dim stoich As String = Nothing
+            Dim pasteKept As Boolean
+            Dim reactants As New List(Of String)
             s.Answer = Nested(s, Sub(f)
                            Dim d = CType(f, frmEditStoic)
                            d.txtRxnName.Text = "R1"
@@ -313,11 +340,43 @@ Public Class NodeManagerTests
                            reac.Rows.Add("METHANOL", 1.0)
                            Dim prod = CType(d.grdProducts.DataSource, DataTable)
                            prod.Rows.Add("ETHANOL", 1.0)
+                           ' A copy with headers (the column chooser selects the grid) leaves paste allowed,
+                           ' and a paste on the add-row adds a row.
+                           GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.grdReactants, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+                           d.CopyWithHeadersReactantsTSMI.PerformClick()
+                           pasteKept = (d.grdReactants.DisplayLayout.Override.AllowMultiCellOperations And Infragistics.Win.UltraWinGrid.AllowMultiCellOperation.Paste) <> 0
+                           Clipboard.SetText("WATER" & vbTab & "1")
+                           GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.grdReactants, {EventArgs.Empty})
+                           Dim grid As DataGridView = d.grdReactants
+                           grid.ClearSelection()
+                           grid.Rows(grid.Rows.Count - 1).Selected = True
+                           d.PasteReactantsTSMI.PerformClick()
+                           reactants.AddRange(reac.Rows.Cast(Of DataRow)().Select(Function(r) r("Component").ToString()))
                            stoich = d.txtStoichiometry.Text
                            d.btnOK.PerformClick()
                        End Sub)
             Click(s, p, p.btnNew)
+            Assert.True(pasteKept)
+            Assert.Contains("WATER", reactants)
+            Assert.Empty(s.Messages)
             Assert.False(String.IsNullOrEmpty(stoich))
+            ' A second reaction refused the first's name goes back to no name until a free one is typed.
+            Dim refused As String = Nothing
+            s.Answer = Nested(s, Sub(f)
+                           Dim d = CType(f, frmEditStoic)
+                           d.txtRxnName.Text = "R1"
+                           GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.txtRxnName, {New KeyEventArgs(Keys.Enter)})
+                           refused = d.txtRxnName.Text
+                           d.txtRxnName.Text = "R2"
+                           CType(d.grdReactants.DataSource, DataTable).Rows.Add("ETHANOL", 1.0)
+                           CType(d.grdProducts.DataSource, DataTable).Rows.Add("METHANOL", 1.0)
+                           d.btnOK.PerformClick()
+                       End Sub)
+            Click(s, p, p.btnNew)
+            Assert.Contains("Reaction name: R1 already exists.", s.Messages)
+            Assert.Equal("", refused)
+            p.grdKinCfg.Selected.Rows.Clear()
+            p.grdKinCfg.Rows(0).Selected = True
             Dim again As String = Nothing
             s.Answer = Nested(s, Sub(f)
                                      again = CType(f, frmEditStoic).txtStoichiometry.Text
